@@ -1,0 +1,471 @@
+Option Compare Text
+Option Strict Off
+Option Explicit On 
+
+Imports VSNetcodePrint2003.clsCSharpProcessor
+Imports VSNetcodePrint2003.clsCssProcessor
+
+Imports VSNetcodePrint2003.Main
+Imports System.Runtime.InteropServices
+Imports System.ComponentModel
+Imports System.Drawing
+Imports VSNetcodePrint2003.enFONTS
+Imports EnvDTE
+
+Partial Friend Class clsCodeProcessor
+  Implements IDisposable
+  'COMPONENT_NAME defines the name of this component for use with the ShowError function.
+
+  ' Current Margin where to start printing
+  ' the actual source code.
+
+  ' Flags whether a code line is being printed out or not.
+  ' This flag is important in determining where to add spaces.
+  ' Keeps track of outlined for the source code being printed.
+
+  Friend Sub OutputCSSStatement(ByVal Language As Main.enSupportedLanguages, ByVal CurrentLineNumber As Integer, ByVal Line As String, ByRef ParsingState As Main.Parsing_State)
+    Dim ElementKind As vsCMElement
+    Dim strErrorContext As String = ""
+    Dim fInOutline As Boolean
+    Dim strPrefix As String
+    Dim strTemp As String
+    Dim dblCommentStartX As Double
+    Dim i As Integer
+    Dim fHeader As Boolean
+    Dim fPrinted As Boolean
+    Dim strText As String
+    Dim fSkipLine As Boolean
+    Dim fInRegion As Boolean
+    Dim objCssProcessor As clsCssProcessor
+    Dim strBuffer As String
+    Dim chars() As Char
+    Dim strLine As String
+    Dim strTokenValue As String
+    Dim objToken As Main.TokenEntry
+    Dim intTokenIndex As Integer
+    Dim colTokens As ArrayList
+    Dim strComment As String
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, "OutputCSSStatement", "")
+      strTemp = ""
+      strText = ""
+      strLine = ""
+      strTokenValue = ""
+      colTokens = New ArrayList
+      strBuffer = ""
+
+      ' These Static locals keep their values across calls, so CSS comment state carried in
+      ' fInCssComment and the last comment column survive from one source line to the next.
+      Static fFirstFlag As Boolean = False
+      Static fInCssComment As Boolean = False
+      Static fSecondFlag As Boolean = False
+      Static dblLastCommentX As Double
+
+      strPrefix = ""
+      DoEvents()
+      fSkipLine = False
+      fPrinted = False
+
+      If g_fCancelPrinting Then
+        Exit Sub
+      End If
+
+      strLine = ReplaceTabsWithSpaces(Line, g_objOptions.CSSTabSize, Main.enSupportedLanguages.NONE)
+
+      objCssProcessor = New clsCssProcessor
+      ' ParseStatement reads and updates fInCssComment, which lets a comment that spans lines be
+      ' tokenised correctly.
+      objCssProcessor.ParseStatement(Language, ParsingState, strLine, colTokens, fInCssComment)
+
+      ' Ends one past the count of leading spaces, e.g. "   a" gives 4; DrawText reuses it to
+      ' indent continuation lines.
+      m_CurrentIndentSpaces = 1
+      While Mid(strLine, m_CurrentIndentSpaces, 1) = " " And strLine.Length > 0
+        m_CurrentIndentSpaces = m_CurrentIndentSpaces + 1
+      End While
+
+      ' Only these two reset modes take the number from the caller; other modes keep the running
+      ' g_LineNumber.
+      If g_objOptions.LineNumbers.ResetOn = Main.enResetLineNumber.RESET_LINE_NUMBER_START_OF_PROJECT_ITEM Or g_objOptions.LineNumbers.ResetOn = Main.enResetLineNumber.RESET_LINE_NUMBER__NEVER Then
+        g_LineNumber = CurrentLineNumber
+      End If
+
+      OutputLineNumber()
+
+      fInOutline = False
+      fInRegion = False
+      m_LineNumberMargin = 0
+      dblCommentStartX = -1
+
+      ' This comes after parsing, so the substitution never reaches the tokens.
+      If Len(strLine) = 0 Then strLine = vbCr
+
+      m_PrintingCodeLine = True
+
+      If Not fSkipLine Then
+        intTokenIndex = -1
+        m_PreviousToken = Nothing
+
+        strErrorContext = "Get next token"
+        objToken = GetNextToken(colTokens, intTokenIndex)
+
+        ' Records where the first visible token starts, measured from the left margin.
+        If objToken.Kind <> Main.TOKEN_KINDS.TOKEN_VISIBLE_WHITESPACE Then
+          g_vsPrinter.GetMargins()
+          dblCommentStartX = CDbl(g_vsPrinter.CurrentX - g_vsPrinter.X1)
+        End If
+
+        ' The loop ends only on TOKEN_EOL, which GetNextToken returns past the last token and on
+        ' any error.
+        Do
+          strTokenValue = objToken.Value
+          If objToken.inAttribute Then fHeader = True
+          fHeader = objToken.inHeader
+
+          Select Case objToken.Kind
+            Case Main.TOKEN_KINDS.TOKEN_EOL
+              m_PrintingCodeLine = False
+              ' DrawPara(" ") closes the printed line after the right edge is recorded.
+              m_OutlinedLine.x2 = CDbl(g_vsPrinter.CurrentX)
+              DrawPara(" ")
+              Exit Do
+
+            Case Main.TOKEN_KINDS.TOKEN_CSS_SELECTOR
+              SetFonts(enFONTS.FONT_CSS_SELECTOR, fHeader, ElementKind)
+              DrawText(objToken.Value)
+
+            Case Main.TOKEN_KINDS.TOKEN_CSS_PROPERTY_NAME
+              SetFonts(enFONTS.FONT_CSS_PROPERTY_NAME, fHeader, ElementKind)
+              DrawText(objToken.Value)
+
+            Case Main.TOKEN_KINDS.TOKEN_CSS_PROPERTY_VALUE
+              SetFonts(enFONTS.FONT_CSS_PROPERTY_VALUE, fHeader, ElementKind)
+              DrawText(objToken.Value)
+
+            Case Main.TOKEN_KINDS.TOKEN_COMMENT
+              strComment = ""
+              ' -1 means no start column has been recorded for this line yet.
+              If dblCommentStartX = -1 Then
+                g_vsPrinter.GetMargins()
+                dblCommentStartX = CDbl(g_vsPrinter.CurrentX - g_vsPrinter.X1)
+                ' Zero means no earlier line has stored a column.
+                If dblLastCommentX = 0 Then dblLastCommentX = dblCommentStartX
+              End If
+              SetFonts(enFONTS.FONT_COMMENT, fHeader, ElementKind)
+              If objToken.Value <> "" Then
+                ' Drawing one character at a time lets a long comment wrap at any character.
+                chars = objToken.Value.ToCharArray()
+                For i = 0 To chars.Length - 1
+                  DrawText(chars(i))
+                Next
+              End If
+
+            Case Main.TOKEN_KINDS.TOKEN_CSS_STRING_VALUE
+              SetFonts(enFONTS.FONT_CSS_STRING_VALUE, fHeader, ElementKind)
+              If dblCommentStartX = -1 Then
+                g_vsPrinter.GetMargins()
+                dblCommentStartX = CDbl(g_vsPrinter.CurrentX - g_vsPrinter.X1)
+                If dblLastCommentX = 0 Then dblLastCommentX = dblCommentStartX
+              End If
+              chars = objToken.Value.ToCharArray()
+              For i = 0 To chars.Length - 1
+                DrawText(chars(i))
+              Next
+
+            Case Main.TOKEN_KINDS.TOKEN_TEXT
+              SetFonts(enFONTS.FONT_TEXT, fHeader, ElementKind)
+              DrawText(objToken.Value)
+
+            Case Else
+              SetFonts(enFONTS.FONT_IDENTIFIER, fHeader, ElementKind)
+              If objToken.Value <> "" Then
+                If dblCommentStartX = -1 Then
+                  g_vsPrinter.GetMargins()
+                  dblCommentStartX = CDbl(g_vsPrinter.CurrentX - g_vsPrinter.X1)
+                  If dblLastCommentX = 0 Then dblLastCommentX = dblCommentStartX
+                End If
+                DrawText(objToken.Value)
+              End If
+          End Select
+
+          strErrorContext = "Get next token"
+          objToken = GetNextToken(colTokens, intTokenIndex)
+        Loop
+      End If
+
+      ' This is kept for the next call and can stay -1 when no token set a column.
+      dblLastCommentX = dblCommentStartX
+
+    Catch ex As Exception
+      ShowError(ex, strErrorContext)
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' Advances TokenIndex; past the end it returns a synthetic EOL and leaves m_PreviousToken
+  ''' unchanged.
+  ''' </summary>
+  Private Function GetNextToken(ByVal Tokens As ArrayList, ByRef TokenIndex As Integer) As Main.TokenEntry
+    Dim strErrorContext As String = ""
+    Dim objToken As Main.TokenEntry = Nothing
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, "GetNextToken", "")
+      TokenIndex = TokenIndex + 1
+      If TokenIndex >= Tokens.Count Then
+        objToken = New Main.TokenEntry(Main.TOKEN_KINDS.TOKEN_EOL, "", False, False)
+      Else
+        If TokenIndex > 0 Then m_PreviousToken = CType(Tokens(TokenIndex - 1), Main.TokenEntry)
+        objToken = CType(Tokens(TokenIndex), Main.TokenEntry)
+      End If
+    Catch ex As Exception
+      objToken = New Main.TokenEntry(Main.TOKEN_KINDS.TOKEN_EOL, "", False, False)
+    End Try
+
+    With g_objTrace
+      .LogTrace("  Kind='" & objToken.Kind.ToString() & ", Value='" & objToken.Value & "'")
+    End With
+
+    Return objToken
+  End Function
+
+  ''' <summary>
+  ''' Looks ahead without changing TokenIndex and returns EOL when there is no next token.
+  ''' </summary>
+  Private Function PeekNextToken(ByVal Tokens As ArrayList, ByRef TokenIndex As Integer) As Main.TokenEntry
+    Dim strErrorContext As String = ""
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, "PeektNextToken", "")
+      If TokenIndex + 1 >= Tokens.Count Then
+        Return New Main.TokenEntry(Main.TOKEN_KINDS.TOKEN_EOL, "", False, False)
+      End If
+      Return CType(Tokens(TokenIndex + 1), Main.TokenEntry)
+    Catch ex As Exception
+      Return New Main.TokenEntry(Main.TOKEN_KINDS.TOKEN_EOL, "", False, False)
+    End Try
+  End Function
+
+  Friend Sub DrawPara(ByVal Text As String)
+    Dim strErrorContext As String = ""
+    Dim dblCurrentX As Double
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, "DrawPara", "")
+      If Not g_fCancelPrinting Then
+        g_SomeOutputGenerated = True
+        With g_vsPrinter
+          ' Measuring first makes TextHei reflect this text, so a page break happens before
+          ' printing rather than after.
+          .CalcParagraph = Text
+          dblCurrentX = CDbl(.CurrentX)
+          ' Breaks the page when the text would cross the bottom margin.
+          If .CurrentY + .TextHei > .PageHeight - .MarginBottom Then
+            NewPage(False)
+            .GetMargins()
+            .CurrentX = .CurrentX
+          End If
+          .Paragraph = RTrim(Text)
+        End With
+        g_CurrentPageIsBlank = False
+      End If
+    Catch ex As Exception
+      ShowError(ex, strErrorContext)
+    End Try
+  End Sub
+
+  Friend Sub DrawText(ByVal Text As String)
+    Dim strErrorContext As String = ""
+    Dim fBold As Boolean
+    Dim clrText As Color
+    Dim fItalic As Boolean
+    Dim strFontName As String
+    Dim intFontSize As Integer
+    Dim i As Integer
+    Dim intPrintableWidth As Integer
+    Dim intRemainingWidth As Integer
+    Dim strPrefix As String
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, "DrawText", "")
+
+      Static intLastLine As Integer = -1
+
+      strFontName = ""
+      strPrefix = ""
+
+      If Text = "" Then
+        Exit Sub
+      End If
+
+      If g_fCancelPrinting Then
+        Exit Sub
+      End If
+
+      With g_vsPrinter
+        .GetMargins()
+        ' Width available to code, without the line number column.
+        intPrintableWidth = CInt(.X2 - .X1 - m_LineNumberMargin)
+        intRemainingWidth = CInt(.X2 - .CurrentX)
+
+        ' Text that fits goes out directly. Otherwise the current font is saved, because the
+        ' continuation prefix changes it.
+        If getTextWidth(Text) > intRemainingWidth Then
+          fBold = .FontBold
+          fItalic = .FontItalic
+          strFontName = .FontName
+          intFontSize = CInt(.FontSize)
+          clrText = .TextColor
+
+          ' Text wider than a whole line is split into single characters, each wrapping on its
+          ' own.
+          If getTextWidth(Text) >= intPrintableWidth Then
+            For i = 1 To Len(Text)
+              DrawText(Mid(Text, i, 1))
+            Next
+          Else
+            strPrefix = ""
+            ' An empty paragraph ends the current line before the continuation starts.
+            .Paragraph = ""
+            ' Only code lines get the marker and indent; other text just moves to the next line.
+            If m_PrintingCodeLine Then
+              ' The blank prefix fills the line number column so the marker lines up with the
+              ' code.
+              If g_objOptions.LineNumbers.Print Then strPrefix = "       "
+              SetFonts(enFONTS.FONT_LINE_NUMBERS, False, vsCMElement.vsCMElementFunction)
+              .CtlText = strPrefix
+
+              .FontName = "Times New Roman"
+              .FontSize = 8
+              .TextColor = Color.Black
+              ' Chr(187) is printed in a fixed small black font as the continuation marker.
+              .CtlText = Chr(187)
+
+              ' Indents the continuation by the source line's own indent.
+              If g_objOptions.General.PrintConnections Then strPrefix = "     " & Space(m_CurrentIndentSpaces)
+              SetFonts(enFONTS.FONT_VISIBLE_WHITESPACE, False, vsCMElement.vsCMElementFunction)
+              .CtlText = strPrefix
+            End If
+
+            ' Restores the font saved above, so the wrapped text keeps its own style.
+            .FontName = strFontName
+            .FontSize = intFontSize
+            .FontBold = fBold
+            .FontItalic = fItalic
+            .TextColor = clrText
+            .CtlText = Text
+          End If
+        Else
+          .CtlText = Text
+        End If
+      End With
+
+      g_CurrentPageIsBlank = False
+
+    Catch ex As Exception
+      ShowError(ex, strErrorContext)
+    End Try
+  End Sub
+
+  Private Function GetNextCharHeight() As Integer
+    g_vsPrinter.CalcText = "A"
+    Return CInt(g_vsPrinter.TextHei)
+  End Function
+
+  ''' <summary>
+  ''' True for a letter followed by letters, digits or underscores up to the first colon, with the
+  ''' whole string ending in a colon, e.g. "Retry1:". Keywords, single characters and errors give
+  ''' False.
+  ''' </summary>
+  Public Function IsBasicLabel(ByVal Label As String) As Boolean
+    Dim strErrorContext As String = ""
+    Dim fResult As Boolean
+    Dim strChar As String
+    Dim strLabel As String
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, "IsBasicLabel", "")
+      strChar = ""
+      strLabel = ""
+      fResult = True
+
+      strLabel = Trim(Label)
+
+      ' Rejects a keyword before the colon even when it would otherwise match the label form.
+      If g_objKeywords.isKeyword(Before(strLabel, ":"), Main.enSupportedLanguages.BASIC) Then
+        fResult = False
+      ElseIf Len(strLabel) < 2 Then
+        fResult = False
+      Else
+        strChar = Mid(strLabel, 1, 1)
+        Select Case strChar
+          Case "a" To "z", "A" To "Z"
+            If EndsWith(strLabel, ":") Then
+              fResult = True
+              strChar = ""
+              ' Only characters before the first colon are checked, so "a:b:" passes.
+              Do
+                strChar = Mid(strLabel, 1, 1)
+                Select Case strChar
+                  Case "a" To "z", "A" To "Z", "0" To "9", "_"
+                    strLabel = Mid(strLabel, 2)
+                  Case ":"
+                    Exit Do
+                  Case Else
+                    fResult = False
+                    Exit Do
+                End Select
+              Loop
+            Else
+              fResult = False
+            End If
+          Case Else
+            fResult = False
+        End Select
+      End If
+
+      Return fResult
+
+    Catch ex As Exception
+      ShowError(ex, strErrorContext)
+    End Try
+  End Function
+
+  Friend Sub SetFonts(ByVal FontFor As enFONTS, ByVal Header As Boolean, ByVal Kind As vsCMElement)
+    Dim strErrorContext As String = ""
+    Dim objFont As clsFont
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, "SetFonts", FontFor.ToString())
+
+      objFont = g_ObjFonts.Font(FontFor)
+      ' The base font is set first; the header font below can only add to it.
+      SetFont(objFont.Name, objFont.Size, objFont.Foreground, objFont.Bold, objFont.Italic, objFont.Underline)
+
+      If Header Then
+        Select Case Kind
+          Case vsCMElement.vsCMElementFunction, vsCMElement.vsCMElementProperty, vsCMElement.vsCMElementStruct
+            objFont = g_ObjFonts.Font(enFONTS.FONT_PROCEDURE_HEADER)
+          Case vsCMElement.vsCMElementNamespace
+            objFont = g_ObjFonts.Font(enFONTS.FONT_NAMESPACE)
+          Case Else
+            objFont = Nothing
+        End Select
+
+        If Not objFont Is Nothing Then
+          ' Header styles only turn bold and italic on, never off.
+          If objFont.Bold Then g_vsPrinter.FontBold = objFont.Bold
+          If objFont.Italic Then g_vsPrinter.FontItalic = objFont.Italic
+        End If
+      End If
+
+      ' Runs last so monochrome printing overrides every colour chosen above.
+      If Not g_objOptions.Printer.ColorMode Then g_vsPrinter.TextColor = Color.Black
+
+    Catch ex As Exception
+      ShowError(ex, strErrorContext)
+    End Try
+  End Sub
+
+End Class

@@ -1,0 +1,26 @@
+Option Strict Off
+Option Explicit On 
+
+Imports System.Windows.Forms
+Imports System
+Imports System.Resources
+Imports Microsoft.VisualBasic.Compatibility
+Partial Friend Class frmHelp
+    Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+    ''' <summary>
+    ''' Opens the add-in's compiled help file from the add-in folder, with this form as parent and
+    ''' the table of contents by default.
+    ''' </summary>
+    Public Sub DisplayHelp(Optional ByVal HelpNavigator As Windows.Forms.HelpNavigator = Windows.Forms.HelpNavigator.TableOfContents, Optional ByVal topic As Integer = 1)
+        Dim strPath As String = Main.getAddinPath & "\VSNETcodePrint.chm"
+        Windows.Forms.Help.ShowHelp(Me, strPath, HelpNavigator)
+    End Sub
+End Class

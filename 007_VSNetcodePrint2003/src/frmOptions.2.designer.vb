@@ -1,0 +1,52 @@
+Partial Friend Class frmOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grpProduceIndex As System.Windows.Forms.GroupBox
+    Friend WithEvents grpJSharpIndentingCurrentSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents lstFontFor As System.Windows.Forms.ListBox
+    Friend WithEvents chkOutputCodeInClosedOutlines As System.Windows.Forms.CheckBox
+    Friend WithEvents tbMain_HTML_Indenting As System.Windows.Forms.TabPage
+    Friend WithEvents grpHTMLIndenting As System.Windows.Forms.GroupBox
+    Friend WithEvents grpHTMLIndentSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents optHTMLIndentStyleNone As System.Windows.Forms.RadioButton
+    Friend WithEvents optHTMLIndentStyleBlock As System.Windows.Forms.RadioButton
+    Friend WithEvents optHTMLIndentStyleSmart As System.Windows.Forms.RadioButton
+    Friend WithEvents chkHTMLFormatSourceCode As System.Windows.Forms.CheckBox
+    Friend WithEvents tbMain_CSS_Indenting As System.Windows.Forms.TabPage
+    Friend WithEvents grpCSSIndenting As System.Windows.Forms.GroupBox
+    Friend WithEvents grpCSSIndentSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents optCSSIndentStyleNone As System.Windows.Forms.RadioButton
+    Friend WithEvents optCSSIndentStyleBlock As System.Windows.Forms.RadioButton
+    Friend WithEvents optCSSIndentStyleSmart As System.Windows.Forms.RadioButton
+    Friend WithEvents chkCSSFormatSourceCode As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHideASPNETFontItems As System.Windows.Forms.CheckBox
+    Friend WithEvents grpExcludePattern As System.Windows.Forms.GroupBox
+    Friend WithEvents txtExcludeFiles As System.Windows.Forms.TextBox
+    Friend WithEvents rtfExcludeFiles As System.Windows.Forms.RichTextBox
+    Friend WithEvents tbMain_ExcludeFiles As System.Windows.Forms.TabPage
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtBasicTabSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtBasicIndentSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtHTMLIndentSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtHTMLTabSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtCSharpTabSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtCSharpIndentSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtCSSTabSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtCSSIndentSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents txtJSharpTabSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtJSharpIndentSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+End Class
