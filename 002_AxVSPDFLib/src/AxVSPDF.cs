@@ -6,7 +6,7 @@ namespace AxVSPDFLib
 {
 	[System.Windows.Forms.AxHost.ClsidAttribute("{6c8e9e45-538c-473a-b83b-da9ae1ed7604}")]
 	[System.ComponentModel.DesignTimeVisibleAttribute(true)]
-	public class AxVSPDF : System.Windows.Forms.AxHost
+	public class AxVSPDF : AxHost
 	{
 		/// <summary>
 		/// Typed view of the hosted COM object, set only by AttachInterfaces; null means the
@@ -20,7 +20,7 @@ namespace AxVSPDFLib
 		public AxVSPDF() : base("6c8e9e45-538c-473a-b83b-da9ae1ed7604") 
 		{
 			// Lets the designer's About verb call the control's own About box through About below.
-			base.SetAboutBoxDelegate(new System.Windows.Forms.AxHost.AboutBoxDelegate(About));
+			base.SetAboutBoxDelegate(new AxHost.AboutBoxDelegate(About));
 		}
 		/// <summary>
 		/// Hidden from the property grid and never written to designer code, so it can only be read

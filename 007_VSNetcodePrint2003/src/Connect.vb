@@ -347,7 +347,7 @@ Imports VSNetcodePrint2003.Outlining
 
     ' Determine which languages have 
     ' been registered and store internally
-    Private Sub ValidateRegistrations()
+    Friend Sub ValidateRegistrations()
         Dim ProductCode As en_PRODUCT_CODES
         Dim i As Integer
         Dim UpgradeProductCode As en_PRODUCT_CODES

@@ -74,7 +74,7 @@ Partial Friend Class clsCodeProcessor
                         End If
 
                         'Force the margin for line numbers to be wide enough for any line number
-                        m_LineNumberMargin = g_vsPrinter.TextWidth("999999999")
+                        m_LineNumberMargin = g_vsPrinter.get_TextWidth("999999999")
 
                         'Make sure the line number step is valid
                         If (g_objOptions.LineNumbers.LineStep = 0) Then
@@ -89,7 +89,7 @@ Partial Friend Class clsCodeProcessor
                         ' The bitmap marker is used when printing and for PDF export. Other export
                         ' formats get the text "[+]" instead.
                         If g_CurrentOperation = enOperations.EXPORT_OPERATION Then
-                            If g_objOptions.Export.Format = ExportFormatSettings.vpxPDF Then
+                            If g_objOptions.Export.Format = VSPrinter7Lib.ExportFormatSettings.vpxPDF Then
                                 blnIsCachedGraphics = True
                             End If
                         Else
@@ -130,7 +130,7 @@ Partial Friend Class clsCodeProcessor
                                     ' Centres the bitmap vertically on the text. With a text
                                     ' height of 240 twips and a bitmap of 150 twips, Y1 = CurrentY
                                     ' + 45.
-                                    .Y1 = y2 + (g_vsPrinter.TextHeight("W") - PixelsToTwips(bmp.Height, enDirections.DIRECTION_Y)) / 2
+                                    .Y1 = y2 + (g_vsPrinter.get_TextHeight("W") - PixelsToTwips(bmp.Height, enDirections.DIRECTION_Y)) / 2
                                     .Y2 = .Y1 + PixelsToTwips(bmp.Height, enDirections.DIRECTION_Y)
 
                                     .Picture = bmp
@@ -583,8 +583,8 @@ Partial Friend Class clsCodeProcessor
                         .PenStyle = VSPrinter7Lib.PenStyleSettings.psSolid
                         .BrushStyle = VSPrinter7Lib.BrushStyleSettings.bsTransparent
                         Dim pageNumber As Long = .CurrentPage
-                        pageNumber = .FindText(collapsibleText, False, pageNumber, pageNumber, m_OutlinedLine.y1)
-                        .DrawRectangle(m_OutlinedLine.x2 - .TextWidth(collapsibleText), .CurrentY - .TextHeight("X"), m_OutlinedLine.x2 + 30, .CurrentY + 20)
+                        pageNumber = .get_FindText(collapsibleText, False, pageNumber, pageNumber, m_OutlinedLine.y1)
+                        .DrawRectangle(m_OutlinedLine.x2 - .get_TextWidth(collapsibleText), .CurrentY - .get_TextHeight("X"), m_OutlinedLine.x2 + 30, .CurrentY + 20)
                         .PenColor = oldPenColor
                         .BrushColor = oldBrushColor
                         .PenStyle = CType(oldPenStyle, VSPrinter7Lib.PenStyleSettings)
@@ -595,6 +595,39 @@ Partial Friend Class clsCodeProcessor
             End Try
         End With
     End Function
+
+    ''' <summary>
+    ''' Puts the picture of an &lt;Img SRC=...&gt; comment tag at X on its own lines, on a new page
+    ''' when it does not fit, and with MoveDown moves CurrentY below it. An HTML export gets the
+    ''' picture's reference written into the HTML instead.
+    ''' </summary>
+    Friend Sub ExportPicture(ByVal X As Integer, ByVal FileName As String, ByVal MoveDown As Boolean)
+        Dim Y As Double
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "ExportPicture", FileName)
+            With g_vsPrinter
+                If g_CurrentOperation = enOperations.EXPORT_OPERATION And _
+                  (g_objOptions.Export.Format = VSPrinter7Lib.ExportFormatSettings.vpxDHTML Or _
+                   g_objOptions.Export.Format = VSPrinter7Lib.ExportFormatSettings.vpxPagedDHMTL) Then
+                    .ExportRaw = "<img src=""" & FileName & """>"
+                    Exit Sub
+                End If
+                Using bmp As Bitmap = CType(Image.FromFile(FileName), Bitmap)
+                    If CDbl(.CurrentY) + PixelsToTwips(bmp.Height, enDirections.DIRECTION_Y) > .PageHeight - .MarginBottom Then NewPage(False)
+                    Y = CDbl(.CurrentY)
+                    .X1 = X
+                    .Y1 = Y
+                    .X2 = X + PixelsToTwips(bmp.Width, enDirections.DIRECTION_X)
+                    .Y2 = Y + PixelsToTwips(bmp.Height, enDirections.DIRECTION_Y)
+                    .Picture = bmp
+                    If MoveDown Then .CurrentY = .Y2
+                    .GetMargins()
+                End Using
+            End With
+        Catch ex As Exception
+            ShowError(ex, FileName)
+        End Try
+    End Sub
 
 #End Region
 

@@ -108,10 +108,10 @@ Partial Friend Class clsCodeProcessor
             Select Case Language
                 Case enSupportedLanguages.CSHARP
                     ' The indent width is the printed width of IndentSize spaces in that font.
-                    g_objDrawConnections.IndentSize = CInt(g_vsPrinter.TextWidth(Space(g_objOptions.CSharpIndentSize)))
+                    g_objDrawConnections.IndentSize = CInt(g_vsPrinter.get_TextWidth(Space(g_objOptions.CSharpIndentSize)))
 
                 Case enSupportedLanguages.JSHARP
-                    g_objDrawConnections.IndentSize = CInt(g_vsPrinter.TextWidth(Space(g_objOptions.JSharpIndentSize)))
+                    g_objDrawConnections.IndentSize = CInt(g_vsPrinter.get_TextWidth(Space(g_objOptions.JSharpIndentSize)))
 
             End Select
 
@@ -559,9 +559,9 @@ Partial Friend Class clsCodeProcessor
                 objGraph.PenStyle = VSPrinter7Lib.PenStyleSettings.psSolid
                 objGraph.BrushStyle = VSPrinter7Lib.BrushStyleSettings.bsTransparent
                 lPage = objGraph.CurrentPage
-                lPage = objGraph.FindText("...", False, lPage, lPage, m_OutlinedLine.y1)
-                objGraph.DrawRectangle(m_OutlinedLine.x2 - objGraph.TextWidth(txt), _
-                                       objGraph.CurrentY - objGraph.TextHeight("X"), _
+                lPage = objGraph.get_FindText("...", False, lPage, lPage, m_OutlinedLine.y1)
+                objGraph.DrawRectangle(m_OutlinedLine.x2 - objGraph.get_TextWidth(txt), _
+                                       objGraph.CurrentY - objGraph.get_TextHeight("X"), _
                                        m_OutlinedLine.x2 + 30.0, _
                                        objGraph.CurrentY + 20)
                 objGraph.PenColor = rgb2

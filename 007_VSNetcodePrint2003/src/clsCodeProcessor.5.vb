@@ -23,6 +23,201 @@ Partial Friend Class clsCodeProcessor
   ' This flag is important in determining where to add spaces.
   ' Keeps track of outlined for the source code being printed.
 
+  ''' <summary>
+  ''' True while the line being written starts an outline that the editor shows collapsed: the line
+  ''' prints as the outline's banner and its hidden lines are skipped.
+  ''' </summary>
+  Friend Function isLineOutputAsCollapsedOutline() As Boolean
+    Return Not m_CurrentOutline Is Nothing AndAlso m_CurrentOutline.IsCollapsed
+  End Function
+
+  ''' <summary>
+  ''' Starts a project item printed from its file's lines (pages, style sheets, XML files): a new
+  ''' page and the item's progress. Returns the lines, none on an error.
+  ''' </summary>
+  Private Function StartTextProjectItem(ByVal ProjectItem As ProjectItem) As String()
+    Dim strErrorContext As String = ""
+    Dim strLines() As String = New String() {}
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, "StartTextProjectItem", ProjectItem.Name)
+      strErrorContext = "Read " & ProjectItem.FileNames(1)
+      strLines = System.IO.File.ReadAllLines(ProjectItem.FileNames(1))
+      m_CurrentOutline = Nothing
+      m_fPreview.setProjectName = ProjectItem.ContainingProject.Name
+      PrepareNewPage()
+      m_fPreview.StartProgress(Main.enProgressMeter.pmPROJECT_ITEM, strLines.Length, ProjectItem.Name)
+    Catch ex As Exception
+      ShowError(ex, strErrorContext)
+    End Try
+    Return strLines
+  End Function
+
+  ''' <summary>
+  ''' Prints an ASP.NET page or an HTML file with the HTML fonts.
+  ''' </summary>
+  Private Sub OutputASPProjectItem(ByVal ProjectItem As ProjectItem)
+    OutputMarkupProjectItem(ProjectItem, enFONTS.FONT_HTML_ELEMENT_NAME)
+  End Sub
+
+  ''' <summary>
+  ''' Prints an XML file as a page is printed, its element names in the XML tag font.
+  ''' </summary>
+  Private Sub OutputXMLProjectItem(ByVal ProjectItem As ProjectItem)
+    OutputMarkupProjectItem(ProjectItem, enFONTS.FONT_XML_TAG)
+  End Sub
+
+  Private Sub OutputMarkupProjectItem(ByVal ProjectItem As ProjectItem, ByVal ElementFont As enFONTS)
+    Dim strLines() As String = StartTextProjectItem(ProjectItem)
+    Dim fInTag As Boolean = False
+    Dim fInComment As Boolean = False
+    Dim i As Integer
+
+    For i = 0 To strLines.Length - 1
+      If g_fCancelPrinting Then Exit For
+      OutputHTMLStatement(i + 1, strLines(i), ElementFont, fInTag, fInComment)
+    Next
+    m_fPreview.EndProgress(Main.enProgressMeter.pmPROJECT_ITEM)
+  End Sub
+
+  ''' <summary>
+  ''' Prints a style sheet through OutputCSSStatement, the parsing state carried from line to line.
+  ''' </summary>
+  Private Sub OutputCSSProjectItem(ByVal ProjectItem As ProjectItem)
+    Dim strLines() As String = StartTextProjectItem(ProjectItem)
+    Dim enState As Main.Parsing_State = Main.Parsing_State.Parsing_selector
+    Dim i As Integer
+
+    For i = 0 To strLines.Length - 1
+      If g_fCancelPrinting Then Exit For
+      OutputCSSStatement(Main.enSupportedLanguages.NONE, i + 1, strLines(i), enState)
+    Next
+    m_fPreview.EndProgress(Main.enProgressMeter.pmPROJECT_ITEM)
+  End Sub
+
+  ''' <summary>
+  ''' Prints one line of a page or an XML file: its line number, then each token in its font.
+  ''' fInTag and fInComment carry a tag or a comment over to the next line.
+  ''' </summary>
+  Private Sub OutputHTMLStatement(ByVal CurrentLineNumber As Integer, ByVal Line As String, ByVal ElementFont As enFONTS, ByRef fInTag As Boolean, ByRef fInComment As Boolean)
+    Dim strErrorContext As String = ""
+    Dim colTokens As New ArrayList
+    Dim objToken As Main.TokenEntry
+    Dim intTokenIndex As Integer = -1
+    Dim enFont As enFONTS
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, "OutputHTMLStatement", "")
+      DoEvents()
+      If g_fCancelPrinting Then Exit Sub
+
+      Line = ReplaceTabsWithSpaces(Line, g_objOptions.HTMLTabSize, Main.enSupportedLanguages.NONE)
+      ParseHTMLStatement(Line, colTokens, fInTag, fInComment)
+      m_CurrentIndentSpaces = Len(Line) - Len(LTrim(Line)) + 1
+
+      If g_objOptions.LineNumbers.ResetOn = Main.enResetLineNumber.RESET_LINE_NUMBER_START_OF_PROJECT_ITEM Or g_objOptions.LineNumbers.ResetOn = Main.enResetLineNumber.RESET_LINE_NUMBER__NEVER Then
+        g_LineNumber = CurrentLineNumber
+      End If
+      OutputLineNumber()
+
+      m_PrintingCodeLine = True
+      strErrorContext = "Get next token"
+      objToken = GetNextToken(colTokens, intTokenIndex)
+      Do While objToken.Kind <> Main.TOKEN_KINDS.TOKEN_EOL
+        Select Case objToken.Kind
+          Case Main.TOKEN_KINDS.TOKEN_HTML_TAG_DELIMITER_START, Main.TOKEN_KINDS.TOKEN_HTML_TAG_DELIMITER_END
+            If objToken.Value.StartsWith("<%") Or objToken.Value = "%>" Then
+              enFont = enFONTS.FONT_HTML_SERVER_SIDE_SCRIPT
+            Else
+              enFont = enFONTS.FONT_HTML_TAG_DELIMITER
+            End If
+          Case Main.TOKEN_KINDS.TOKEN_KEYWORD
+            enFont = ElementFont
+          Case Main.TOKEN_KINDS.TOKEN_HTML_ATTRIBUTE_NAME
+            enFont = enFONTS.FONT_HTML_ATTRIBUTE_NAME
+          Case Main.TOKEN_KINDS.TOKEN_STRING
+            enFont = enFONTS.FONT_HTML_ATTRIBUTE_VALUE
+          Case Main.TOKEN_KINDS.TOKEN_OPERATOR
+            enFont = enFONTS.FONT_HTML_OPERATOR
+          Case Main.TOKEN_KINDS.TOKEN_COMMENT
+            enFont = enFONTS.FONT_HTML_COMMENT
+          Case Else
+            enFont = enFONTS.FONT_HTML_TAG_TEXT
+        End Select
+        SetFonts(enFont, False, vsCMElement.vsCMElementOther)
+        DrawText(objToken.Value)
+        objToken = GetNextToken(colTokens, intTokenIndex)
+      Loop
+      m_PrintingCodeLine = False
+      DrawPara("")
+
+    Catch ex As Exception
+      ShowError(ex, strErrorContext)
+    End Try
+  End Sub
+
+  Private Shared ReadOnly s_rgxHTMLComment As New System.Text.RegularExpressions.Regex("\G.*?(-->|$)")
+  Private Shared ReadOnly s_rgxHTMLText As New System.Text.RegularExpressions.Regex("\G(<!--|</|<%[@=#]?|<[?!]?|\s+|[^<\s]+)")
+  Private Shared ReadOnly s_rgxHTMLTag As New System.Text.RegularExpressions.Regex("\G(\s+|[/%?]?>|""[^""]*""?|'[^']*'?|=|[^\s=>""'/%?]+|.)")
+
+  ''' <summary>
+  ''' Splits one line of a page or an XML file into tokens: tag delimiters, the element name
+  ''' (TOKEN_KEYWORD), attribute names, "=", attribute values (TOKEN_STRING), comments and the text
+  ''' between tags, ending with TOKEN_EOL.
+  ''' </summary>
+  Private Sub ParseHTMLStatement(ByVal Line As String, ByVal Tokens As ArrayList, ByRef fInTag As Boolean, ByRef fInComment As Boolean)
+    Dim intPos As Integer = 0
+    Dim strValue As String
+    Dim enKind As Main.TOKEN_KINDS
+    Dim fElementName As Boolean = False
+    Dim enLastKind As Main.TOKEN_KINDS = Main.TOKEN_KINDS.TOKEN_TEXT
+
+    Do While intPos < Line.Length
+      If fInComment Then
+        strValue = s_rgxHTMLComment.Match(Line, intPos).Value
+        enKind = Main.TOKEN_KINDS.TOKEN_COMMENT
+        fInComment = Not strValue.EndsWith("-->")
+      ElseIf fInTag Then
+        strValue = s_rgxHTMLTag.Match(Line, intPos).Value
+        If strValue.StartsWith("""") Or strValue.StartsWith("'") Then
+          enKind = Main.TOKEN_KINDS.TOKEN_STRING
+        ElseIf strValue.EndsWith(">") Then
+          enKind = Main.TOKEN_KINDS.TOKEN_HTML_TAG_DELIMITER_END
+          fInTag = False
+        ElseIf Trim(strValue) = "" Then
+          enKind = Main.TOKEN_KINDS.TOKEN_VISIBLE_WHITESPACE
+        ElseIf strValue = "=" Then
+          enKind = Main.TOKEN_KINDS.TOKEN_OPERATOR
+        ElseIf enLastKind = Main.TOKEN_KINDS.TOKEN_OPERATOR Then
+          enKind = Main.TOKEN_KINDS.TOKEN_STRING
+        ElseIf fElementName Then
+          enKind = Main.TOKEN_KINDS.TOKEN_KEYWORD
+        Else
+          enKind = Main.TOKEN_KINDS.TOKEN_HTML_ATTRIBUTE_NAME
+        End If
+        If enKind <> Main.TOKEN_KINDS.TOKEN_VISIBLE_WHITESPACE Then fElementName = False
+      Else
+        strValue = s_rgxHTMLText.Match(Line, intPos).Value
+        If strValue = "<!--" Then
+          enKind = Main.TOKEN_KINDS.TOKEN_COMMENT
+          fInComment = True
+        ElseIf strValue.StartsWith("<") Then
+          enKind = Main.TOKEN_KINDS.TOKEN_HTML_TAG_DELIMITER_START
+          fInTag = True
+          fElementName = True
+        ElseIf Trim(strValue) = "" Then
+          enKind = Main.TOKEN_KINDS.TOKEN_VISIBLE_WHITESPACE
+        Else
+          enKind = Main.TOKEN_KINDS.TOKEN_TEXT
+        End If
+      End If
+      Tokens.Add(New Main.TokenEntry(enKind, strValue, False, fInTag))
+      If enKind <> Main.TOKEN_KINDS.TOKEN_VISIBLE_WHITESPACE Then enLastKind = enKind
+      intPos += strValue.Length
+    Loop
+    Tokens.Add(New Main.TokenEntry(Main.TOKEN_KINDS.TOKEN_EOL, "", False, fInTag))
+  End Sub
+
   Friend Sub OutputCSSStatement(ByVal Language As Main.enSupportedLanguages, ByVal CurrentLineNumber As Integer, ByVal Line As String, ByRef ParsingState As Main.Parsing_State)
     Dim ElementKind As vsCMElement
     Dim strErrorContext As String = ""
@@ -161,7 +356,7 @@ Partial Friend Class clsCodeProcessor
                 Next
               End If
 
-            Case Main.TOKEN_KINDS.TOKEN_CSS_STRING_VALUE
+            Case Main.TOKEN_KINDS.TOKEN_CSS_STRING_VALUE, Main.TOKEN_KINDS.TOKEN_STRING
               SetFonts(enFONTS.FONT_CSS_STRING_VALUE, fHeader, ElementKind)
               If dblCommentStartX = -1 Then
                 g_vsPrinter.GetMargins()

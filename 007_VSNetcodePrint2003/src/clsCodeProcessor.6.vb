@@ -13,6 +13,28 @@ Imports System.IO
 Partial Friend Class clsCodeProcessor
 	Implements IDisposable
 	
+	'Progress counters and the last page that the index covers, reset at the start of each run
+	Private m_ProgressCounterProjects As Integer
+	Private m_ProgressCounterProjectItems As Integer
+	Private m_ProgressCounterMembers As Integer
+	Private m_ProgressCounterMemberLines As Integer
+	Private m_LastPageIndexed As Integer
+
+	Public Sub New()
+		MyBase.New()
+		m_indexEntries = New SortedList
+		m_tocEntries = New SortedList
+		m_Members = New SortedList
+		m_MembersCache = New Hashtable
+		m_Comments = New ArrayList
+	End Sub
+
+	Public Sub Dispose() Implements IDisposable.Dispose
+		If Not m_fPreview Is Nothing Then
+			m_fPreview.Dispose()
+			m_fPreview = Nothing
+		End If
+	End Sub
 	
 #Region "Source Code Output Procedures"
 	
@@ -282,10 +304,10 @@ Partial Friend Class clsCodeProcessor
                                         .NavBar = NavBarSettings.nbTop
                                         ' Used only for paged HTML; entry 1 repeats entry 0 after
                                         ' two line breaks.
-                                        .ExportNavBar(0) = "<p style=""background-color:#000099"";><font face=Wingdings size=2 color=#99CCFF><b> <a%s style=""color:#99CCFF"">çç</a> " & _
+                                        .set_ExportNavBar(0, "<p style=""background-color:#000099"";><font face=Wingdings size=2 color=#99CCFF><b> <a%s style=""color:#99CCFF"">çç</a> " & _
                                             "<a%s style=""color:#99CCFF"">ç</a> </b></font><font face=Tahoma size=2 color=#99CCFF>|<b>&nbsp;&nbsp;&nbsp;&nbsp;Page %d of %d&nbsp;&nbsp;&nbsp;&nbsp;</b>|</font>" & _
-                                            "<font face=Wingdings size=2 color=#99CCFF><b> <a%s style=""color:#99CCFF"">è</a> <a%s style=""color:#99CCFF"">èè</a> </b></font></p>"
-                                        .ExportNavBar(1) = "<br><br>" & .ExportNavBar(0)
+                                            "<font face=Wingdings size=2 color=#99CCFF><b> <a%s style=""color:#99CCFF"">è</a> <a%s style=""color:#99CCFF"">èè</a> </b></font></p>")
+                                        .set_ExportNavBar(1, "<br><br>" & .get_ExportNavBar(0))
                                     End If
                                 End If
 
@@ -307,7 +329,7 @@ Partial Friend Class clsCodeProcessor
                                 'get the size of the screen
                                 fPreview = Screen.PrimaryScreen.Bounds
 
-                                .FormBorderStyle = Windows.Forms.FormBorderStyle.None
+                                .FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
                                 .Width = .pnlProgress.Size.Width
                                 .Height = .pnlProgress.Size.Height
 
@@ -327,7 +349,7 @@ Partial Friend Class clsCodeProcessor
                     End Select
 
                     'Enforce registration
-                    ValidateRegistrations()
+                    Call (New Connect).ValidateRegistrations()
                     g_objTrace.LogTrace("Registration validated")
 
                     'set initial orientation for printing
@@ -754,7 +776,7 @@ Partial Friend Class clsCodeProcessor
 
                                                 m_fPreview.Show()
 
-                                                OutputProject(curProject)
+                                                OutputProject(Project)
 
                                             Catch ex As Exception
                                                 'VB is something else
@@ -1412,6 +1434,215 @@ Partial Friend Class clsCodeProcessor
         End Try
 
 
+    End Sub
+
+    ''' <summary>
+    ''' Prints the selected lines of the active document (the cursor's line when nothing is
+    ''' selected) through the statement writer of the project's language.
+    ''' </summary>
+    Private Sub OutputCurrentSelection(ByVal Selection As TextSelection)
+        Dim FirstLine As Integer
+        Dim LastLine As Integer
+        Dim Code As String
+        Dim bIsContinuation As Boolean
+        Dim bBlockCommentActive As Boolean
+
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "OutputCurrentSelection", "")
+
+            FirstLine = Selection.TopPoint.Line
+            LastLine = Selection.BottomPoint.Line
+            ' A selection of whole lines ends at the start of the line after them.
+            If LastLine > FirstLine And Selection.BottomPoint.LineCharOffset = 1 Then LastLine -= 1
+
+            m_Outlines = Nothing
+            m_CurrentOutline = Nothing
+            Dim StartPoint As EditPoint = Selection.TopPoint.CreateEditPoint
+            g_LineNumber = FirstLine
+
+            For intLine As Integer = FirstLine To LastLine
+                If g_fCancelPrinting Then Exit For
+                Code = NormaliseSourceCode(ReplaceTabsWithSpaces(getLines(StartPoint, intLine, intLine + 1), 0, enSupportedLanguages.NONE))
+                If isVBProject(g_CurrentProject) Then
+                    OutputBasicStatement(intLine, Code, vsCMElement.vsCMElementOther, Code, bIsContinuation, False, False)
+                ElseIf isCSharpProject(g_CurrentProject) Then
+                    OutputSharpStatement(enSupportedLanguages.CSHARP, intLine, Code, vsCMElement.vsCMElementOther, Code, bIsContinuation, bBlockCommentActive, False, False)
+                ElseIf isJSharpProject(g_CurrentProject) Then
+                    OutputSharpStatement(enSupportedLanguages.JSHARP, intLine, Code, vsCMElement.vsCMElementOther, Code, bIsContinuation, bBlockCommentActive, False, False)
+                End If
+            Next
+
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+    End Sub
+
+    Private Sub OutputCurrentNamespace(ByVal ProjectItem As ProjectItem, ByVal Selection As TextSelection)
+        OutputCurrentCodeElement(ProjectItem, Selection, "There is no current Namespace at the current point to process", vsCMElement.vsCMElementNamespace)
+    End Sub
+
+    Private Sub OutputCurrentClass(ByVal ProjectItem As ProjectItem, ByVal Selection As TextSelection)
+        OutputCurrentCodeElement(ProjectItem, Selection, "There is no current class in this document to process", vsCMElement.vsCMElementClass)
+    End Sub
+
+    Private Sub OutputCurrentModule(ByVal ProjectItem As ProjectItem, ByVal Selection As TextSelection)
+        OutputCurrentCodeElement(ProjectItem, Selection, "There is no current Module in this document to process", vsCMElement.vsCMElementModule)
+    End Sub
+
+    Private Sub OutputCurrentProcedure(ByVal ProjectItem As ProjectItem, ByVal Selection As TextSelection)
+        OutputCurrentCodeElement(ProjectItem, Selection, "There is no current procedure at the current point in this document to process", vsCMElement.vsCMElementFunction, vsCMElement.vsCMElementProperty)
+    End Sub
+
+    ''' <summary>
+    ''' Prints the innermost code element of the given kinds that holds the cursor, line by line as
+    ''' a whole project item is printed.
+    ''' </summary>
+    Private Sub OutputCurrentCodeElement(ByVal ProjectItem As ProjectItem, ByVal Selection As TextSelection, ByVal NotFoundMessage As String, ByVal ParamArray Kinds() As vsCMElement)
+        Dim CurrentCodeElement As CodeElement = Nothing
+        Dim FirstLine As Integer = -1
+
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "OutputCurrentCodeElement", ProjectItem.Name)
+
+            If hasFileCodeModel(ProjectItem) Then
+                CurrentCodeElement = getCodeElementAtLine(ProjectItem.FileCodeModel.CodeElements, Selection.ActivePoint.Line, Kinds)
+            End If
+            If CurrentCodeElement Is Nothing Then
+                MsgBox(NotFoundMessage, MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
+
+            m_Outlines = getOutlines(ProjectItem.Document)
+            getProjectItemMembers(ProjectItem)
+            SmartFormat(CurrentCodeElement)
+
+            m_fPreview.setProjectName = g_CurrentProject.Name
+            m_fPreview.StartProgress(enProgressMeter.pmPROJECT_ITEM, CurrentCodeElement.EndPoint.Line - CurrentCodeElement.StartPoint.Line, ProjectItem.Name)
+            ' Numbers follow the file, as when the whole item is printed.
+            g_LineNumber = CurrentCodeElement.StartPoint.Line
+            OutputCodeElement(CurrentCodeElement, FirstLine)
+            m_fPreview.EndProgress(enProgressMeter.pmPROJECT_ITEM)
+
+            g_objDrawConnections.UnstackAll()
+
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+    End Sub
+
+    Private Function getCodeElementAtLine(ByVal CodeElements As CodeElements, ByVal Line As Integer, ByVal Kinds() As vsCMElement) As CodeElement
+        Dim ce As CodeElement
+        Dim Found As CodeElement = Nothing
+
+        For Each ce In CodeElements
+            If ce.StartPoint.Line <= Line And ce.EndPoint.Line >= Line Then
+                If Array.IndexOf(Kinds, ce.Kind) >= 0 Then Found = ce
+                If ce.Kind = vsCMElement.vsCMElementNamespace Or ce.IsCodeType Then
+                    Dim Inner As CodeElement = getCodeElementAtLine(CType(ce, Object).Members, Line, Kinds)
+                    If Not Inner Is Nothing Then Found = Inner
+                End If
+            End If
+        Next
+        Return Found
+    End Function
+
+    ''' <summary>
+    ''' Prints a table of the project's items with the members of each.
+    ''' </summary>
+    Private Sub OutputProjectDetails(ByVal Project As EnvDTE.Project)
+        Dim Grid As New clsGrid
+
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "OutputProjectDetails", Project.Name)
+
+            g_CurrentProject = Project
+            g_CurrentSolution = Project.DTE.Solution
+            g_CurrentPrintingMode = enPrinting.PRINTING_SOURCE_CODE
+
+            PrepareNewPage()
+            SetFonts(enFONTS.FONT_PROJECT_INFORMATION, True, vsCMElement.vsCMElementFunction)
+            DrawPara("Project Details: " & Project.Name)
+            DrawPara(Project.FullName)
+            DrawPara("")
+
+            Grid.Initialise(g_vsPrinter)
+            Grid.SetColumns("3", "4", "2", "1", "1")
+            Grid.SetHeader("Project Item", "Member", "Kind", "Start Line", "End Line")
+            AddProjectItemDetails(Grid, Project.ProjectItems)
+            Grid.PrintGrid(enFONTS.FONT_TEXT)
+
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+    End Sub
+
+    Private Sub AddProjectItemDetails(ByVal Grid As clsGrid, ByVal ProjectItems As ProjectItems)
+        Dim pi As ProjectItem
+        Dim Member As CodeElementMember
+
+        For Each pi In ProjectItems
+            If hasFileCodeModel(pi) Then
+                getProjectItemMembers(pi)
+                For Each Member In m_Members.Values
+                    Grid.AddColumns(pi.Name, Member.Path, After(Member.Kind.ToString, "vsCMElement"), Member.StartPoint.Line, Member.EndLine)
+                Next
+            Else
+                Grid.AddColumns(pi.Name, "", "", "", "")
+            End If
+            If Not pi.ProjectItems Is Nothing Then AddProjectItemDetails(Grid, pi.ProjectItems)
+        Next
+    End Sub
+
+    Private Sub OutputSolutionDetails()
+        Dim Project As EnvDTE.Project
+
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "OutputSolutionDetails", "")
+
+            For Each Project In g_objDTE.Solution.Projects
+                OutputProjectDetails(Project)
+                If g_fCancelPrinting Then Exit For
+            Next
+
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Returns the comment and attribute lines just above the element, joined by vbCr. It stops
+    ''' at the container's first line, a blank line or a line of code.
+    ''' </summary>
+    Private Function GetFunctionComments(ByVal FirstElement As CodeElement, ByVal CurrentElement As CodeElement) As String
+        Dim Comments As String = ""
+        Dim Code As String
+        Dim StartPoint As EditPoint
+
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "GetFunctionComments", CurrentElement.FullName)
+
+            StartPoint = CurrentElement.StartPoint.CreateEditPoint
+            For Line As Integer = CurrentElement.StartPoint.Line - 1 To FirstElement.StartPoint.Line + 1 Step -1
+                Code = getLines(StartPoint, Line, Line + 1).Replace(vbCr, "").Replace(vbLf, "")
+                If Not (StartsWith(Trim(Code), "'") Or StartsWith(Trim(Code), "//") Or StartsWith(Trim(Code), "/*") _
+                    Or StartsWith(Trim(Code), "*") Or StartsWith(Trim(Code), "<") Or StartsWith(Trim(Code), "[")) Then Exit For
+                Comments = Code & IIf(Comments = "", "", vbCr & Comments)
+            Next
+
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+
+        Return Comments
+    End Function
+
+    Private Sub ViewExportedFile(ByVal FileName As String)
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "ViewExportedFile", FileName)
+            System.Diagnostics.Process.Start(FileName)
+        Catch ex As Exception
+            ShowError(ex, FileName)
+        End Try
     End Sub
 	
 #End Region

@@ -148,7 +148,7 @@ Partial Friend Class clsCodeProcessor
 
                 'We need to find the start of the procedure. For C# this is where it 
                 'begins with an opening       {
-                If je.Language = vsCMLanguageCSharp Then
+                If je.Language = CodeModelLanguageConstants.vsCMLanguageCSharp Then
                     Do Until StartLineNumber > EndLineNumber
                         If strDecLine.IndexOf("{") >= 0 Then Exit Do
                         StartLineNumber = StartLineNumber + 1
@@ -247,6 +247,122 @@ Partial Friend Class clsCodeProcessor
 
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Fills m_Members (by start line) and m_MembersCache (by full name) with every code element of
+    ''' the project item, namespaces and types with their members.
+    ''' </summary>
+    Private Sub getProjectItemMembers(ByVal ProjectItem As EnvDTE.ProjectItem)
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "getProjectItemMembers", ProjectItem.Name)
+
+            m_Members.Clear()
+            m_MembersCache.Clear()
+            If hasFileCodeModel(ProjectItem) Then
+                AddProjectItemMembers(ProjectItem, ProjectItem.FileCodeModel.CodeElements)
+            End If
+
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+    End Sub
+
+    Private Sub AddProjectItemMembers(ByVal ProjectItem As EnvDTE.ProjectItem, ByVal CodeElements As EnvDTE.CodeElements)
+        Dim ce As EnvDTE.CodeElement
+
+        For Each ce In CodeElements
+            Dim Member As New CodeElementMember
+            With Member
+                .StartPoint = ce.StartPoint
+                .EndPoint = ce.EndPoint
+                .BodyStartLine = ce.StartPoint.Line
+                .EndLine = ce.EndPoint.Line
+                .Kind = ce.Kind
+                .MemberName = ce.Name
+                .Path = ce.FullName
+                .ProjectItemName = ProjectItem.Name
+            End With
+            m_Members(Member.StartPoint.Line) = Member
+            m_MembersCache(ce.FullName) = Member
+
+            If ce.Kind = EnvDTE.vsCMElement.vsCMElementNamespace Or ce.IsCodeType Then
+                AddProjectItemMembers(ProjectItem, CType(ce, Object).Members)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Reads the members of the current project item again, after its lines have moved.
+    ''' </summary>
+    Private Sub RefreshProjectItemMembers()
+        getProjectItemMembers(g_CurrentProjectItem)
+    End Sub
+
+    ''' <summary>
+    ''' Points g_vsPrinter at the control and sets its page from the options.
+    ''' </summary>
+    Friend Sub InitialisePrinter(ByVal vsPrinter As AxVSPrinter7Lib.AxVSPrinter, ByVal ShowPrinterSetup As Boolean)
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "InitialisePrinter", "")
+
+            g_vsPrinter = vsPrinter
+            With g_objOptions.Printer
+                If .Device <> "" Then vsPrinter.Device = .Device
+                vsPrinter.PaperSize = .PaperSize
+                vsPrinter.PaperBin = .PaperBin
+                vsPrinter.Duplex = .Duplex
+                vsPrinter.PrintQuality = .PrintQuality
+                If .ColorMode Then
+                    vsPrinter.ColorMode = VSPrinter7Lib.ColorModeSettings.cmColor
+                Else
+                    vsPrinter.ColorMode = VSPrinter7Lib.ColorModeSettings.cmMonochrome
+                End If
+            End With
+            With g_objOptions.PageLayout
+                ' The margins are kept in the unit of the options page; the control works in twips.
+                Dim Twips As Double = IIf(.MeasuringSystem = "Centimeters", 1440 / 2.54, 1440)
+                vsPrinter.Orientation = .Orientation
+                vsPrinter.MarginTop = .MarginTop * Twips
+                vsPrinter.MarginBottom = .MarginBottom * Twips
+                vsPrinter.MarginLeft = .MarginLeft * Twips
+                vsPrinter.MarginRight = .MarginRight * Twips
+                vsPrinter.Columns = .Columns
+                vsPrinter.LineSpacing = .LineSpacing
+                vsPrinter.ScaleOutput = .ScaleOutput
+                vsPrinter.PageBorder = .PageBorder
+            End With
+            If ShowPrinterSetup Then vsPrinter.PrintDialog(VSPrinter7Lib.PrintDialogSettings.pdPrinterSetup)
+
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Starts a new page, unless the current page has nothing on it yet. Force always starts one.
+    ''' </summary>
+    Friend Sub NewPage(ByVal Force As Boolean)
+        If Force Or Not g_CurrentPageIsBlank Then g_vsPrinter.NewPage()
+    End Sub
+
+    Friend Sub NewColumn()
+        g_vsPrinter.NewColumn()
+    End Sub
+
+    Friend Function getTextWidth(ByVal Text As String) As Integer
+        Return CInt(g_vsPrinter.get_TextWidth(Text))
+    End Function
+
+    Friend Sub SetFont(ByVal FontName As String, ByVal FontSize As Integer, ByVal FontColor As Color, ByVal Bold As Boolean, ByVal Italic As Boolean, ByVal Underline As Boolean)
+        With g_vsPrinter
+            .FontName = FontName
+            .FontSize = FontSize
+            .TextColor = FontColor
+            .FontBold = Bold
+            .FontItalic = Italic
+            .FontUnderline = Underline
+        End With
     End Sub
 
     Friend Sub PrepareNewPage()

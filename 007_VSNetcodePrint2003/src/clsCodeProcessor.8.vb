@@ -572,7 +572,7 @@ DoNowtForOtherTypes:
                                             ' lines. If they would pass the bottom margin, the
                                             ' member starts in a new column, or on a new page when
                                             ' there is a single column.
-                                            If .CurrentY + (.TextHeight("Tg") * (intParameterStartLineNumber - (intFirstLine - m_Comments.Count) + 6)) > .Y2 Then
+                                            If .CurrentY + (.get_TextHeight("Tg") * (intParameterStartLineNumber - (intFirstLine - m_Comments.Count) + 6)) > .Y2 Then
                                                 If .Columns > 1 Then
                                                     .NewColumn()
                                                 Else
@@ -676,6 +676,178 @@ DoNowtForOtherTypes:
     End Sub
 
     ''' <summary>
+    ''' Prints the table of contents from m_tocEntries (namespaces, classes and members in path
+    ''' order, indented by depth, with the page each starts on) on new pages at the end of the
+    ''' document. StartPage and EndPage return those pages, which OutputSourceCode moves to the
+    ''' front; StartPage stays -1 when there is nothing to list.
+    ''' </summary>
+    Private Sub OutputTOC(ByRef StartPage As Integer, ByRef EndPage As Integer)
+        Dim Entry As tocEntry
+        Dim Level As Integer
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "OutputTOC", "")
+            StartPage = -1
+            If m_tocEntries.Count = 0 Then Exit Sub
+            OutputContentsHeading("Table of Contents")
+            StartPage = g_vsPrinter.CurrentPage
+            For Each Entry In m_tocEntries.Values
+                If g_fCancelPrinting Then Exit For
+                ' A path starts with the outer element and the file, so those are level 0.
+                Level = Math.Max(Entry.Path.Split("."c).Length - 2, 0)
+                OutputContentsLine(Space(Level * 4) & Entry.KindName & " " & Entry.Name, CStr(Entry.PageNumber))
+            Next
+            EndPage = g_vsPrinter.CurrentPage
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Prints the index on new pages: each word of m_indexEntries (identifiers, keywords and
+    ''' procedures) in alphabetical order, with the pages since the last index that hold it, while
+    ''' the preview shows the index progress. The entries are then cleared for the next index.
+    ''' </summary>
+    Private Sub OutputIndex()
+        Dim Words As New SortedList(CaseInsensitiveComparer.DefaultInvariant)
+        Dim Word As String
+        Dim Pages As String
+        Dim LastPage As Integer
+        Dim Page As Integer
+        Dim i As Integer
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "OutputIndex", "")
+            If m_indexEntries.Count = 0 Or g_fCancelPrinting Then Exit Sub
+            ' The keys may be full names; the values are the words as printed.
+            For Each Word In m_indexEntries.Values
+                Words(Word) = Word
+            Next
+            LastPage = g_vsPrinter.CurrentPage
+            m_fPreview.StartProgress(enProgressMeter.pmINDEX, Words.Count, "Index")
+            OutputContentsHeading("Index")
+            For i = 0 To Words.Count - 1
+                Word = CStr(Words.GetKey(i))
+                Pages = ""
+                Page = g_vsPrinter.get_FindText(Word, False, m_LastPageIndexed, LastPage, 0)
+                Do While Page > 0
+                    Pages = Pages & ", " & Page
+                    If Page >= LastPage Then Exit Do
+                    Page = g_vsPrinter.get_FindText(Word, False, Page + 1, LastPage, 0)
+                Loop
+                If Pages <> "" Then OutputContentsLine(Word, Mid(Pages, 3))
+                m_fPreview.ShowProgress(enProgressMeter.pmINDEX, i + 1, Word)
+                If g_fCancelPrinting Then Exit For
+            Next
+            m_fPreview.EndProgress(enProgressMeter.pmINDEX)
+            m_indexEntries.Clear()
+            m_LastPageIndexed = g_vsPrinter.CurrentPage + 1
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>Starts a contents or index page with its title, in the table of contents font.</summary>
+    Private Sub OutputContentsHeading(ByVal Title As String)
+        NewPage(False)
+        SetFonts(enFONTS.FONT_TABLE_OF_CONTENTS, False, vsCMElement.vsCMElementFunction)
+        g_vsPrinter.FontBold = True
+        DrawPara(Title)
+        DrawPara("")
+        SetFonts(enFONTS.FONT_TABLE_OF_CONTENTS, False, vsCMElement.vsCMElementFunction)
+    End Sub
+
+    ''' <summary>
+    ''' One contents or index line: Text, a dotted leader, and Pages at the right margin (or straight
+    ''' after Text when too long for that).
+    ''' </summary>
+    Private Sub OutputContentsLine(ByVal Text As String, ByVal Pages As String)
+        Dim PagesX As Double
+        With g_vsPrinter
+            .GetMargins()
+            If CDbl(.CurrentY) + .get_TextHeight("Tg") > .PageHeight - .MarginBottom Then
+                NewPage(False)
+                .GetMargins()
+            End If
+            .CurrentX = .X1
+            .CtlText = Text & " "
+            PagesX = CDbl(.X2) - .get_TextWidth(" " & Pages)
+            If PagesX > CDbl(.CurrentX) Then
+                .CtlText = New String("."c, CInt(Int((PagesX - CDbl(.CurrentX)) / .get_TextWidth("."))))
+                .CurrentX = PagesX
+            End If
+            .Paragraph = " " & Pages
+        End With
+    End Sub
+
+    ''' <summary>The page header: the Header options' left, centre and right texts, tags filled, as "left|centre|right".</summary>
+    Friend Function GetHeaderText() As String
+        With g_objOptions.Header
+            Return FillTags(.Left) & "|" & FillTags(.Centre) & "|" & FillTags(.Right)
+        End With
+    End Function
+
+    ''' <summary>The page footer, from the Footer options as GetHeaderText does it.</summary>
+    Friend Function GetFooterText() As String
+        With g_objOptions.Footer
+            Return FillTags(.Left) & "|" & FillTags(.Centre) & "|" & FillTags(.Right)
+        End With
+    End Function
+
+    ''' <summary>
+    ''' In an export, marks the top of each new page with a tag of its header text: the bookmark by
+    ''' which the exported document finds the page.
+    ''' </summary>
+    Friend Sub ExportHeader()
+        If g_CurrentOperation = enOperations.EXPORT_OPERATION Then
+            g_vsPrinter.StartTag(Trim(Replace(GetHeaderText(), "|", " ")))
+            g_vsPrinter.EndTag()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Text with each tag of the tag preferences replaced by its value for the current page; the
+    ''' page number is left to the printer as %d.
+    ''' </summary>
+    Private Function FillTags(ByVal Text As String) As String
+        Dim Tag As String
+        Dim Value As String
+        For Each Tag In g_objOptions.Tags
+            If InStr(Text, Tag, CompareMethod.Text) > 0 Then
+                Value = ""
+                Select Case Tag
+                    Case "<Solution Name>"
+                        If Not g_CurrentSolution Is Nothing Then Value = Path.GetFileName(g_CurrentSolution.FullName)
+                    Case "<Project Name>"
+                        If Not g_CurrentProject Is Nothing Then Value = g_CurrentProject.Name
+                    Case "<Project Long Filename>"
+                        If Not g_CurrentProject Is Nothing Then Value = g_CurrentProject.FullName
+                    Case "<Project Short FileName>"
+                        If Not g_CurrentProject Is Nothing Then Value = Path.GetFileName(g_CurrentProject.FullName)
+                    Case "<Project Item Name>"
+                        If Not g_CurrentProjectItem Is Nothing Then Value = g_CurrentProjectItem.Name
+                    Case "<Page Number>"
+                        Value = "%d"
+                    Case "<General Date>"
+                        Value = FormatDateTime(Now, DateFormat.GeneralDate)
+                    Case "<Long Date>"
+                        Value = FormatDateTime(Now, DateFormat.LongDate)
+                    Case "<Short Date>"
+                        Value = FormatDateTime(Now, DateFormat.ShortDate)
+                    Case "<Long Time>"
+                        Value = FormatDateTime(Now, DateFormat.LongTime)
+                    Case "<Short Time>"
+                        Value = FormatDateTime(Now, DateFormat.ShortTime)
+                    Case "<Today>"
+                        Value = CStr(Now)
+                    Case Else
+                        Value = Environ(Mid(Tag, 2, Len(Tag) - 2))
+                End Select
+                Text = Replace(Text, Tag, Value, 1, -1, CompareMethod.Text)
+            End If
+        Next
+        Return Text
+    End Function
+
+    ''' <summary>
     ''' Draws a horizontal divider across the page at the current line, then moves down past it.
     ''' Inside a collapsed outline nothing is drawn.
     ''' </summary>
@@ -721,7 +893,7 @@ DoNowtForOtherTypes:
                     dblCurrentX = 0
                     ' The line starts after a seven-digit gutter when line numbers are printed,
                     ' then after Indent spaces.
-                    If g_objOptions.LineNumbers.Print = True Then dblCurrentX = .TextWidth("9999999")
+                    If g_objOptions.LineNumbers.Print = True Then dblCurrentX = .get_TextWidth("9999999")
                     enCurrentLineWidth = .PenWidth
                     enCurrentColor = .PenColor
 
@@ -739,12 +911,12 @@ DoNowtForOtherTypes:
                         .PenColor = System.Drawing.Color.DimGray
                     End If
                     ' Integer division puts the line at half a text height below the current Y.
-                    dblCurrentY = .CurrentY + (.TextHeight("X") \ 2)
+                    dblCurrentY = .CurrentY + (.get_TextHeight("X") \ 2)
                     .GetMargins()
-                    .DrawLine(.X1 + dblCurrentX + .TextWidth(Space(Indent)), dblCurrentY, .X2, dblCurrentY)
+                    .DrawLine(.X1 + dblCurrentX + .get_TextWidth(Space(Indent)), dblCurrentY, .X2, dblCurrentY)
 
                     ' The next line moves down one text height plus the thickness divided by 20.
-                    .CurrentY = .CurrentY + (enLineWeight \ 20) + .TextHeight("X")
+                    .CurrentY = .CurrentY + (enLineWeight \ 20) + .get_TextHeight("X")
                     ' Pen width and colour are restored so text drawn later is not affected.
                     .PenWidth = enCurrentLineWidth
                     .PenColor = enCurrentColor

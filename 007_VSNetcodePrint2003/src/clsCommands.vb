@@ -3,8 +3,8 @@ Option Strict Off
 Option Explicit On
 
 Imports EnvDTE
-Imports Microsoft.Office.Core
-Imports Office = Microsoft.Office.Core
+Imports Microsoft.VisualStudio.CommandBars
+Imports Office = Microsoft.VisualStudio.CommandBars
 ''' <summary>
 ''' Owns the add-in toolbar and its control event fields. The toolbar and menu themselves live in
 ''' the shared g_objToolbar and g_objMenu, so one instance is meant to drive them.
@@ -35,8 +35,8 @@ Friend Class clsCommands
 	Private WithEvents CheckRegistration As clsCheckKey
     Private applicationObject As DTE
 
-    Public cbcPrintWhat As Microsoft.Office.Core.CommandBarControl
-	Public cbcRegister As Microsoft.Office.Core.CommandBarControl
+    Public cbcPrintWhat As Microsoft.VisualStudio.CommandBars.CommandBarControl
+	Public cbcRegister As Microsoft.VisualStudio.CommandBars.CommandBarControl
 	
 	
     Private m_objDTE As DTE
@@ -87,7 +87,7 @@ Friend Class clsCommands
 
                     ' Option Compare Text makes this name match case-insensitive. Only the first
                     ' bar with this name is deleted.
-                    For Each ctlBar In DirectCast(m_objDTE.CommandBars, Microsoft.Office.Core.CommandBars)
+                    For Each ctlBar In DirectCast(m_objDTE.CommandBars, Microsoft.VisualStudio.CommandBars.CommandBars)
                         If ctlBar.Name = "VSNetcodePrintToolbar" Then
                             ctlBar.Delete()
                             Exit For
@@ -205,7 +205,7 @@ Friend Class clsCommands
 
                     ' Any bar already named "VS.NetcodePrintPro" is deleted before the new bar is
                     ' added.
-                    For Each ctlBar In DirectCast(m_objDTE.CommandBars, Microsoft.Office.Core.CommandBars)
+                    For Each ctlBar In DirectCast(m_objDTE.CommandBars, Microsoft.VisualStudio.CommandBars.CommandBars)
                         If ctlBar.Name = "VS.NetcodePrintPro" Then
                             ctlBar.Delete()
                             Exit For
@@ -217,19 +217,19 @@ Friend Class clsCommands
                     lsMessage = "Create the Toolbar"
                     ' The fourth argument of CommandBars.Add is Temporary=True. Office does not
                     ' persist the bar, so it is rebuilt on every load.
-                    g_objToolbar = DirectCast(m_objDTE.CommandBars, Microsoft.Office.Core.CommandBars).Add("VSNetcodePrintToolbar", , , True)
+                    g_objToolbar = DirectCast(m_objDTE.CommandBars, Microsoft.VisualStudio.CommandBars.CommandBars).Add("VSNetcodePrintToolbar", , , True)
 
                     ' Set the toolbar position and index
                     lsMessage = "Position the toolbar"
                     With g_objToolbar
                         .Position = g_objOptions.Toolbar.Position
                         Select Case g_objOptions.Toolbar.Position
-                            Case Microsoft.Office.Core.MsoBarPosition.msoBarBottom, Microsoft.Office.Core.MsoBarPosition.msoBarTop
+                            Case Microsoft.VisualStudio.CommandBars.MsoBarPosition.msoBarBottom, Microsoft.VisualStudio.CommandBars.MsoBarPosition.msoBarTop
                                 ' Position within rows and with a left position
                                 .RowIndex = g_objOptions.Toolbar.Index
                                 .Left = g_objOptions.Toolbar.Left
 
-                            Case Microsoft.Office.Core.MsoBarPosition.msoBarLeft, Microsoft.Office.Core.MsoBarPosition.msoBarRight
+                            Case Microsoft.VisualStudio.CommandBars.MsoBarPosition.msoBarLeft, Microsoft.VisualStudio.CommandBars.MsoBarPosition.msoBarRight
                                 ' Position within columns and with a top position
 
                                 .RowIndex = g_objOptions.Toolbar.Index
@@ -341,7 +341,7 @@ Friend Class clsCommands
 	''' <summary>
 	''' Stores the scope as soon as the combo text changes.
 	''' </summary>
-	Private Sub oPrintWhat_Change(ByVal Ctrl As Office.CommandBarComboBox)
+	Private Sub oPrintWhat_Change(ByVal Ctrl As Office.CommandBarComboBox) Handles oPrintWhat.Change
 		SetPrintWhat(Ctrl.Text)
 	End Sub
 	
@@ -375,12 +375,12 @@ Friend Class clsCommands
         g_objMenu = Nothing
     End Sub
 	
-    Private Sub oRegister_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean)
+    Private Sub oRegister_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) Handles oRegister.Click
         Dim oForm As New frmRegister
         oForm.ShowDialog()
     End Sub
 
-    Private Sub oOptions_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean)
+    Private Sub oOptions_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) Handles oOptions.Click
         ' The options form is created and initialised once, then reused on later clicks.
         ' InitialiseForm does not run again.
         If g_frmOptions Is Nothing Then
@@ -394,29 +394,29 @@ Friend Class clsCommands
     ''' Re-reads the combo text at click time so output uses the scope shown, not only what the last
     ''' Change stored. Preview and Export do the same.
     ''' </summary>
-    Private Sub oPrint_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean)
+    Private Sub oPrint_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) Handles oPrint.Click
         ' Set the printwhat value and then print the code
         SetPrintWhat(Me.oPrintWhat.Text)
         g_objCodeProcessor.OutputSourceCode(enOutputType.otPrint, Nothing)
     End Sub
 
-    Private Sub oPreview_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean)
+    Private Sub oPreview_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) Handles oPreview.Click
         SetPrintWhat(Me.oPrintWhat.Text)
         g_objCodeProcessor.OutputSourceCode(enOutputType.otPreview, Nothing)
     End Sub
 
-    Private Sub oCustomSelection_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean)
+    Private Sub oCustomSelection_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) Handles oCustomSelection.Click
         ShowCustomSelectionWindow()
     End Sub
 
-    Private Sub oExport_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean)
+    Private Sub oExport_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) Handles oExport.Click
 
         ' Set the printwhat value and then export the code
         SetPrintWhat(Me.oPrintWhat.Text)
         g_objCodeProcessor.OutputSourceCode(enOutputType.otExport, Nothing)
     End Sub
 
-    Private Sub oHelp_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean)
+    Private Sub oHelp_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) Handles oHelp.Click
         Dim oForm As New frmHelp
         oForm.DisplayHelp(System.Windows.Forms.HelpNavigator.TableOfContents, 1)
     End Sub

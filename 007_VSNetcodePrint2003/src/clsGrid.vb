@@ -34,7 +34,7 @@ L0:
         Err.Clear()
     End Sub
 
-    Public Sub PrintGrid(ByVal FontsFor As enums.enFONTS, Optional ByVal IndentLevel As Integer = 1)
+    Public Sub PrintGrid(ByVal FontsFor As enFONTS, Optional ByVal IndentLevel As Integer = 1)
 
         On Error GoTo L0
         Dim Indent As Double

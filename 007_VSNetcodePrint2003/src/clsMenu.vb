@@ -1,12 +1,12 @@
 Option Compare Text
 
-Imports Microsoft.Office.Core
+Imports Microsoft.VisualStudio.CommandBars
 Imports EnvDTE
 
 ''' <summary>
-''' Builds nothing itself; it holds the add-in's menu events and removes or enables the top-level
-''' "VS.NetcodePri&amp;nt" menu. Option Compare Text makes every caption and Select Case comparison
-''' in this file case-insensitive.
+''' Builds the top-level "VS.NetcodePri&amp;nt" menu, holds its events and removes or enables it.
+''' Option Compare Text makes every caption and Select Case comparison in this file
+''' case-insensitive.
 ''' </summary>
 Friend Class clsMenu
   Implements IDisposable
@@ -119,9 +119,100 @@ Friend Class clsMenu
 
   End Sub
 
+  ''' <summary>
+  ''' Builds the add-in menu on the main menu bar and joins each entry to its CommandBarEvents field.
+  ''' </summary>
+  Public Function CreateMenu() As Boolean
+    Const ThisProcedureName As String = "CreateMenu"
+
+    Dim strErrorInfo As String = ""
+    Dim objMenu As CommandBarPopup
+    Dim objPopup As CommandBarPopup
+
+    Try
+      g_objTrace.SetContext(COMPONENT_NAME, ThisProcedureName)
+
+      strErrorInfo = "Add menu"
+      objMenu = AddPopup(g_objDTE.CommandBars.Item("MenuBar"), "VS.NetcodePri&nt")
+
+      objPopup = AddPopup(objMenu, "&Print")
+      PrintCurrentSolution = AddMenuItem(objPopup, "Current Solution", "Print_CurrentSolution")
+      PrintCurrentProject = AddMenuItem(objPopup, "Current Project", "Print_CurrentProject")
+      PrintCurrentProjectItem = AddMenuItem(objPopup, "Current ProjectItem", "Print_CurrentProjectItem")
+      PrintCurrentNamespace = AddMenuItem(objPopup, "Current Namespace", "Print_CurrentNamespace")
+      PrintCurrentClass = AddMenuItem(objPopup, "Current Class", "Print_CurrentClass")
+      PrintCurrentModule = AddMenuItem(objPopup, "Current Module", "Print_CurrentModule")
+      PrintCurrentProcedure = AddMenuItem(objPopup, "Current Procedure", "Print_CurrentProcedure")
+      PrintCurrentSelection = AddMenuItem(objPopup, "Current Selection", "Print_CurrentSelection")
+      PrintSelectedProjects = AddMenuItem(objPopup, "Selected Projects", "Print_SelectedProjects")
+      PrintSelectedProjectItems = AddMenuItem(objPopup, "Selected Project Items", "Print_SelectedProjectItems")
+      PrintCurrentSolutionDetails = AddMenuItem(objPopup, "Current Solution Details", "Print_CurrentSolutionDetails")
+      PrintCurrentProjectDetails = AddMenuItem(objPopup, "Current Project Details", "Print_CurrentProjectDetails")
+
+      objPopup = AddPopup(objMenu, "Pre&view")
+      PreviewCurrentSolution = AddMenuItem(objPopup, "Current Solution", "Preview_CurrentSolution")
+      PreviewCurrentProject = AddMenuItem(objPopup, "Current Project", "Preview_CurrentProject")
+      PreviewCurrentProjectItem = AddMenuItem(objPopup, "Current ProjectItem", "Preview_CurrentProjectItem")
+      PreviewCurrentNamespace = AddMenuItem(objPopup, "Current Namespace", "Preview_CurrentNamespace")
+      PreviewCurrentClass = AddMenuItem(objPopup, "Current Class", "Preview_CurrentClass")
+      PreviewCurrentModule = AddMenuItem(objPopup, "Current Module", "Preview_CurrentModule")
+      PreviewCurrentProcedure = AddMenuItem(objPopup, "Current Procedure", "Preview_CurrentProcedure")
+      PreviewCurrentSelection = AddMenuItem(objPopup, "Current Selection", "Preview_CurrentSelection")
+      PreviewSelectedProjects = AddMenuItem(objPopup, "Selected Projects", "Preview_SelectedProjects")
+      PreviewSelectedProjectItems = AddMenuItem(objPopup, "Selected Project Items", "Preview_SelectedProjectItems")
+      PreviewCurrentSolutionDetails = AddMenuItem(objPopup, "Current Solution Details", "Preview_CurrentSolutionDetails")
+      PreviewCurrentProjectDetails = AddMenuItem(objPopup, "Current Project Details", "Preview_CurrentProjectDetails")
+
+      objPopup = AddPopup(objMenu, "&Export")
+      ExportCurrentSolution = AddMenuItem(objPopup, "Current Solution", "Export_CurrentSolution")
+      ExportCurrentProject = AddMenuItem(objPopup, "Current Project", "Export_CurrentProject")
+      ExportCurrentProjectItem = AddMenuItem(objPopup, "Current ProjectItem", "Export_CurrentProjectItem")
+      ExportCurrentNamespace = AddMenuItem(objPopup, "Current Namespace", "Export_CurrentNamespace")
+      ExportCurrentClass = AddMenuItem(objPopup, "Current Class", "Export_CurrentClass")
+      ExportCurrentModule = AddMenuItem(objPopup, "Current Module", "Export_CurrentModule")
+      ExportCurrentProcedure = AddMenuItem(objPopup, "Current Procedure", "Export_CurrentProcedure")
+      ExportCurrentSelection = AddMenuItem(objPopup, "Current Selection", "Export_CurrentSelection")
+      ExportSelectedProjects = AddMenuItem(objPopup, "Selected Projects", "Export_SelectedProjects")
+      ExportSelectedProjectItems = AddMenuItem(objPopup, "Selected Project Items", "Export_SelectedProjectItems")
+      ExportCurrentSolutionDetails = AddMenuItem(objPopup, "Current Solution Details", "Export_CurrentSolutionDetails")
+      ExportCurrentProjectDetails = AddMenuItem(objPopup, "Current Project Details", "Export_CurrentProjectDetails")
+
+      CustomSelection = AddMenuItem(objMenu, "&Custom Selection", "CustomSelection")
+      ' FaceId 990 marks the toolbar as shown (see ShowToolbar_Click)
+      ShowToolbar = AddMenuItem(objMenu, "Show &Toolbar", "ShowToolbar", IIf(g_objOptions.Toolbar.Create, 990, 0))
+      Options = AddMenuItem(objMenu, "&Options", "Options")
+      Register = AddMenuItem(objMenu, "&Register", "Register")
+      Help = AddMenuItem(objMenu, "&Help", "Help")
+      About = AddMenuItem(objMenu, "&About", "About")
+
+      Return True
+    Catch ex As Exception
+      ShowError(ex, strErrorInfo)
+      Return False
+    End Try
+  End Function
+
 #End Region
 
 #Region " Private methods "
+
+  Private Function AddPopup(ByVal objParent As Object, ByVal Caption As String) As CommandBarPopup
+    AddPopup = objParent.Controls.Add(MsoControlType.msoControlPopup, , , , True)
+    AddPopup.Caption = Caption
+  End Function
+
+  ''' <summary>
+  ''' Adds a button to the popup and returns the IDE's events object for it.
+  ''' </summary>
+  Private Function AddMenuItem(ByVal objPopup As CommandBarPopup, ByVal Caption As String, ByVal Parameter As String, Optional ByVal FaceId As Integer = 0) As CommandBarEvents
+    Dim objButton As CommandBarButton
+
+    objButton = objPopup.Controls.Add(MsoControlType.msoControlButton, , , , True)
+    objButton.Caption = Caption
+    objButton.Parameter = Parameter
+    objButton.FaceId = FaceId
+    Return g_objDTE.Events.CommandBarEvents(objButton)
+  End Function
 
   ''' <summary>
   ''' One handler serves all 36 print, preview and export entries; the action and target come only

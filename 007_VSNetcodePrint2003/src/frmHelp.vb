@@ -21,6 +21,7 @@ Partial Friend Class frmHelp
     ''' </summary>
     Public Sub DisplayHelp(Optional ByVal HelpNavigator As Windows.Forms.HelpNavigator = Windows.Forms.HelpNavigator.TableOfContents, Optional ByVal topic As Integer = 1)
         Dim strPath As String = Main.getAddinPath & "\VSNETcodePrint.chm"
-        Windows.Forms.Help.ShowHelp(Me, strPath, HelpNavigator)
+        ' Mono's navigator overload does nothing; this one opens the file at its first page
+        Windows.Forms.Help.ShowHelp(Me, strPath)
     End Sub
 End Class

@@ -228,4 +228,285 @@ Friend Partial Class frmOptions
 #End Region
 
 #End Region
+
+#Region "Methods"
+
+    Public Sub New()
+        MyBase.New()
+        ' InitializeComponent calls its parts 2 to 5 itself. The designer's values are not options.
+        m_LoadingOptions = True
+        InitializeComponent()
+        m_LoadingOptions = False
+    End Sub
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso Not (components Is Nothing) Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the navigation tree (one node per tab), the lists the pages choose from, and every
+    ''' control from g_objOptions. Called once, right after the form is created.
+    ''' </summary>
+    Friend Sub InitialiseForm()
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "InitialiseForm")
+            m_FormLoading = True
+            Me.Text = g_ProductDisplayName & " Options"
+
+            For Each Page As TabPage In tbMain.TabPages
+                trwOptions.Nodes.Add(Page.Name, Page.Text).Tag = Page
+            Next
+
+            For i As Short = 0 To CShort(vsPrinter.NDevices - 1)
+                cmbDevice.Items.Add(vsPrinter.get_Devices(i))
+            Next
+            For Each Size As VSPrinter7Lib.PaperSizeSettings In [Enum].GetValues(GetType(VSPrinter7Lib.PaperSizeSettings))
+                If vsPrinter.get_PaperSizes(Size) Then cmbPaperSizes.Items.Add(New clsMultipleValues(Mid(Size.ToString, 4), CStr(CInt(Size))))
+            Next
+            For Each Bin As VSPrinter7Lib.PaperBinSettings In [Enum].GetValues(GetType(VSPrinter7Lib.PaperBinSettings))
+                If vsPrinter.get_PaperBins(Bin) Then cmbPaperBins.Items.Add(New clsMultipleValues(Mid(Bin.ToString, 4), CStr(CInt(Bin))))
+            Next
+
+            For Each Family As FontFamily In FontFamily.Families
+                cboFontName.Items.Add(Family.Name)
+            Next
+            For Each Size As Integer In New Integer() {6, 7, 8, 9, 10, 11, 12, 14, 16, 18, 20, 22, 24, 28, 36, 48, 72}
+                cboFontSize.Items.Add(CStr(Size))
+            Next
+            For Thickness As Integer = 1 To 5
+                cboLines.Items.Add(Thickness)
+                cboDividerLines.Items.Add(Thickness)
+            Next
+            cboMeasuringSystem.Items.AddRange(New String() {"Centimeters", "Inches"})
+            lstDividerFor.Items.AddRange(New String() {"Procedures", "Class Modules", "Namespaces"})
+            For Each Combo As ComboBox In New ComboBox() {cmbHeaderLeft, cmbHeaderCentre, cmbHeaderRight, cmbFooterLeft, cmbFooterCentre, cmbFooterRight}
+                Combo.Items.AddRange(g_objOptions.Tags.ToArray)
+            Next
+
+            LoadControls()
+            trwOptions.SelectedNode = trwOptions.Nodes(0)
+        Catch ex As Exception
+            ShowError(ex, "")
+        Finally
+            m_FormLoading = False
+        End Try
+        UpdatePreview()
+    End Sub
+
+    ''' <summary>
+    ''' Shows g_objOptions in the controls. The indent, divider and font controls write their
+    ''' options as they change; the rest are saved by OK.
+    ''' </summary>
+    Private Sub LoadControls()
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "LoadControls")
+            m_LoadingOptions = True
+            With g_objOptions
+                CheckIndex(.PageLayout.Orientation, optPortraitOrientation, optLandscapeOrientation)
+
+                chkBasicFormatSourceCode.Checked = .Indenting.Basic.FormatSourceCode
+                chkHTMLFormatSourceCode.Checked = .Indenting.ASP.FormatSourceCode
+                chkCSharpFormatSourceCode.Checked = .Indenting.CSharp.FormatSourceCode
+                chkCSSFormatSourceCode.Checked = .Indenting.CSS.FormatSourceCode
+                chkJSharpFormatSourceCode.Checked = .Indenting.JSharp.FormatSourceCode
+                CheckIndex(.BasicIndentStyle, optBasicIndentStyleNone, optBasicIndentStyleBlock, optBasicIndentStyleSmart)
+                CheckIndex(.HTMLIndentStyle, optHTMLIndentStyleNone, optHTMLIndentStyleBlock, optHTMLIndentStyleSmart)
+                CheckIndex(.CSharpIndentStyle, optCSharpIndentStyleNone, optCSharpIndentStyleBlock, optCSharpIndentStyleSmart)
+                CheckIndex(.CSSIndentStyle, optCSSIndentStyleNone, optCSSIndentStyleBlock, optCSSIndentStyleSmart)
+                CheckIndex(.JSharpIndentStyle, optJSharpIndentStyleNone, optJSharpIndentStyleBlock, optJSharpIndentStyleSmart)
+                txtBasicIndentSize.Value = .BasicIndentSize
+                txtBasicTabSize.Value = .BasicTabSize
+                txtHTMLIndentSize.Value = .HTMLIndentSize
+                txtHTMLTabSize.Value = .HTMLTabSize
+                txtCSharpIndentSize.Value = .CSharpIndentSize
+                txtCSharpTabSize.Value = .CSharpTabSize
+                txtCSSIndentSize.Value = .CSSIndentSize
+                txtCSSTabSize.Value = .CSSTabSize
+                txtJSharpIndentSize.Value = .JSharpIndentSize
+                txtJSharpTabSize.Value = .JSharpTabSize
+
+                chkPrintConnections.Checked = .General.PrintConnections
+                cboLines.SelectedIndex = cboLines.Items.IndexOf(CInt(.ConnectingLines.Thickness))
+                clrLines.Color = .ConnectingLines.Color
+
+                cmbHeaderLeft.Text = .Header.Left
+                cmbHeaderCentre.Text = .Header.Centre
+                cmbHeaderRight.Text = .Header.Right
+                cmbFooterLeft.Text = .Footer.Left
+                cmbFooterCentre.Text = .Footer.Centre
+                cmbFooterRight.Text = .Footer.Right
+
+                cmbDevice.SelectedIndex = cmbDevice.FindStringExact(.Printer.Device)
+                SelectID(cmbPaperBins, .Printer.PaperBin)
+                SelectID(cmbPaperSizes, .Printer.PaperSize)
+                CheckIndex(.Printer.Duplex - 1, optDuplexSimplex, optDuplexHorizontal, optDuplexVertical)
+                CheckIndex(-1 - .Printer.PrintQuality, optPrintQualityDraft, optPrintQualityLow, optPrintQualityMedium, optPrintQualityHigh)
+                chkMonochromePrinting.Checked = Not .Printer.ColorMode
+
+                txtCoversheetFileName.Text = .General.CoverSheetFileName
+                txtWatermarkBitmapFile.Text = .General.WatermarkBitmapFile
+                txtbmformbitmapsdirectory.Text = .Bitmaps.Directory
+                For Each Button As ToolBarButton In tbAlignment.Buttons
+                    Button.Pushed = (CStr(Button.Tag) = .Bitmaps.Alignment)
+                Next
+
+                chkUseEditorFonts.Checked = .General.UseEditorFonts
+                chkHideASPNETFontItems.Checked = .General.HideASPNETFontItems
+                FillFontList()
+
+                chkPrintTOC.Checked = .General.PrintTOC
+                chkPrintGeneratedCode.Checked = .General.PrintGeneratedCode
+                chkKeepProcLinesTogether.Checked = .General.KeepProcLinesTogether
+                chkOutputCodeInClosedOutlines.Checked = .General.OutputCodeInClosedOutlines
+                CheckIndex(.General.PrintProcedureIndex, optIndexNone, optIndexEndOfProjectItem, optIndexEndOfProject, optIndexEndOfSolution)
+
+                CheckIndex(.PageLayout.LineSpacing \ 50 - 1, optLineSpacingPoint5, optLineSpacingSingle, optLineSpacing1Point5, optLineSpacingDouble)
+                txtColumns.Value = .PageLayout.Columns
+                CheckIndex(.PageLayout.PageBorder, optPageBorderNone, optPageBorderBottom, optPageBorderTop, optPageBorderTopBottom, optPageBorderBox, optPageBorderColumns, optPageBorderColTopBottom, optPageBorderAll, optPageBorderColTop, optPageBorderColBottom)
+                txtScaleOutput.Value = .PageLayout.ScaleOutput
+                txtTopMargin.Value = .PageLayout.MarginTop
+                txtBottomMargin.Value = .PageLayout.MarginBottom
+                txtLeftMargin.Value = .PageLayout.MarginLeft
+                txtRightMargin.Value = .PageLayout.MarginRight
+                cboMeasuringSystem.SelectedIndex = cboMeasuringSystem.FindStringExact(.PageLayout.MeasuringSystem)
+
+                chkPrintLineNumbers.Checked = .LineNumbers.Print
+                txtLineNumberStep.Value = .LineNumbers.LineStep
+                CheckIndex(.LineNumbers.ResetOn, optResetLineNumbersNever, optResetLineNumbersStartOfPage, optResetLineNumbersStartOfProcedure, optResetLineNumbersStartOfProjectItem)
+
+                txtExcludeFiles.Text = .ExcludeFiles
+            End With
+            lstDividerFor.SelectedIndex = -1
+            lstDividerFor.SelectedIndex = 0
+        Catch ex As Exception
+            ShowError(ex, "")
+        Finally
+            m_LoadingOptions = False
+        End Try
+    End Sub
+
+    ''' <summary>Writes the controls that OK saves into g_objOptions.</summary>
+    Private Sub SaveControls()
+        With g_objOptions
+            .PageLayout.Orientation = CheckedIndex(optPortraitOrientation, optLandscapeOrientation)
+
+            .Indenting.Basic.FormatSourceCode = chkBasicFormatSourceCode.Checked
+            .Indenting.ASP.FormatSourceCode = chkHTMLFormatSourceCode.Checked
+            .Indenting.CSharp.FormatSourceCode = chkCSharpFormatSourceCode.Checked
+            .Indenting.CSS.FormatSourceCode = chkCSSFormatSourceCode.Checked
+            .Indenting.JSharp.FormatSourceCode = chkJSharpFormatSourceCode.Checked
+
+            .General.PrintConnections = chkPrintConnections.Checked
+            If cboLines.SelectedIndex >= 0 Then .ConnectingLines.Thickness = CInt(cboLines.SelectedItem)
+            .ConnectingLines.Color = clrLines.Color
+
+            .Header.Left = cmbHeaderLeft.Text
+            .Header.Centre = cmbHeaderCentre.Text
+            .Header.Right = cmbHeaderRight.Text
+            .Footer.Left = cmbFooterLeft.Text
+            .Footer.Centre = cmbFooterCentre.Text
+            .Footer.Right = cmbFooterRight.Text
+
+            If cmbDevice.SelectedIndex >= 0 Then .Printer.Device = cmbDevice.Text
+            If cmbPaperBins.SelectedIndex >= 0 Then .Printer.PaperBin = CInt(CType(cmbPaperBins.SelectedItem, clsMultipleValues).getID)
+            If cmbPaperSizes.SelectedIndex >= 0 Then .Printer.PaperSize = CInt(CType(cmbPaperSizes.SelectedItem, clsMultipleValues).getID)
+            .Printer.Duplex = CheckedIndex(optDuplexSimplex, optDuplexHorizontal, optDuplexVertical) + 1
+            .Printer.PrintQuality = -1 - CheckedIndex(optPrintQualityDraft, optPrintQualityLow, optPrintQualityMedium, optPrintQualityHigh)
+            .Printer.ColorMode = Not chkMonochromePrinting.Checked
+
+            .General.CoverSheetFileName = txtCoversheetFileName.Text
+            .General.WatermarkBitmapFile = txtWatermarkBitmapFile.Text
+            .Bitmaps.Directory = txtbmformbitmapsdirectory.Text
+
+            .General.UseEditorFonts = chkUseEditorFonts.Checked
+            .General.HideASPNETFontItems = chkHideASPNETFontItems.Checked
+
+            .General.PrintTOC = chkPrintTOC.Checked
+            .General.PrintGeneratedCode = chkPrintGeneratedCode.Checked
+            .General.KeepProcLinesTogether = chkKeepProcLinesTogether.Checked
+            .General.OutputCodeInClosedOutlines = chkOutputCodeInClosedOutlines.Checked
+            .General.PrintProcedureIndex = CheckedIndex(optIndexNone, optIndexEndOfProjectItem, optIndexEndOfProject, optIndexEndOfSolution)
+
+            .PageLayout.LineSpacing = 50 * (CheckedIndex(optLineSpacingPoint5, optLineSpacingSingle, optLineSpacing1Point5, optLineSpacingDouble) + 1)
+            .PageLayout.Columns = CInt(txtColumns.Value)
+            .PageLayout.PageBorder = CheckedIndex(optPageBorderNone, optPageBorderBottom, optPageBorderTop, optPageBorderTopBottom, optPageBorderBox, optPageBorderColumns, optPageBorderColTopBottom, optPageBorderAll, optPageBorderColTop, optPageBorderColBottom)
+            .PageLayout.ScaleOutput = CInt(txtScaleOutput.Value)
+            .PageLayout.MarginTop = txtTopMargin.Value
+            .PageLayout.MarginBottom = txtBottomMargin.Value
+            .PageLayout.MarginLeft = txtLeftMargin.Value
+            .PageLayout.MarginRight = txtRightMargin.Value
+            .PageLayout.MeasuringSystem = cboMeasuringSystem.Text
+
+            .LineNumbers.Print = chkPrintLineNumbers.Checked
+            .LineNumbers.LineStep = CInt(txtLineNumberStep.Value)
+            .LineNumbers.ResetOn = CheckedIndex(optResetLineNumbersNever, optResetLineNumbersStartOfPage, optResetLineNumbersStartOfProcedure, optResetLineNumbersStartOfProjectItem)
+            .LineNumbers.Reset = Not optResetLineNumbersNever.Checked
+
+            .ExcludeFiles = txtExcludeFiles.Text
+        End With
+    End Sub
+
+    ''' <summary>Position of the checked button among Buttons; 0 when none is checked.</summary>
+    Private Function CheckedIndex(ByVal ParamArray Buttons() As RadioButton) As Integer
+        For i As Integer = 0 To Buttons.Length - 1
+            If Buttons(i).Checked Then Return i
+        Next
+        Return 0
+    End Function
+
+    Private Sub CheckIndex(ByVal Index As Integer, ByVal ParamArray Buttons() As RadioButton)
+        If Index >= 0 And Index < Buttons.Length Then Buttons(Index).Checked = True
+    End Sub
+
+    Private Sub SelectID(ByVal Combo As ComboBox, ByVal ID As Integer)
+        Combo.SelectedIndex = -1
+        For Each Item As clsMultipleValues In Combo.Items
+            If Item.getID = CStr(ID) Then Combo.SelectedItem = Item
+        Next
+    End Sub
+
+    ''' <summary>One entry per font of g_ObjFonts in ID order, without the ASP.NET ones when hidden.</summary>
+    Private Sub FillFontList()
+        Dim ByID As New SortedList
+        For Each Key As String In g_ObjFonts.Keys
+            ByID.Add(g_ObjFonts(Key).ID, g_ObjFonts(Key))
+        Next
+        lstFontFor.Items.Clear()
+        For Each Font As clsFont In ByID.Values
+            If Not (chkHideASPNETFontItems.Checked And Font.ASPNETFont) Then
+                lstFontFor.Items.Add(New clsMultipleValues(Font.DisplayName, Font.FontFor))
+            End If
+        Next
+        If lstFontFor.Items.Count > 0 Then lstFontFor.SelectedIndex = 0
+    End Sub
+
+    ''' <summary>
+    ''' Draws a few lines of sample code on the form's own print control with the options as they
+    ''' stand, through the code processor that prints the real output.
+    ''' </summary>
+    Private Sub UpdatePreview()
+        Dim Sample() As String = {"' Adds two numbers", "Public Function Add(ByVal a As Integer, ByVal b As Integer) As Integer", _
+            "    If a > 0 Then", "        Return a + b", "    End If", "    Return b", "End Function"}
+        Dim inHeader As Boolean
+        If m_FormLoading Or m_LoadingOptions Then Exit Sub
+        Try
+            g_objTrace.SetContext(COMPONENT_NAME, "UpdatePreview")
+            g_objCodeProcessor.InitialisePrinter(vsPrinter, False)
+            vsPrinter.StartDoc()
+            If g_objOptions.Dividers(enDividers.PROCEDURES).Kind = enDividerKind.DIVIDER_LINE Then
+                g_objCodeProcessor.DrawDividerLine(enDividers.PROCEDURES, 1)
+            End If
+            For i As Integer = 0 To Sample.Length - 1
+                g_objCodeProcessor.OutputBasicStatement(i + 1, Sample(i), EnvDTE.vsCMElement.vsCMElementFunction, Sample(i), inHeader)
+            Next
+            vsPrinter.EndDoc()
+        Catch ex As Exception
+            ShowError(ex, "")
+        End Try
+    End Sub
+
+#End Region
 End Class

@@ -804,8 +804,8 @@ Friend Class frmPreview
 						With vsPrinter
 							Dim stMessage As String = ""
 							stMessage = "Failure to render Watermark. Error= " & CStr(Err.Number) & "/" & Err.Description & " File name ='" & g_objOptions.General.WatermarkBitmapFile & "'"
-							Dim iMessageWidth As Integer = CInt(.TextWidth(stMessage))
-							.TextBox(stMessage, (.PageWidth - iMessageWidth) / 2, (.PageHeight - picWatermark.Height) / 2, iMessageWidth, .TextHeight("A"), True)
+							Dim iMessageWidth As Integer = CInt(.get_TextWidth(stMessage))
+							.TextBox(stMessage, (.PageWidth - iMessageWidth) / 2, (.PageHeight - picWatermark.Height) / 2, iMessageWidth, .get_TextHeight("A"), True)
 						End With
 						
 					End Try
@@ -862,8 +862,8 @@ Friend Class frmPreview
 				.FontUnderline = False
 				.LineSpacing = 100
 				
-				iTextWidth = CInt(.TextWidth(stMessage) / 2 + 720)
-				iTextHeight = CInt(.TextHeight("A"))
+				iTextWidth = CInt(.get_TextWidth(stMessage) / 2 + 720)
+				iTextHeight = CInt(.get_TextHeight("A"))
 				
 				lAngle = CLng(Math.Atan(.PageHeight / .PageWidth))
 				iDiagonal = CInt(Math.Sqrt(.PageWidth * .PageWidth + .PageHeight * .PageHeight))

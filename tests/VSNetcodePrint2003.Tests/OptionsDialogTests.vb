@@ -1,0 +1,136 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports VSNetcodePrint2003
+
+''' <summary>The Options dialog, opened from the menu: load and save through the form, Reset, the joined events.</summary>
+Public Class OptionsDialogTests
+
+    ' Clicks Options and runs Act once on the dialog; the watcher closes it afterwards unless Act pressed OK.
+    Private Shared Sub WithOptionsDialog(ide As IdeHost.Ide, act As Action(Of frmOptions))
+        Dim failure As Exception = Nothing
+        Dim done As Boolean = False
+        DialogHandler = Sub(f)
+                            If done OrElse Not TypeOf f Is frmOptions Then Return
+                            done = True
+                            Try
+                                act(CType(f, frmOptions))
+                            Catch ex As Exception
+                                failure = ex
+                            End Try
+                        End Sub
+        ide.Click("VS.NetcodePrint/Options")
+        DialogHandler = Nothing
+        Assert.True(done, "the Options dialog did not open")
+        If failure IsNot Nothing Then Throw New Exception("In the Options dialog: " & failure.Message, failure)
+    End Sub
+
+    Private Shared Sub Raise(target As Object, method As String, e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
+    End Sub
+
+    <Fact>
+    Public Sub OkSavesTheChangedFontMarginLineNumbersAndDivider()
+        Dim ide As IdeHost.Ide = StartIde()
+        Try
+            Dim numbers As Boolean = Not g_objOptions.LineNumbers.Print
+            Dim fontFor As String = Nothing, bold As Boolean
+            WithOptionsDialog(ide, Sub(f)
+                                       f.lstFontFor.ClearSelected()
+                                       f.lstFontFor.SelectedIndex = f.lstFontFor.FindStringExact("Keyword")
+                                       fontFor = f.lstFontFor.Text
+                                       f.cboFontSize.SelectedItem = "20"
+                                       bold = Not f.tbrBold.Pushed
+                                       f.tbrBold.Pushed = bold
+                                       Raise(f.tbFontAttributes, "OnButtonClick", New ToolBarButtonClickEventArgs(f.tbrBold))
+                                       f.txtTopMargin.Value = 1.25D
+                                       f.chkPrintLineNumbers.Checked = numbers
+                                       f.lstDividerFor.SelectedIndex = 1
+                                       f.rbtnDividerLine.Checked = True
+                                       f.cboDividerLines.SelectedIndex = 2
+                                       f.cmdOK.PerformClick()
+                                   End Sub)
+            ' The file that OK saved, read back as a restart reads it.
+            Dim saved As New clsOptions
+            Assert.True(saved.LoadOptions(Path.Combine(OutDir, "config", "options.xml"), True))
+            For Each o As clsOptions In {g_objOptions, saved}
+                Assert.Equal(1.25, o.PageLayout.MarginTop)
+                Assert.Equal(numbers, o.LineNumbers.Print)
+                Assert.Equal(enDividerKind.DIVIDER_LINE, o.Dividers(enDividers.CLASS_MODULES).Kind)
+                Assert.Equal(3.0, o.Dividers(enDividers.CLASS_MODULES).Line.Thickness)
+            Next
+            Assert.Equal(20, g_ObjFonts.Font(fontFor).Size)
+            Assert.Equal(bold, g_ObjFonts.Font(fontFor).Bold)
+            Assert.Empty(ShownDialogs.Where(Function(d) Not d.StartsWith(g_frmOptions.Text)))
+        Finally
+            StopIde(ide)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ResetBringsBackTheShippedDefaultsAndKeepsTheRegistration()
+        Dim ide As IdeHost.Ide = StartIde()
+        Try
+            g_objOptions.PageLayout.MarginLeft = 2.5
+            g_objOptions.Dividers(enDividers.PROCEDURES).Kind = enDividerKind.DIVIDER_NONE
+            g_objOptions.Registeration.UserName = "Tester"
+            Dim shown As Decimal
+            WithOptionsDialog(ide, Sub(f)
+                                       f.cmdResetDefaults.PerformClick()
+                                       shown = f.txtLeftMargin.Value
+                                   End Sub)
+            Dim defaults As New clsOptions
+            Assert.True(defaults.LoadOptions(Path.Combine(OutDir, "config", "defaults.xml"), True))
+            Assert.Equal(defaults.PageLayout.MarginLeft, g_objOptions.PageLayout.MarginLeft)
+            Assert.Equal(CDec(defaults.PageLayout.MarginLeft), shown)
+            Assert.Equal(defaults.Dividers(enDividers.PROCEDURES).Kind, g_objOptions.Dividers(enDividers.PROCEDURES).Kind)
+            Assert.Equal("Tester", g_objOptions.Registeration.UserName)
+        Finally
+            StopIde(ide)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheJoinedEventsSetTheirOptions()
+        Dim ide As IdeHost.Ide = StartIde()
+        Try
+            g_objOptions.LineNumbers.Print = True
+            g_objOptions.LineNumbers.ResetOn = enResetLineNumber.RESET_LINE_NUMBER_START_OF_PROCEDURE
+            WithOptionsDialog(ide, Sub(f)
+                                       ' A divider change redraws the sample; its document numbers the lines from 1.
+                                       g_LineNumber = 50
+                                       f.lstDividerFor.SelectedIndex = 0
+                                       f.rbtnDividerNone.Checked = True
+                                       Assert.Equal(enDividerKind.DIVIDER_NONE, g_objOptions.Dividers(enDividers.PROCEDURES).Kind)
+                                       Assert.Equal(1, f.vsPrinter.get_FindText("00001 Public Function Add"))
+                                       Assert.Equal(0, f.vsPrinter.get_FindText("00050"))
+
+                                       f.trwOptions.SelectedNode = f.trwOptions.Nodes("tbMain_Watermark")
+                                       Assert.Same(f.tbMain_Watermark, f.tbMain.SelectedTab)
+                                       f.tbMain.SelectedTab = f.tbMain_Fonts
+                                       Assert.Equal("tbMain_Fonts", f.trwOptions.SelectedNode.Name)
+
+                                       f.optCSharpIndentStyleNone.Checked = True
+                                       f.optCSharpIndentStyleSmart.Checked = True
+                                       f.txtBasicIndentSize.Value = 7
+                                       f.txtJSharpTabSize.Value = 6
+                                       Assert.Equal(EnvDTE.vsIndentStyle.vsIndentStyleSmart, g_objOptions.CSharpIndentStyle)
+                                       Assert.Equal(7, g_objOptions.BasicIndentSize)
+                                       Assert.Equal(6, g_objOptions.JSharpTabSize)
+
+                                       f.txtCoversheetFileName.Text = "cover.rtf"
+                                       Raise(f.txtCoversheetFileName, "OnLeave", EventArgs.Empty)
+                                       f.txtWatermarkBitmapFile.Text = "mark.bmp"
+                                       Raise(f.txtWatermarkBitmapFile, "OnLeave", EventArgs.Empty)
+                                       Assert.Equal("cover.rtf", g_objOptions.General.CoverSheetFileName)
+                                       Assert.Equal("mark.bmp", g_objOptions.General.WatermarkBitmapFile)
+
+                                       Raise(f.tbAlignment, "OnButtonClick", New ToolBarButtonClickEventArgs(f.tbRightAlignBitmap))
+                                       Assert.Equal("Right", g_objOptions.Bitmaps.Alignment)
+                                       Assert.True(f.tbRightAlignBitmap.Pushed And Not f.tbLeftAlignBitmap.Pushed)
+                                   End Sub)
+        Finally
+            StopIde(ide)
+        End Try
+    End Sub
+
+End Class

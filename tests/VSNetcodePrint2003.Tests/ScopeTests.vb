@@ -1,0 +1,106 @@
+Imports VSNetcodePrint2003
+Imports VSPrinter7Lib
+
+''' <summary>The scopes that start from the cursor, and the details tables, previewed.</summary>
+Public Class ScopeTests
+
+    ' Previews one scope with the file open and the cursor on the line, then checks the pages.
+    Private Shared Sub Preview(scope As enPrintWhat, file As String, line As Integer, check As Action)
+        Dim ide As IdeHost.Ide = StartIde(file, line)
+        Try
+            g_objOptions.General.PrintWhat = scope
+            g_objCodeProcessor.OutputSourceCode(enOutputType.otPreview, Nothing)
+            check()
+        Finally
+            OutputTests.ClosePreview()
+            StopIde(ide)
+        End Try
+    End Sub
+
+    Private Shared Function Found(text As String) As Boolean
+        Return g_vsPrinter.get_FindText(text) > 0
+    End Function
+
+    <Fact>
+    Public Sub CurrentProcedurePrintsTheProcedureOnly()
+        Preview(enPrintWhat.pwCurrentProcedure, "VbApp/Module1.vb", 28,
+                Sub()
+                    Assert.True(Found("Function Twice(ByVal Value As Integer"))
+                    Assert.True(Found("End Function"))
+                    Assert.False(Found("Sub Main()"))
+                    Assert.False(Found("Module Module1"))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CurrentModulePrintsTheModuleButNotTheImports()
+        Preview(enPrintWhat.pwCurrentModule, "VbApp/Module1.vb", 28,
+                Sub()
+                    Assert.True(Found("Module Module1"))
+                    Assert.True(Found("Sub Main()"))
+                    Assert.True(Found("End Module"))
+                    Assert.False(Found("Imports System.Text"))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CurrentClassAndNamespaceHoldTheCursor()
+        Preview(enPrintWhat.pwCurrentClass, "VbApp/Class1.vb", 26,
+                Sub()
+                    Assert.True(Found("Public Class Class1"))
+                    Assert.True(Found("Return m_Width * m_Height"))
+                    Assert.False(Found("Namespace Shapes"))
+                End Sub)
+        Preview(enPrintWhat.pwCurrentNamespace, "VbApp/Class1.vb", 26,
+                Sub()
+                    Assert.True(Found("Namespace Shapes"))
+                    Assert.True(Found("End Namespace"))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NoModuleAtTheCursorShowsAMessageAndPrintsNothing()
+        Preview(enPrintWhat.pwCurrentModule, "CsApp/Program.cs", 26,
+                Sub()
+                    Assert.Contains(ShownDialogs, Function(d) d.Contains("There is no current Module in this document to process"))
+                    Assert.False(Found("return a + b;"))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CurrentSelectionPrintsTheSelectedLinesOnly()
+        Dim ide As IdeHost.Ide = StartIde("CsApp/Program.cs", 25)
+        Try
+            Dim selection As EnvDTE.TextSelection = ide.DTE.ActiveDocument.Selection
+            selection.MoveToLineAndOffset(27, 1, True)
+            g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSelection
+            g_objCodeProcessor.OutputSourceCode(enOutputType.otPreview, Nothing)
+
+            Assert.True(Found("// add them"))
+            Assert.True(Found("return a + b;"))
+            Assert.False(Found("public int Sum"))
+            Assert.False(Found("}"))
+        Finally
+            OutputTests.ClosePreview()
+            StopIde(ide)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DetailsListTheItemsAndMembersInLandscape()
+        Preview(enPrintWhat.pwProjectDetails, "VbApp/Module1.vb", 1,
+                Sub()
+                    Assert.Equal(OrientationSettings.orLandscape, g_vsPrinter.Orientation)
+                    Assert.True(Found("Module1.vb"))
+                    Assert.True(Found("Twice"))
+                    Assert.False(Found("Program.cs"))
+                End Sub)
+        Preview(enPrintWhat.pwSolutionDetails, "VbApp/Module1.vb", 1,
+                Sub()
+                    Assert.True(Found("Area"))
+                    Assert.True(Found("Program.cs"))
+                    Assert.True(Found("Sum"))
+                End Sub)
+    End Sub
+
+End Class
