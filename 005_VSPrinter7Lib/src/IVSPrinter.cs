@@ -203,7 +203,6 @@ namespace VSPrinter7Lib {
         bool get_PaperSizes(PaperSizeSettings paperSize);
         void Refresh();
         void About();
-
     }
 
     public interface IVSPrinterStyle {

@@ -224,9 +224,9 @@ Public Class CustomSelection
                 .BeginUpdate()
                 ' Clearing discards all ticks, so every refresh starts from an unticked tree.
                 .Nodes.Clear()
-                ' If the solution path has no backslash, an empty path included, the tree stays
-                ' empty.
-                i = strSolutionFile.LastIndexOf("\")
+                ' If the solution path has no directory separator, an empty path included, the tree
+                ' stays empty.
+                i = strSolutionFile.LastIndexOf(IO.Path.DirectorySeparatorChar)
                 If (i = -1) Then
                     .EndUpdate()
                     Exit Sub
@@ -387,7 +387,7 @@ Public Class CustomSelection
                     Next
                 Case vsCMElement.vsCMElementModule
                     objClass = DirectCast(thisCodeElement, CodeClass)
-                    ChildNode = parentNode.Nodes.Add(objClass.Name & ")")
+                    ChildNode = parentNode.Nodes.Add(objClass.Name)
                     ChildNode.ForeColor = System.Drawing.Color.Blue
                     ChildNode.Tag = thisCodeElement
                     ChildNode.ImageIndex = 3
@@ -400,7 +400,7 @@ Public Class CustomSelection
                     Next
                 Case vsCMElement.vsCMElementStruct
                     objStruct = DirectCast(thisCodeElement, CodeStruct)
-                    ChildNode = parentNode.Nodes.Add(objStruct.Name & ")")
+                    ChildNode = parentNode.Nodes.Add(objStruct.Name)
                     ChildNode.Tag = objStruct
                     ChildNode.ImageIndex = 8
                     ChildNode.SelectedImageIndex = 8
@@ -442,7 +442,7 @@ Public Class CustomSelection
 
                 Case vsCMElement.vsCMElementProperty
                     objProp = DirectCast(thisCodeElement, CodeProperty)
-                    objProp = DirectCast(thisCodeElement, CodeProperty)
+                    strPropTypeAsString = objProp.Type.AsString
                     ChildNode = parentNode.Nodes.Add(objProp.Name & " (" & strPropTypeAsString & ")")
                     ChildNode.Tag = objProp
                     ChildNode.ImageIndex = 6
@@ -493,7 +493,7 @@ Public Class CustomSelection
                 ' Cannot access further code behind. Ignore
             End Try
 
-            If (lngFirstLine = 99999) Then
+            If (lngFirstLine = 999999) Then
                 getLineNumberOfFirstClassInProjectItem = 0
             Else
                 getLineNumberOfFirstClassInProjectItem = lngFirstLine
@@ -530,8 +530,9 @@ Public Class CustomSelection
 
             Dim lngFirstLine As Long
             Dim ProjectItemNode As TreeNode
-            ' Only items with a code model get a node, and their sub-items nest under that node.
-            If (hasFileCodeModel(ProjectItem)) Then
+            ' Items without a code model (folders, other files) get a node, and their sub-items
+            ' nest under that node.
+            If (Not hasFileCodeModel(ProjectItem)) Then
                 ProjectItemNode = ParentNode.Nodes.Add(ProjectItem.Name)
                 ProjectItemNode.ForeColor = System.Drawing.Color.Blue
                 ProjectItemNode.Tag = ProjectItem
@@ -576,8 +577,8 @@ Public Class CustomSelection
                 Catch ex As Exception
 
                 End Try
-                ' An item without a code model gets no node of its own. Its sub-items are loaded
-                ' straight into ParentNode, so they appear one level up.
+                ' The sub-items of an item with a code model are loaded straight into ParentNode, so
+                ' they appear beside it.
                 If (ProjectItem.ProjectItems IsNot Nothing) Then
                     LoadProjectItems(ParentNode, ProjectItem.ProjectItems)
 
@@ -848,8 +849,6 @@ Public Class CustomSelection
         ToolTip.SetToolTip(trwSolution, "Please click Refresh to reflect the changes to the Solution")
 
         RefreshTreeView()
-        MyBase.Height = 5760
-        MyBase.Width = 4320
 
     End Sub
 

@@ -16,8 +16,7 @@ Partial Friend Class frmHelp
 
     End Sub
     ''' <summary>
-    ''' Opens the add-in's compiled help file from the add-in folder, with this form as parent and
-    ''' the table of contents by default.
+    ''' Opens the add-in's compiled help file from the add-in folder, with this form as parent.
     ''' </summary>
     Public Sub DisplayHelp(Optional ByVal HelpNavigator As Windows.Forms.HelpNavigator = Windows.Forms.HelpNavigator.TableOfContents, Optional ByVal topic As Integer = 1)
         Dim strPath As String = Main.getAddinPath & "\VSNETcodePrint.chm"

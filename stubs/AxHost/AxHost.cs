@@ -39,7 +39,9 @@ namespace AxVSPrinter7Lib
                 if (standIns.TryGetValue(clsid, out t)) return t;
                 byte[] key = Encoding.ASCII.GetBytes(clsid.ToString());
                 string[] dirs = { AppDomain.CurrentDomain.BaseDirectory, Path.GetDirectoryName(new Uri(typeof(AxHost).Assembly.CodeBase).LocalPath) };
-                foreach (string file in dirs.Distinct().Where(Directory.Exists).SelectMany(d => Directory.GetFiles(d, "*.dll"))) {
+                IEnumerable<string> files = AppDomain.CurrentDomain.GetAssemblies().Where(a => !a.IsDynamic && !a.GlobalAssemblyCache).Select(a => a.Location)
+                    .Concat(dirs.Distinct().Where(Directory.Exists).SelectMany(d => Directory.GetFiles(d, "*.dll")));
+                foreach (string file in files.Where(f => f.Length > 0).Distinct()) {
                     if (!Holds(File.ReadAllBytes(file), key)) continue;
                     try {
                         string name = AssemblyName.GetAssemblyName(file).FullName;

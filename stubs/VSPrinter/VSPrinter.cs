@@ -334,7 +334,7 @@ namespace VSPrinterStandIn {
                     for (int i = 0; i < lines[c].Count; i++) {
                         string t = lines[c][i].TrimEnd();
                         double w = Width(t, f), x = fmt[c].StartsWith(">") ? left + width[c] - w : fmt[c].StartsWith("^") ? left + (width[c] - w) / 2 : left;
-                        Add(new Item { Kind = 'T', X = x, Y = cy + i * LineHeight(f), W = w, H = LineHeight(f), Text = t, Font = FontName, Size = FontSize, Style = style[c], Color = TextColor });
+                        if (t.Length > 0) Add(new Item { Kind = 'T', X = x, Y = cy + i * LineHeight(f), W = w, H = LineHeight(f), Text = t, Font = FontName, Size = FontSize, Style = style[c], Color = TextColor });
                     }
                     if (TableBorder != TableBorderSettings.tbNone) Add(new Item { Kind = 'R', X = left, Y = cy, W = width[c], H = h, Pen = (float)penWidth, Color = PenColor });
                     left += width[c];

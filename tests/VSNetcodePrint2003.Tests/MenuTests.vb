@@ -1,5 +1,4 @@
 Imports System.Threading
-Imports System.Windows.Forms
 Imports Microsoft.VisualStudio.CommandBars
 Imports VSNetcodePrint2003
 

@@ -95,14 +95,19 @@ Public Class OptionsDialogTests
         Try
             g_objOptions.LineNumbers.Print = True
             g_objOptions.LineNumbers.ResetOn = enResetLineNumber.RESET_LINE_NUMBER_START_OF_PROCEDURE
+            g_objOptions.Header.Left = "Sample header"
+            g_objOptions.Footer.Right = "Sample footer"
             WithOptionsDialog(ide, Sub(f)
-                                       ' A divider change redraws the sample; its document numbers the lines from 1.
+                                       ' A divider change redraws the sample: lines numbered from 1, the page's header and footer.
                                        g_LineNumber = 50
                                        f.lstDividerFor.SelectedIndex = 0
                                        f.rbtnDividerNone.Checked = True
                                        Assert.Equal(enDividerKind.DIVIDER_NONE, g_objOptions.Dividers(enDividers.PROCEDURES).Kind)
-                                       Assert.Equal(1, f.vsPrinter.get_FindText("00001 Public Function Add"))
+                                       Assert.Equal(1, f.vsPrinter.get_FindText("00001"))
+                                       Assert.Equal(1, f.vsPrinter.get_FindText("Public Function Add(ByVal a As Integer"))
                                        Assert.Equal(0, f.vsPrinter.get_FindText("00050"))
+                                       Assert.Equal(1, f.vsPrinter.get_FindText("Sample header"))
+                                       Assert.Equal(1, f.vsPrinter.get_FindText("Sample footer"))
 
                                        f.trwOptions.SelectedNode = f.trwOptions.Nodes("tbMain_Watermark")
                                        Assert.Same(f.tbMain_Watermark, f.tbMain.SelectedTab)

@@ -9,11 +9,13 @@ Imports System.Windows.Forms
 Public Module TestHost
     Public ReadOnly ShownDialogs As New List(Of String)
     ' Set by a test that answers a dialog itself (e.g. chooses OK); called for each modal form before
-    ' the watcher closes whatever is still open.
+    ' the watcher closes whatever is still open. An exception it throws fails the test at StopIde.
     Public DialogHandler As Action(Of Form)
 
     Private m_OptionsCopy As String
     Private m_Watcher As Timer
+    Private ReadOnly m_Answering As New HashSet(Of Form)
+    Private m_HandlerError As Exception
 
     Public ReadOnly Property OutDir As String
         Get
@@ -31,6 +33,8 @@ Public Module TestHost
         CopyFolder(Path.Combine(OutDir, "samples", "Solution1"), folder)
 
         ShownDialogs.Clear()
+        m_Answering.Clear()
+        m_HandlerError = Nothing
         If m_Watcher IsNot Nothing Then m_Watcher.Dispose()
         m_Watcher = New Timer With {.Interval = 100}
         AddHandler m_Watcher.Tick, AddressOf CloseDialogs
@@ -52,18 +56,31 @@ Public Module TestHost
             m_Watcher = Nothing
             DialogHandler = Nothing
         End Try
+        If m_HandlerError IsNot Nothing Then Throw New Exception("In a dialog: " & m_HandlerError.Message, m_HandlerError)
     End Sub
 
     Private Sub CloseDialogs(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-            If Not f.Modal OrElse Not f.Visible Then Continue For
+            If Not f.Modal OrElse Not f.Visible OrElse m_Answering.Contains(f) Then Continue For
             ' A message box keeps its text in a field (Mono's MessageBoxForm); other forms show labels.
             Dim text As Object = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)
             If text Is Nothing Then text = String.Join(" ", LabelTexts(f))
             ShownDialogs.Add(f.Text & ": " & CStr(text))
-            If DialogHandler IsNot Nothing Then DialogHandler(f)
-            If f.Visible AndAlso f.DialogResult = DialogResult.None Then f.DialogResult = DialogResult.Cancel
+            m_Answering.Add(f)
+            ' Answered from the dialog's own message loop, not inside this tick (Mono does not re-enter a
+            ' busy timer), so a dialog that the answer opens is watched too.
+            f.BeginInvoke(New Action(Sub() Answer(f)))
         Next
+    End Sub
+
+    Private Sub Answer(f As Form)
+        Try
+            If DialogHandler IsNot Nothing AndAlso Not f.IsDisposed Then DialogHandler(f)
+        Catch ex As Exception
+            If m_HandlerError Is Nothing Then m_HandlerError = ex
+        End Try
+        If Not f.IsDisposed AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then f.DialogResult = DialogResult.Cancel
+        m_Answering.Remove(f)
     End Sub
 
     Private Function LabelTexts(c As Control) As IEnumerable(Of String)

@@ -1,0 +1,165 @@
+Imports System.Drawing
+Imports VSNetcodePrint2003
+
+''' <summary>
+''' The decorations of a preview of the sample solution (contents, index, connecting lines, header
+''' and footer, coversheet, watermark, comment pictures), and the rules of the connecting lines.
+''' </summary>
+Public Class DecorationTests
+    Shared ReadOnly LineColor As Color = Color.FromArgb(1, 2, 3)
+
+    ' Previews the sample solution with the options that Setup sets, then runs Check on it.
+    Private Shared Sub Preview(setup As Action(Of IdeHost.Ide), check As Action)
+        Dim ide As IdeHost.Ide = StartIde()
+        Try
+            g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSolution
+            setup(ide)
+            g_objCodeProcessor.OutputSourceCode(enOutputType.otPreview, Nothing)
+            check()
+        Finally
+            OutputTests.ClosePreview()
+            StopIde(ide)
+        End Try
+    End Sub
+
+    ' The items of one kind (L line, P picture) that the document holds, as SaveDoc writes them:
+    ' page, x, y, width, height, colour.
+    Private Shared Function Items(kind As String) As List(Of Double())
+        Dim file As String = Path.GetTempFileName()
+        Dim page As Integer = 0
+        Items = New List(Of Double())
+        g_vsPrinter.SaveDoc(file)
+        For Each line As String In IO.File.ReadAllLines(file)
+            Dim f As String() = line.Split(vbTab(0))
+            If f(0) = "Page" Then page += 1
+            If f(0) = kind Then Items.Add({page, Val(f(1)), Val(f(2)), Val(f(3)), Val(f(4)), Val(f(5))})
+        Next
+        IO.File.Delete(file)
+    End Function
+
+    Private Shared Function ConnectingLines() As List(Of Double())
+        Return Items("L").Where(Function(i) i(5) = ColorTranslator.ToOle(LineColor)).ToList()
+    End Function
+
+    Private Shared Function FindText(text As String, Optional first As Integer = 1, Optional last As Integer = 0) As Integer
+        If last = 0 Then last = g_vsPrinter.PageCount
+        Return g_vsPrinter.get_FindText(text, True, first, last, 0)
+    End Function
+
+    <Fact>
+    Public Sub ContentsPageListsTheMembersBeforeTheCode()
+        Preview(Sub(ide) g_objOptions.General.PrintTOC = True,
+                Sub()
+                    Assert.Equal(1, FindText("Table of Contents"))
+                    Assert.Equal(1, FindText("Function Twice"))
+                    Assert.Equal(1, FindText("Class Class1"))
+                    Assert.True(FindText("Return Value * Factor") > 1)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IndexAfterAnItemListsOnlyThatItemsWords()
+        Preview(Sub(ide) g_objOptions.General.PrintProcedureIndex = enPrintProcedureIndex.pxa_END_OF_PROJECT_ITEM,
+                Sub()
+                    Dim code As Integer = FindText("Return m_Width * m_Height")
+                    Dim index As Integer = FindText("Index", code + 1)
+                    Assert.True(index > code)
+                    Assert.True(FindText("m_Width", index, index) > 0)
+                    Assert.Equal(0, FindText("Twice", index, index))
+                    Assert.Equal(0, FindText("Function", index, index))
+                    Assert.True(FindText("Twice", FindText("Index", index + 1)) > 0)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ConnectingLinesJoinEachNestingOfBraces()
+        Preview(Sub(ide)
+                    g_objOptions.General.PrintConnections = True
+                    g_objOptions.ConnectingLines.Color = LineColor
+                End Sub,
+                Sub()
+                    Dim lines As List(Of Double()) = ConnectingLines()
+                    Dim page As Integer = FindText("return a + b;")
+                    ' Namespace, class and method braces, each level at its own indent.
+                    Assert.True(lines.Count >= 3)
+                    Assert.All(lines, Sub(l) Assert.Equal(page, l(0)))
+                    Assert.All(lines, Sub(l) Assert.Equal(0.0, l(3)))
+                    Assert.Equal(3, lines.Select(Function(l) l(1)).Distinct().Count())
+                End Sub)
+        Preview(Sub(ide) g_objOptions.ConnectingLines.Color = LineColor, Sub() Assert.Empty(ConnectingLines()))
+    End Sub
+
+    <Fact>
+    Public Sub HeaderAndFooterFillTheirTags()
+        Preview(Sub(ide)
+                    g_objOptions.Header.Left = "<Project Name>"
+                    g_objOptions.Header.Right = "Printed <Short Date>"
+                    g_objOptions.Footer.Centre = "Page <Page Number>"
+                End Sub,
+                Sub()
+                    Dim last As Integer = g_vsPrinter.PageCount
+                    Assert.Equal(1, FindText("Printed " & FormatDateTime(Now, DateFormat.ShortDate)))
+                    Assert.Equal(1, FindText("Page 1"))
+                    Assert.Equal(last, FindText("Page " & last, last))
+                    Assert.True(FindText("VbApp") > 0)
+                    Assert.Equal(0, FindText("<Project Name>") + FindText("<Short Date>") + FindText("<Page Number>"))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CoversheetComesFirstWithItsTagsFilled()
+        Dim cover As String = Path.GetTempFileName() & ".txt"
+        IO.File.WriteAllText(cover, "Cover of <Solution Name>" & vbLf & "<Project Name> for <H7_READER>")
+        Environment.SetEnvironmentVariable("H7_READER", "the reviewer")
+        Try
+            Preview(Sub(ide) g_objOptions.General.CoverSheetFileName = cover,
+                    Sub()
+                        Dim solution As String = Path.GetFileName(g_CurrentSolution.FullName)
+                        Assert.Equal(1, FindText("Cover of " & solution))
+                        Assert.Equal(1, FindText(g_CurrentProject.Name & " for the reviewer"))
+                        Assert.True(FindText("return a + b;") > 1)
+                    End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("H7_READER", Nothing)
+            IO.File.Delete(cover)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WatermarkPictureIsOnEveryPage()
+        Dim picture As String = Path.GetTempFileName() & ".bmp"
+        Using bmp As New Bitmap(40, 30)
+            bmp.Save(picture)
+        End Using
+        Try
+            Preview(Sub(ide) g_objOptions.General.WatermarkBitmapFile = picture,
+                    Sub() Assert.Equal(CInt(g_vsPrinter.PageCount), Items("P").Select(Function(i) i(0)).Distinct().Count()))
+        Finally
+            IO.File.Delete(picture)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImgTagInACommentDrawsThePicture()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Using bmp As New Bitmap(48, 24)
+            bmp.Save(Path.Combine(folder, "logo.bmp"))
+        End Using
+        Try
+            Preview(Sub(ide)
+                        Dim file As String = Path.Combine(Path.GetDirectoryName(ide.DTE.Solution.FullName), "VbApp", "Module1.vb")
+                        IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("' Multiply and count", "' <Img SRC=""logo.bmp"">"))
+                        g_objOptions.Bitmaps.Directory = folder
+                    End Sub,
+                    Sub()
+                        Dim page As Integer = FindText("Return Value * Factor")
+                        Dim width As Integer = PixelsToTwips(48, enDirections.DIRECTION_X)
+                        Assert.Single(Items("P"), Function(i) i(0) = page AndAlso i(3) = width AndAlso i(4) = PixelsToTwips(24, enDirections.DIRECTION_Y))
+                    End Sub)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+End Class
