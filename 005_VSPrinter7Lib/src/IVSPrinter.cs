@@ -233,7 +233,7 @@ namespace VSPrinter7Lib {
     public enum NavBarSettings { nbNone, nbTop, nbBottom }
     public enum NavigationSettings { navNone, navLinks, navAll }
     public enum OrientationSettings { orPortrait, orLandscape }
-    public enum PageBorderSettings { pbNone, pbAll, pbTopBottom, pbLeftRight, pbColumns }
+    public enum PageBorderSettings { pbNone, pbBottom, pbTop, pbTopBottom, pbBox, pbColumns, pbColTopBottom, pbAll, pbColTop, pbColBottom }
     public enum PaperBinSettings { binUpper = 1, binLower = 2, binManual = 4, binAuto = 7 }
     public enum PaperSizeSettings { pprLetter = 1, pprLegal = 5, pprA3 = 8, pprA4 = 9, pprA5 = 11, pprUser = 256 }
     public enum PenStyleSettings { psSolid, psDash, psDot, psDashDot, psDashDotDot, psTransparent }

@@ -612,7 +612,7 @@ Partial Friend Class clsCodeProcessor
                     .ExportRaw = "<img src=""" & FileName & """>"
                     Exit Sub
                 End If
-                Using Stream As FileStream = File.OpenRead(FileName), bmp As Bitmap = CType(Image.FromStream(Stream), Bitmap)
+                Using Input As FileStream = File.OpenRead(FileName), bmp As Bitmap = CType(Image.FromStream(Input), Bitmap)
                     If CDbl(.CurrentY) + PixelsToTwips(bmp.Height, enDirections.DIRECTION_Y) > .PageHeight - .MarginBottom Then NewPage(False)
                     Y = CDbl(.CurrentY)
                     .X1 = X

@@ -659,7 +659,8 @@ Partial Friend Class clsCodeProcessor
             If lngNewLoc >= 0 Then
 
                 ' Assigning SelectedText replaces the current selection, which is the match just
-                ' found.
+                ' found (selected here too: Mono's Find does not select it).
+                ctrl.Select(lngNewLoc, FindString.Length)
                 ctrl.SelectedText = ReplaceString
 
             End If

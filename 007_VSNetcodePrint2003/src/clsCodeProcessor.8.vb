@@ -838,8 +838,6 @@ DoNowtForOtherTypes:
                         Value = FormatDateTime(Now, DateFormat.ShortTime)
                     Case "<Today>"
                         Value = CStr(Now)
-                    Case Else
-                        Value = Environ(Mid(Tag, 2, Len(Tag) - 2))
                 End Select
                 Text = Replace(Text, Tag, Value, 1, -1, CompareMethod.Text)
             End If

@@ -134,6 +134,10 @@ Partial Friend Class frmOptions
         tbMain.SelectedTab = CType(e.Node.Tag, TabPage)
     End Sub
 
+    Private Sub frmOptions_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        UpdatePreview()
+    End Sub
+
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOK.Click
         Try
             g_objTrace.SetContext(COMPONENT_NAME, "cmdOK_Click")

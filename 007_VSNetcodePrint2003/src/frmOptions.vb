@@ -293,7 +293,6 @@ Friend Partial Class frmOptions
         Finally
             m_FormLoading = False
         End Try
-        UpdatePreview()
     End Sub
 
     ''' <summary>
@@ -491,7 +490,9 @@ Friend Partial Class frmOptions
         Dim Sample() As String = {"' Adds two numbers", "Public Function Add(ByVal a As Integer, ByVal b As Integer) As Integer", _
             "    If a > 0 Then", "        Return a + b", "    End If", "    Return b", "End Function"}
         Dim inHeader As Boolean
-        If m_FormLoading Or m_LoadingOptions Then Exit Sub
+        ' The code processor lets events through while it draws, so a change made meanwhile is not drawn.
+        If m_FormLoading Or m_LoadingOptions Or m_UpdatePreview Then Exit Sub
+        m_UpdatePreview = True
         Try
             g_objTrace.SetContext(COMPONENT_NAME, "UpdatePreview")
             g_objCodeProcessor.InitialisePrinter(vsPrinter, False)
@@ -505,6 +506,8 @@ Friend Partial Class frmOptions
             vsPrinter.EndDoc()
         Catch ex As Exception
             ShowError(ex, "")
+        Finally
+            m_UpdatePreview = False
         End Try
     End Sub
 

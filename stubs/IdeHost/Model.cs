@@ -146,13 +146,14 @@ namespace IdeHost
         internal readonly Elems Kids;
         internal int Start, End;
         HashSet<string> mods;
-        public Elem(vsCMElement kind, string name) { Kind = kind; Name = name; Kids = new Elems(this); }
+        readonly string name;
+        public Elem(vsCMElement kind, string name) { Kind = kind; this.name = name; Kids = new Elems(this); }
         internal void Init(Model m, object parent, Elems coll, Microsoft.CodeAnalysis.Text.TextSpan span, HashSet<string> modifiers)
         {
             M = m; ParentObj = parent ?? m; Coll = coll; Start = span.Start; End = span.End; mods = modifiers;
         }
         public vsCMElement Kind { get; }
-        public string Name { get; set; }
+        public string Name { get => name; set => throw new NotSupportedException("The stand-in does not edit code"); }
         public string FullName => ParentObj is Elem p ? p.FullName + "." + Name : Name;
         public DTE DTE => M.DTE;
         public ProjectItem ProjectItem => M.Item;
@@ -188,8 +189,9 @@ namespace IdeHost
 
     public partial class Typed : Elem
     {
-        public Typed(vsCMElement kind, string name, string type) : base(kind, name) { Type = new TypeRef(this, type); }
-        public CodeTypeRef Type { get; set; }
+        readonly CodeTypeRef type;
+        public Typed(vsCMElement kind, string name, string type) : base(kind, name) { this.type = new TypeRef(this, type); }
+        public CodeTypeRef Type { get => type; set => throw new NotSupportedException("The stand-in does not edit code"); }
     }
 
     public partial class TypeRef : CodeTypeRef

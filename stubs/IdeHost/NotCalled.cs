@@ -57,6 +57,7 @@ namespace IdeHost
       public Properties Properties => throw N;
       public bool IsDirty { get => throw N; set => throw N; }
       public string get_TemplatePath(string ProjectType) => throw N;
+      public bool Saved { get => throw N; set => throw N; }
       public Globals Globals => throw N;
       public AddIns AddIns => throw N;
       public object get_Extender(string ExtenderName) => throw N;
@@ -73,10 +74,13 @@ namespace IdeHost
       public string ProjectItemsTemplatePath(string ProjectKind) => throw N;
     }
     public partial class Proj {
+      public bool IsDirty { get => throw N; set => throw N; }
+      public Properties Properties => throw N;
       public object Object => throw N;
       public object get_Extender(string ExtenderName) => throw N;
       public object ExtenderNames => throw N;
       public string ExtenderCATID => throw N;
+      public bool Saved { get => throw N; set => throw N; }
       public ConfigurationManager ConfigurationManager => throw N;
       public Globals Globals => throw N;
       public CodeModel CodeModel => throw N;
@@ -92,9 +96,12 @@ namespace IdeHost
       public ProjectItem AddFromFileCopy(string FilePath) => throw N;
     }
     public partial class Item {
+      public bool IsDirty { get => throw N; set => throw N; }
+      public Properties Properties => throw N;
       public object get_Extender(string ExtenderName) => throw N;
       public object ExtenderNames => throw N;
       public string ExtenderCATID => throw N;
+      public bool Saved { get => throw N; set => throw N; }
       public ConfigurationManager ConfigurationManager => throw N;
       public bool SaveAs(string NewFileName) => throw N;
       public Window Open(string ViewKind) => throw N;
@@ -106,6 +113,7 @@ namespace IdeHost
     public partial class Doc {
       public Documents Collection => throw N;
       public Window ActiveWindow => throw N;
+      public bool Saved { get => throw N; set => throw N; }
       public Windows Windows => throw N;
       public object get_Extender(string ExtenderName) => throw N;
       public object ExtenderNames => throw N;
@@ -177,6 +185,7 @@ namespace IdeHost
     }
     public partial class Sel {
       public TextPane TextPane => throw N;
+      public vsSelectionMode Mode { get => throw N; set => throw N; }
       public TextRanges TextRanges => throw N;
       public void ChangeCase(vsCaseOptions How) => throw N;
       public void ClearBookmark() => throw N;

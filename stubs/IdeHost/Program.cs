@@ -18,7 +18,7 @@ namespace IdeHost
         internal readonly Dte Dte;
         IDTExtensibility2 addin;
         AddInObj addInObj;
-        public Ide(string folder) { Dte = new Dte(this, Path.GetFullPath(folder)); }
+        public Ide(string folder) { Dte = new Dte(Path.GetFullPath(folder)); }
         public DTE DTE => Dte;
 
         // Loads the add-in (default: VSNetcodePrint2003.dll beside the host), then OnConnection and OnStartupComplete.
@@ -108,14 +108,16 @@ namespace IdeHost
                 bool hasLine = colon > 1 && int.TryParse(open.Substring(colon + 1), out _);
                 ide.Open(hasLine ? open.Substring(0, colon) : open, hasLine ? int.Parse(open.Substring(colon + 1)) : 1);
             }
+            int rc = 0;
             window.Shown += (s, e) => window.BeginInvoke((Action)(() =>
             {
-                foreach (var c in clicks) { Console.WriteLine("click " + c); ide.Click(c); }
+                try { foreach (var c in clicks) { Console.WriteLine("click " + c); ide.Click(c); } }
+                catch (Exception ex) when (ex is ArgumentException || ex is InvalidOperationException) { Console.Error.WriteLine(ex.Message); rc = 1; exit = true; }
                 if (exit) window.Close();
             }));
             window.FormClosed += (s, e) => ide.Disconnect();
             Application.Run(window);
-            return 0;
+            return rc;
         }
     }
 }

@@ -13,13 +13,11 @@ namespace IdeHost
 {
     public partial class Dte : DTE, _DTE
     {
-        internal readonly Ide Ide;
         internal readonly Sln Sln;
         internal readonly Bars Bars = new Bars();
-        internal readonly Evts Evts = new Evts();
         internal readonly Wins Wins;
         internal Doc Active;
-        public Dte(Ide ide, string folder) { Ide = ide; Sln = new Sln(this, folder); Wins = new Wins(this); UndoContext = new Undo(this); }
+        public Dte(string folder) { Sln = new Sln(this, folder); Wins = new Wins(this); UndoContext = new Undo(this); }
         public string Name => "Microsoft Development Environment";
         public string Version => "7.10";
         public string FullName => typeof(Dte).Assembly.Location;
@@ -27,16 +25,17 @@ namespace IdeHost
         public DTE Application => this;
         public Solution Solution => Sln;
         public object CommandBars => Bars;
-        public Events Events => Evts;
+        public Events Events { get; } = new Evts();
         public Windows Windows => Wins;
         public UndoContext UndoContext { get; }
         public Document ActiveDocument => Active;
+        // What Solution Explorer would have selected: the active document's project, else every project.
         public object ActiveSolutionProjects => Active?.Item != null ? new object[] { Active.Item.ContainingProject } : Sln.Projs.Cast<object>().ToArray();
-        public SelectedItems SelectedItems => new SelItems(this);
+        public SelectedItems SelectedItems => new SelItems(this);    // the active document's item
         public Properties get_Properties(string Category, string Page)
         {
             if (Category == "TextEditor" && new[] { "Basic", "CSharp", "HTML/XML" }.Contains(Page))
-                return new Props(this, "IndentSize", 4, "TabSize", 4, "IndentStyle", vsIndentStyle.vsIndentStyleSmart, "InsertTabs", false);
+                return new Props(this, "IndentSize", 4);
             throw new ArgumentException("No properties page " + Category + "/" + Page);
         }
     }
@@ -96,7 +95,6 @@ namespace IdeHost
         public string FullName { get; }
         public string FileName => FullName;
         public bool IsOpen => true;
-        public bool Saved { get => true; set { } }
         public Projects Projects => this;
         public int Count => Projs.Count;
         public Project Item(object index) => index is string s
@@ -129,9 +127,6 @@ namespace IdeHost
         public Projects Collection => Sln;
         public ProjectItems ProjectItems => Items;
         public ProjectItem ParentProjectItem => null;
-        public Properties Properties => new Props(DTE, "FullPath", Path.GetDirectoryName(FullName) + Path.DirectorySeparatorChar, "FileName", Path.GetFileName(FullName), "LocalPath", Path.GetDirectoryName(FullName) + Path.DirectorySeparatorChar);
-        public bool Saved { get => true; set { } }
-        public bool IsDirty { get => false; set { } }
     }
 
     [DefaultMember("Item")]
@@ -143,7 +138,7 @@ namespace IdeHost
             ContainingProject = project; Parent = parent;
             if (dir == null) return;
             foreach (var f in Directory.GetFiles(dir).OrderBy(f => f, StringComparer.OrdinalIgnoreCase))
-                if (!f.EndsWith("proj") && !f.EndsWith(".user") && !Path.GetFileName(f).StartsWith(".")) list.Add(new Item(this, f, false));
+                if (!new[] { "proj", ".user", ".sln", ".suo" }.Any(f.EndsWith) && !Path.GetFileName(f).StartsWith(".")) list.Add(new Item(this, f, false));
             foreach (var d in Sln.SubDirs(dir, true)) list.Add(new Item(this, d, true));
         }
         internal IEnumerable<Item> All() => list.SelectMany(i => new[] { i }.Concat(i.Children.All()));
@@ -183,9 +178,6 @@ namespace IdeHost
         public Document Document => IsFolder ? null : doc ?? (doc = new Doc((Dte)DTE, this, Path));
         public bool get_IsOpen(string ViewKind = "{FFFFFFFF-FFFF-FFFF-FFFF-FFFFFFFFFFFF}") => doc != null;
         public FileCodeModel FileCodeModel => model ?? (model = Model.For(this));
-        public Properties Properties => new Props(DTE, "FullPath", Path + (IsFolder ? System.IO.Path.DirectorySeparatorChar.ToString() : ""), "FileName", Name, "LocalPath", Path, "Extension", System.IO.Path.GetExtension(Path));
-        public bool Saved { get => true; set { } }
-        public bool IsDirty { get => false; set { } }
         public Project SubProject => null;
         public object Object => null;
     }
@@ -200,7 +192,8 @@ namespace IdeHost
         public Doc(Dte dte, Item item, string path)
         {
             Dte = dte; Item = item; FullName = System.IO.Path.GetFullPath(path);
-            Text = new Text(this, File.ReadAllText(FullName));
+            // The IDE's editor holds Windows line ends (CR LF), whatever the file on disk has.
+            Text = new Text(this, System.Text.RegularExpressions.Regex.Replace(File.ReadAllText(FullName), "\r?\n", "\r\n"));
             Sel = new Sel(Text);
         }
         public string FullName { get; }
@@ -211,7 +204,6 @@ namespace IdeHost
         public object Selection => Sel;
         public object Object(string ModelKind = "") => Text;
         public bool ReadOnly { get => (File.GetAttributes(FullName) & FileAttributes.ReadOnly) != 0; set => throw new NotSupportedException(); }
-        public bool Saved { get => true; set { } }
         public string Kind => "{8E7B96A8-E33D-11D0-A6D5-00C04FB67F6A}";
         public string Type => "Text";
         public string Language

@@ -124,7 +124,6 @@ namespace IdeHost
         public bool IsEmpty => anchor.Off == active.Off;
         public bool IsActiveEndGreater => active.Off > anchor.Off;
         public string Text { get => Top.GetText(Bottom); set => throw new NotSupportedException("The stand-in does not edit text"); }
-        public vsSelectionMode Mode { get => vsSelectionMode.vsSelectionModeStream; set { } }
         public void CharLeft(bool Extend = false, int Count = 1) => Move(p => p.CharLeft(Count), Extend);
         public void CharRight(bool Extend = false, int Count = 1) => Move(p => p.CharRight(Count), Extend);
         public void LineUp(bool Extend = false, int Count = 1) => Move(p => p.LineUp(Count), Extend);

@@ -213,9 +213,13 @@ namespace VSPrinterStandIn {
             Raise(e => e.BeforeFooter());
             HeaderFooter(Footer, PageHeight - marginFtr - LineHeight(GetFont(HdrFontName, HdrFontSize, 0)));
             Raise(e => e.AfterFooter());
-            if (PageBorder == PageBorderSettings.pbAll || PageBorder == PageBorderSettings.pbColumns) Add(new Item { Kind = 'R', X = marginL, Y = marginT, W = PageWidth - marginL - marginR, H = Bottom - marginT, Color = PenColor });
-            if (PageBorder == PageBorderSettings.pbTopBottom) { Line(marginL, marginT, PageWidth - marginR, marginT); Line(marginL, Bottom, PageWidth - marginR, Bottom); }
-            if (PageBorder == PageBorderSettings.pbLeftRight) { Line(marginL, marginT, marginL, Bottom); Line(PageWidth - marginR, marginT, PageWidth - marginR, Bottom); }
+            string b = PageBorder.ToString();   // the kinds name their lines: Top, Bottom, Box, Col(umns), All
+            bool all = PageBorder == PageBorderSettings.pbAll, box = all || PageBorder == PageBorderSettings.pbBox;
+            if (box || b.Contains("Top")) Line(marginL, marginT, PageWidth - marginR, marginT);
+            if (box || b.Contains("Bottom")) Line(marginL, Bottom, PageWidth - marginR, Bottom);
+            if (box) { Line(marginL, marginT, marginL, Bottom); Line(PageWidth - marginR, marginT, PageWidth - marginR, Bottom); }
+            if (all || b.StartsWith("pbCol"))
+                for (int c = 1; c < columns; c++) { double x = marginL + c * (ColWidth + colSpacing) - colSpacing / 2; Line(x, marginT, x, Bottom); }
             finishing = false;
         }
 

@@ -9,12 +9,12 @@ Public Class DecorationTests
     Shared ReadOnly LineColor As Color = Color.FromArgb(1, 2, 3)
 
     ' Previews the sample solution with the options that Setup sets, then runs Check on it.
-    Private Shared Sub Preview(setup As Action(Of IdeHost.Ide), check As Action)
+    Private Shared Sub Preview(setup As Action(Of IdeHost.Ide), check As Action, Optional output As enOutputType = enOutputType.otPreview)
         Dim ide As IdeHost.Ide = StartIde()
         Try
             g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSolution
             setup(ide)
-            g_objCodeProcessor.OutputSourceCode(enOutputType.otPreview, Nothing)
+            g_objCodeProcessor.OutputSourceCode(output, Nothing)
             check()
         Finally
             OutputTests.ClosePreview()
@@ -67,7 +67,10 @@ Public Class DecorationTests
                     Assert.True(FindText("m_Width", index, index) > 0)
                     Assert.Equal(0, FindText("Twice", index, index))
                     Assert.Equal(0, FindText("Function", index, index))
-                    Assert.True(FindText("Twice", FindText("Index", index + 1)) > 0)
+                    Dim nextIndex As Integer = FindText("Index", index + 1)
+                    Assert.True(FindText("Twice", nextIndex, nextIndex) > 0)
+                    ' "Value" is in both items, but the next index lists only its own pages.
+                    Assert.Equal(0, FindText(code & ", ", nextIndex, nextIndex))
                 End Sub)
     End Sub
 
@@ -101,7 +104,8 @@ Public Class DecorationTests
                     Assert.Equal(1, FindText("Printed " & FormatDateTime(Now, DateFormat.ShortDate)))
                     Assert.Equal(1, FindText("Page 1"))
                     Assert.Equal(last, FindText("Page " & last, last))
-                    Assert.True(FindText("VbApp") > 0)
+                    Dim page As Integer = FindText("Return Value * Factor")
+                    Assert.Equal(page, FindText("VbApp", page, page))
                     Assert.Equal(0, FindText("<Project Name>") + FindText("<Short Date>") + FindText("<Page Number>"))
                 End Sub)
     End Sub
@@ -140,26 +144,97 @@ Public Class DecorationTests
     End Sub
 
     <Fact>
-    Public Sub ImgTagInACommentDrawsThePicture()
+    Public Sub ImgTagInACommentDrawsThePictureOrPutsItsReferenceInHtml()
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim exported As String = Nothing
+        Dim setup As Action(Of IdeHost.Ide) =
+            Sub(ide)
+                Dim file As String = Path.Combine(Path.GetDirectoryName(ide.DTE.Solution.FullName), "CsApp", "Program.cs")
+                IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("// add them", "// <Img SRC=""logo.bmp"">"))
+                g_objOptions.Bitmaps.Directory = folder
+                DialogHandler = Sub(f)
+                                    Dim dialog As frmExport = TryCast(f, frmExport)
+                                    If dialog Is Nothing Then Exit Sub
+                                    dialog.rbtnHTMLPlain.Checked = True
+                                    dialog.chkViewExportedFile.Checked = False
+                                    exported = dialog.txtFileName.Text
+                                    dialog.cmdOK.PerformClick()
+                                End Sub
+            End Sub
         Directory.CreateDirectory(folder)
         Using bmp As New Bitmap(48, 24)
             bmp.Save(Path.Combine(folder, "logo.bmp"))
         End Using
         Try
-            Preview(Sub(ide)
-                        Dim file As String = Path.Combine(Path.GetDirectoryName(ide.DTE.Solution.FullName), "VbApp", "Module1.vb")
-                        IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("' Multiply and count", "' <Img SRC=""logo.bmp"">"))
-                        g_objOptions.Bitmaps.Directory = folder
-                    End Sub,
+            Preview(setup,
                     Sub()
-                        Dim page As Integer = FindText("Return Value * Factor")
+                        Dim page As Integer = FindText("return a + b;")
                         Dim width As Integer = PixelsToTwips(48, enDirections.DIRECTION_X)
                         Assert.Single(Items("P"), Function(i) i(0) = page AndAlso i(3) = width AndAlso i(4) = PixelsToTwips(24, enDirections.DIRECTION_Y))
                     End Sub)
+            Preview(setup, Sub() Assert.Contains("<img src=""" & folder & "\logo.bmp"">", IO.File.ReadAllText(exported)), enOutputType.otExport)
         Finally
+            If exported IsNot Nothing Then IO.File.Delete(exported)
             Directory.Delete(folder, True)
         End Try
+    End Sub
+
+    ' Writes Basic lines on a preview's printer as the statement writer does: the indent, the
+    ' connection analysis at the first keyword, the line, then the finished lines drawn.
+    ' "<NewPage>" starts a new page.
+    Private Shared Sub BasicLines(check As Action, ParamArray lines As String())
+        Dim ide As IdeHost.Ide = StartIde()
+        Dim preview As New frmPreview
+        Try
+            g_objOptions.ConnectingLines.Color = LineColor
+            g_objCodeProcessor.InitialisePrinter(preview.vsPrinter, False)
+            g_vsPrinter.StartDoc()
+            For Each text As String In lines
+                If text = "<NewPage>" Then
+                    g_vsPrinter.NewPage()
+                Else
+                    Dim tokens As New ArrayList
+                    g_objCodeProcessor.ParseBasicStatement(text & vbCr, tokens, False)
+                    g_vsPrinter.CtlText = Space(text.Length - text.TrimStart().Length)
+                    g_objDrawConnections.AnalyseVBStatementForConnections(text, tokens, False)
+                    g_vsPrinter.Paragraph = text.TrimStart()
+                    g_objDrawConnections.DrawConnections(clsDrawConnections.ConnectionReasons.CLOSED_CONNECTIONS)
+                End If
+            Next
+            check()
+        Finally
+            g_objDrawConnections.UnstackAll()
+            g_vsPrinter.KillDoc()
+            preview.Dispose()
+            StopIde(ide)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BasicBlocksNestAndBreakAroundTheirMiddleKeyword()
+        BasicLines(Sub()
+                       Dim lines As List(Of Double()) = ConnectingLines()
+                       Assert.Equal(3, lines.Count)
+                       Dim outer As Double()() = lines.Where(Function(l) l(1) = lines.Min(Function(m) m(1))).OrderBy(Function(l) l(2)).ToArray()
+                       ' The If line stops above its Else and goes on below it; the For line is further in.
+                       Assert.Equal(2, outer.Length)
+                       Assert.True(outer(0)(2) + outer(0)(4) < outer(1)(2))
+                       Assert.True(lines.Max(Function(l) l(1)) > outer(0)(1))
+                   End Sub,
+                   "If a Then", "    For i = 1 To 2", "        x = i", "    Next", "Else", "    c = 1", "End If")
+    End Sub
+
+    <Fact>
+    Public Sub BasicBlockGoesOnOverAPageBreakAndOneLineIfsOpenNone()
+        BasicLines(Sub()
+                       Dim lines As List(Of Double()) = ConnectingLines()
+                       Assert.Equal(2, lines.Count)
+                       Assert.Equal({1.0, 2.0}, lines.Select(Function(l) l(0)))
+                       Assert.Equal(lines(0)(1), lines(1)(1))
+                       Assert.Equal(CDbl(g_vsPrinter.PageHeight) - CDbl(g_vsPrinter.MarginBottom), lines(0)(2) + lines(0)(4))
+                       Assert.Equal(CDbl(g_vsPrinter.MarginTop), lines(1)(2))
+                   End Sub,
+                   "If b Then c = 1", "If a Then", "    c = 1", "<NewPage>", "    c = 2", "End If")
     End Sub
 
 End Class

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports VSNetcodePrint2003
 
-''' <summary>The Options dialog, opened from the menu: load and save through the form, Reset, the joined events.</summary>
+''' <summary>The Options dialog: load and save through the form opened from the menu, Reset, the joined events.</summary>
 Public Class OptionsDialogTests
 
     ' Clicks Options and runs Act once on the dialog; the watcher closes it afterwards unless Act pressed OK.
@@ -67,7 +67,7 @@ Public Class OptionsDialogTests
     End Sub
 
     <Fact>
-    Public Sub ResetBringsBackTheShippedDefaultsAndKeepsTheRegistration()
+    Public Sub ResetBringsBackTheShippedDefaultsAndTheTreeShowsEachTab()
         Dim ide As IdeHost.Ide = StartIde()
         Try
             g_objOptions.PageLayout.MarginLeft = 2.5
@@ -77,6 +77,11 @@ Public Class OptionsDialogTests
             WithOptionsDialog(ide, Sub(f)
                                        f.cmdResetDefaults.PerformClick()
                                        shown = f.txtLeftMargin.Value
+                                       ' Each tab is reached from its node of the tree, and the tree follows the tab.
+                                       f.trwOptions.SelectedNode = f.trwOptions.Nodes("tbMain_PageMargins")
+                                       Assert.Same(f.tbMain_PageMargins, f.tbMain.SelectedTab)
+                                       f.tbMain.SelectedTab = f.tbMain_Fonts
+                                       Assert.Equal("tbMain_Fonts", f.trwOptions.SelectedNode.Name)
                                    End Sub)
             Dim defaults As New clsOptions
             Assert.True(defaults.LoadOptions(Path.Combine(OutDir, "config", "defaults.xml"), True))
@@ -97,42 +102,37 @@ Public Class OptionsDialogTests
             g_objOptions.LineNumbers.ResetOn = enResetLineNumber.RESET_LINE_NUMBER_START_OF_PROCEDURE
             g_objOptions.Header.Left = "Sample header"
             g_objOptions.Footer.Right = "Sample footer"
-            WithOptionsDialog(ide, Sub(f)
-                                       ' A divider change redraws the sample: lines numbered from 1, the page's header and footer.
-                                       g_LineNumber = 50
-                                       f.lstDividerFor.SelectedIndex = 0
-                                       f.rbtnDividerNone.Checked = True
-                                       Assert.Equal(enDividerKind.DIVIDER_NONE, g_objOptions.Dividers(enDividers.PROCEDURES).Kind)
-                                       Assert.Equal(1, f.vsPrinter.get_FindText("00001"))
-                                       Assert.Equal(1, f.vsPrinter.get_FindText("Public Function Add(ByVal a As Integer"))
-                                       Assert.Equal(0, f.vsPrinter.get_FindText("00050"))
-                                       Assert.Equal(1, f.vsPrinter.get_FindText("Sample header"))
-                                       Assert.Equal(1, f.vsPrinter.get_FindText("Sample footer"))
+            ' On the form OnConnection made (not shown), so each redraw of the sample runs to its end.
+            Dim f As frmOptions = g_frmOptions
+            ' A divider change redraws the sample: lines numbered from 1, the page's header and footer.
+            g_LineNumber = 50
+            f.lstDividerFor.SelectedIndex = 0
+            f.rbtnDividerNone.Checked = True
+            Assert.Equal(enDividerKind.DIVIDER_NONE, g_objOptions.Dividers(enDividers.PROCEDURES).Kind)
+            Assert.Equal(1, f.vsPrinter.get_FindText("00001"))
+            Assert.Equal(1, f.vsPrinter.get_FindText("Public Function Add(ByVal a As Integer"))
+            Assert.Equal(0, f.vsPrinter.get_FindText("00050"))
+            Assert.Equal(1, f.vsPrinter.get_FindText("Sample header"))
+            Assert.Equal(1, f.vsPrinter.get_FindText("Sample footer"))
 
-                                       f.trwOptions.SelectedNode = f.trwOptions.Nodes("tbMain_Watermark")
-                                       Assert.Same(f.tbMain_Watermark, f.tbMain.SelectedTab)
-                                       f.tbMain.SelectedTab = f.tbMain_Fonts
-                                       Assert.Equal("tbMain_Fonts", f.trwOptions.SelectedNode.Name)
+            f.optCSharpIndentStyleNone.Checked = True
+            f.optCSharpIndentStyleSmart.Checked = True
+            f.txtBasicIndentSize.Value = 7
+            f.txtJSharpTabSize.Value = 6
+            Assert.Equal(EnvDTE.vsIndentStyle.vsIndentStyleSmart, g_objOptions.CSharpIndentStyle)
+            Assert.Equal(7, g_objOptions.BasicIndentSize)
+            Assert.Equal(6, g_objOptions.JSharpTabSize)
 
-                                       f.optCSharpIndentStyleNone.Checked = True
-                                       f.optCSharpIndentStyleSmart.Checked = True
-                                       f.txtBasicIndentSize.Value = 7
-                                       f.txtJSharpTabSize.Value = 6
-                                       Assert.Equal(EnvDTE.vsIndentStyle.vsIndentStyleSmart, g_objOptions.CSharpIndentStyle)
-                                       Assert.Equal(7, g_objOptions.BasicIndentSize)
-                                       Assert.Equal(6, g_objOptions.JSharpTabSize)
+            f.txtCoversheetFileName.Text = "cover.rtf"
+            Raise(f.txtCoversheetFileName, "OnLeave", EventArgs.Empty)
+            f.txtWatermarkBitmapFile.Text = "mark.bmp"
+            Raise(f.txtWatermarkBitmapFile, "OnLeave", EventArgs.Empty)
+            Assert.Equal("cover.rtf", g_objOptions.General.CoverSheetFileName)
+            Assert.Equal("mark.bmp", g_objOptions.General.WatermarkBitmapFile)
 
-                                       f.txtCoversheetFileName.Text = "cover.rtf"
-                                       Raise(f.txtCoversheetFileName, "OnLeave", EventArgs.Empty)
-                                       f.txtWatermarkBitmapFile.Text = "mark.bmp"
-                                       Raise(f.txtWatermarkBitmapFile, "OnLeave", EventArgs.Empty)
-                                       Assert.Equal("cover.rtf", g_objOptions.General.CoverSheetFileName)
-                                       Assert.Equal("mark.bmp", g_objOptions.General.WatermarkBitmapFile)
-
-                                       Raise(f.tbAlignment, "OnButtonClick", New ToolBarButtonClickEventArgs(f.tbRightAlignBitmap))
-                                       Assert.Equal("Right", g_objOptions.Bitmaps.Alignment)
-                                       Assert.True(f.tbRightAlignBitmap.Pushed And Not f.tbLeftAlignBitmap.Pushed)
-                                   End Sub)
+            Raise(f.tbAlignment, "OnButtonClick", New ToolBarButtonClickEventArgs(f.tbRightAlignBitmap))
+            Assert.Equal("Right", g_objOptions.Bitmaps.Alignment)
+            Assert.True(f.tbRightAlignBitmap.Pushed And Not f.tbLeftAlignBitmap.Pushed)
         Finally
             StopIde(ide)
         End Try
