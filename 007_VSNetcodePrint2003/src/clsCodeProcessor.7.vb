@@ -652,14 +652,13 @@ Partial Friend Class clsCodeProcessor
 
         Do While lngNewLoc >= 0
 
-            ' This overload searches from the start of the text each time and selects the match.
+            ' This overload searches from the start of the text each time.
             ' The loop therefore ends only once no occurrence remains.
             lngNewLoc = ctrl.Find(FindString, RichTextBoxFinds.None)
 
             If lngNewLoc >= 0 Then
 
-                ' Assigning SelectedText replaces the current selection, which is the match just
-                ' found (selected here too: Mono's Find does not select it).
+                ' The match just found is selected, and assigning SelectedText replaces it.
                 ctrl.Select(lngNewLoc, FindString.Length)
                 ctrl.SelectedText = ReplaceString
 

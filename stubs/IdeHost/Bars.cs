@@ -51,7 +51,7 @@ namespace IdeHost
         string name;
         public Bar(Bars owner, string name, MsoBarPosition position) { Owner = owner; this.name = name; Position = position; Ctls = new Ctls(this); }
         public string Name { get => name; set { name = value; Owner.Dirty = true; } }
-        public string NameLocal { get => Name; set => Name = value; }
+        public string NameLocal { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
         public CommandBarControls Controls => Ctls;
         public bool Visible { get => visible; set { visible = value; Owner.Dirty = true; } }
         public bool Enabled { get; set; } = true;
@@ -106,13 +106,13 @@ namespace IdeHost
         public bool Visible { get => visible; set { visible = value; Touch(); } }
         public bool Enabled { get => enabled; set { enabled = value; Touch(); } }
         public string Parameter { get; set; } = "";
-        public string Tag { get; set; } = "";
+        public string Tag { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
         public string DescriptionText { get; set; } = "";
-        public string OnAction { get; set; } = "";
-        public bool BeginGroup { get; set; }
+        public string OnAction { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
+        public bool BeginGroup { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
         public int Width { get; set; }
         public int Height { get; set; }
-        public int Id => 1;
+        public int Id => throw new NotImplementedException();
         public int Index => Owner.List.IndexOf(this) + 1;
         public CommandBar Parent => Owner.Bar;
         public void Delete(object Temporary = null) { Owner.List.Remove(this); Touch(); }
@@ -127,8 +127,8 @@ namespace IdeHost
     {
         public Btn(Ctls owner) : base(owner, MsoControlType.msoControlButton) { }
         public int FaceId { get; set; }
-        public MsoButtonState State { get; set; }
-        public MsoButtonStyle Style { get; set; } = MsoButtonStyle.msoButtonAutomatic;
+        public MsoButtonState State { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
+        public MsoButtonStyle Style { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
         public event _CommandBarButtonEvents_ClickEventHandler Click;
         public override void Execute()
         {
@@ -145,15 +145,15 @@ namespace IdeHost
         public Combo(Ctls owner, MsoControlType type) : base(owner, type) { }
         public MsoComboStyle Style { get; set; }
         public int DropDownWidth { get; set; }
-        public int DropDownLines { get; set; }
-        public int ListCount => Items.Count;
-        public string get_List(int Index) => Items[Index - 1];
+        public int DropDownLines { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
+        public int ListCount => throw new NotImplementedException();
+        public string get_List(int Index) => throw new NotImplementedException();
         public void AddItem(string Text, object Index = null)
         {
             if (Index == null || Index == System.Type.Missing) Items.Add(Text); else Items.Insert(Convert.ToInt32(Index) - 1, Text);
             Owner.Bar.Owner.Dirty = true;
         }
-        public void RemoveItem(int Index) { Items.RemoveAt(Index - 1); Owner.Bar.Owner.Dirty = true; }
+        public void RemoveItem(int Index) => throw new NotImplementedException();
         public void Clear() { Items.Clear(); text = ""; Owner.Bar.Owner.Dirty = true; }
         public int ListIndex { get => Items.IndexOf(text) + 1; set => text = value >= 1 && value <= Items.Count ? Items[value - 1] : ""; }
         public string Text { get => text; set => text = value ?? ""; }

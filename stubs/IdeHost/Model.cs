@@ -37,40 +37,29 @@ namespace IdeHost
         public string Language => Vb ? CodeModelLanguageConstants.vsCMLanguageVB : CodeModelLanguageConstants.vsCMLanguageCSharp;
         public CodeElements CodeElements => top;
 
-        // The innermost element of the kind asked for that holds the point, or Nothing.
-        internal CodeElement At(int line, int col, vsCMElement scope)
-        {
-            int off = Text.Offset(line, col);
-            Elem found = null;
-            void Walk(Elems list) { foreach (Elem e in list) if (e.Start <= off && off <= e.End) { if (e.Kind == scope) found = e; Walk(e.Kids); } }
-            Walk(top);
-            return found;
-        }
-
         void Add(IEnumerable<SyntaxNode> nodes, Elem parent, Elems into)
         {
             foreach (var n in nodes)
             {
                 IEnumerable<SyntaxNode> members = null;
-                SyntaxTokenList mods = default;
                 var made = new List<Elem>();
                 switch (n)
                 {
                     case VBS.NamespaceBlockSyntax x: made.Add(new ElemNamespace(x.NamespaceStatement.Name.ToString())); members = x.Members; break;
-                    case VBS.ModuleBlockSyntax x: made.Add(new ElemClass(vsCMElement.vsCMElementModule, x.BlockStatement.Identifier.Text)); members = x.Members; mods = x.BlockStatement.Modifiers; break;
-                    case VBS.ClassBlockSyntax x: made.Add(new ElemClass(vsCMElement.vsCMElementClass, x.BlockStatement.Identifier.Text)); members = x.Members; mods = x.BlockStatement.Modifiers; break;
-                    case VBS.StructureBlockSyntax x: made.Add(new ElemStruct(x.BlockStatement.Identifier.Text)); members = x.Members; mods = x.BlockStatement.Modifiers; break;
-                    case VBS.InterfaceBlockSyntax x: made.Add(new ElemInterface(x.BlockStatement.Identifier.Text)); members = x.Members; mods = x.BlockStatement.Modifiers; break;
-                    case VBS.EnumBlockSyntax x: made.Add(new ElemEnum(x.EnumStatement.Identifier.Text)); members = x.Members; mods = x.EnumStatement.Modifiers; break;
+                    case VBS.ModuleBlockSyntax x: made.Add(new ElemClass(vsCMElement.vsCMElementModule, x.BlockStatement.Identifier.Text)); members = x.Members; break;
+                    case VBS.ClassBlockSyntax x: made.Add(new ElemClass(vsCMElement.vsCMElementClass, x.BlockStatement.Identifier.Text)); members = x.Members; break;
+                    case VBS.StructureBlockSyntax x: made.Add(new ElemStruct(x.BlockStatement.Identifier.Text)); members = x.Members; break;
+                    case VBS.InterfaceBlockSyntax x: made.Add(new ElemInterface(x.BlockStatement.Identifier.Text)); members = x.Members; break;
+                    case VBS.EnumBlockSyntax x: made.Add(new ElemEnum(x.EnumStatement.Identifier.Text)); members = x.Members; break;
                     case VBS.EnumMemberDeclarationSyntax x: made.Add(new ElemVariable(x.Identifier.Text, "")); break;
-                    case VBS.PropertyBlockSyntax x: made.Add(VbProperty(x.PropertyStatement)); mods = x.PropertyStatement.Modifiers; break;
-                    case VBS.PropertyStatementSyntax x: made.Add(VbProperty(x)); mods = x.Modifiers; break;
-                    case VBS.MethodBlockBaseSyntax x when !(x is VBS.AccessorBlockSyntax): made.Add(VbFunction(x.BlockStatement)); mods = x.BlockStatement.Modifiers; break;
-                    case VBS.MethodStatementSyntax x: made.Add(VbFunction(x)); mods = x.Modifiers; break;
-                    case VBS.DeclareStatementSyntax x: made.Add(VbFunction(x)); mods = x.Modifiers; break;
+                    case VBS.PropertyBlockSyntax x: made.Add(VbProperty(x.PropertyStatement)); break;
+                    case VBS.PropertyStatementSyntax x: made.Add(VbProperty(x)); break;
+                    case VBS.MethodBlockBaseSyntax x when !(x is VBS.AccessorBlockSyntax): made.Add(VbFunction(x.BlockStatement)); break;
+                    case VBS.MethodStatementSyntax x: made.Add(VbFunction(x)); break;
+                    case VBS.DeclareStatementSyntax x: made.Add(VbFunction(x)); break;
                     case VBS.FieldDeclarationSyntax x:
                         foreach (var d in x.Declarators) foreach (var name in d.Names) made.Add(new ElemVariable(name.Identifier.Text, VbType(d.AsClause)));
-                        mods = x.Modifiers; break;
+                        break;
                     case CSS.BaseNamespaceDeclarationSyntax x: made.Add(new ElemNamespace(x.Name.ToString())); members = x.Members; break;
                     case CSS.ClassDeclarationSyntax x: made.Add(new ElemClass(vsCMElement.vsCMElementClass, x.Identifier.Text)); members = x.Members; break;
                     case CSS.StructDeclarationSyntax x: made.Add(new ElemStruct(x.Identifier.Text)); members = x.Members; break;
@@ -85,12 +74,11 @@ namespace IdeHost
                     case CSS.IndexerDeclarationSyntax x: made.Add(new ElemProperty("this", x.Type.ToString())); break;
                     case CSS.FieldDeclarationSyntax x: foreach (var v in x.Declaration.Variables) made.Add(new ElemVariable(v.Identifier.Text, x.Declaration.Type.ToString())); break;
                 }
-                if (n is CSS.MemberDeclarationSyntax m) mods = m.Modifiers;
                 foreach (var e in made)
                 {
-                    e.Init(this, parent, into, n.Span, new HashSet<string>(mods.Select(t => t.Text.ToLowerInvariant())));
+                    e.Init(this, parent, into, n.Span);
                     into.Add(e);
-                    if (e is ElemFunction f) foreach (var (p, span) in f.Spans) { p.Init(this, f, f.Params, span, new HashSet<string>()); f.Params.Add(p); }
+                    if (e is ElemFunction f) foreach (var (p, span) in f.Spans) { p.Init(this, f, f.Params, span); f.Params.Add(p); }
                     if (members != null) Add(members, e, e.Kids);
                 }
             }
@@ -145,12 +133,11 @@ namespace IdeHost
         internal Elems Coll;
         internal readonly Elems Kids;
         internal int Start, End;
-        HashSet<string> mods;
         readonly string name;
         public Elem(vsCMElement kind, string name) { Kind = kind; this.name = name; Kids = new Elems(this); }
-        internal void Init(Model m, object parent, Elems coll, Microsoft.CodeAnalysis.Text.TextSpan span, HashSet<string> modifiers)
+        internal void Init(Model m, object parent, Elems coll, Microsoft.CodeAnalysis.Text.TextSpan span)
         {
-            M = m; ParentObj = parent ?? m; Coll = coll; Start = span.Start; End = span.End; mods = modifiers;
+            M = m; ParentObj = parent ?? m; Coll = coll; Start = span.Start; End = span.End;
         }
         public vsCMElement Kind { get; }
         public string Name { get => name; set => throw new NotSupportedException("The stand-in does not edit code"); }
@@ -160,31 +147,17 @@ namespace IdeHost
         public CodeElements Collection => Coll;
         public object Parent => ParentObj;
         public bool IsCodeType => this is CodeType;
-        public vsCMInfoLocation InfoLocation => vsCMInfoLocation.vsCMInfoLocationProject;
-        public CodeElements Children => Kids;
+        public vsCMInfoLocation InfoLocation => throw new NotImplementedException();
+        public CodeElements Children => throw new NotImplementedException();
         public CodeElements Members => Kids;
         public string Language => M.Language;
         public TextPoint StartPoint => new Pt(M.Text, Start);
         public TextPoint EndPoint => new Pt(M.Text, End);
-        public TextPoint GetStartPoint(vsCMPart Part = vsCMPart.vsCMPartWholeWithAttributes) => StartPoint;
+        public TextPoint GetStartPoint(vsCMPart Part = vsCMPart.vsCMPartWholeWithAttributes) => throw new NotImplementedException();
         public TextPoint GetEndPoint(vsCMPart Part = vsCMPart.vsCMPartWholeWithAttributes) => EndPoint;
-        public CodeNamespace Namespace { get { for (var p = ParentObj as Elem; p != null; p = p.ParentObj as Elem) if (p is CodeNamespace n) return n; return null; } }
-        public bool IsShared { get => mods.Contains("shared") || mods.Contains("static"); set => throw new NotSupportedException(); }
-        public vsCMAccess Access
-        {
-            get
-            {
-                bool prot = mods.Contains("protected"), proj = mods.Contains("friend") || mods.Contains("internal");
-                if (mods.Contains("private")) return vsCMAccess.vsCMAccessPrivate;
-                if (prot && proj) return vsCMAccess.vsCMAccessProjectOrProtected;
-                if (prot) return vsCMAccess.vsCMAccessProtected;
-                if (proj) return vsCMAccess.vsCMAccessProject;
-                if (mods.Contains("public") || ParentObj is CodeInterface || ParentObj is CodeEnum) return vsCMAccess.vsCMAccessPublic;
-                if (this is CodeType) return vsCMAccess.vsCMAccessProject;
-                return M.Vb && !(this is CodeVariable) ? vsCMAccess.vsCMAccessPublic : vsCMAccess.vsCMAccessPrivate;
-            }
-            set => throw new NotSupportedException();
-        }
+        public CodeNamespace Namespace => throw new NotImplementedException();
+        public bool IsShared { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
+        public vsCMAccess Access { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
     }
 
     public partial class Typed : Elem
@@ -200,7 +173,7 @@ namespace IdeHost
         public object Parent { get; }
         public DTE DTE => ((Elem)Parent).DTE;
         public string AsString { get; }
-        public string AsFullName => AsString;
+        public string AsFullName => throw new NotImplementedException();
     }
 
     public partial class ElemNamespace : Elem, CodeNamespace { public ElemNamespace(string name) : base(vsCMElement.vsCMElementNamespace, name) { } }

@@ -1,4 +1,4 @@
-// Members of the EnvDTE / CommandBars interfaces that the add-in never calls: the stand-in does not do them.
+// Stand-in for the IDE (EnvDTE / CommandBars): the members the add-in never calls, which throw NotImplementedException.
 using System;
 using System.Collections;
 using EnvDTE;

@@ -126,7 +126,7 @@ namespace IdeHost
         public DTE DTE => Sln.Dte;
         public Projects Collection => Sln;
         public ProjectItems ProjectItems => Items;
-        public ProjectItem ParentProjectItem => null;
+        public ProjectItem ParentProjectItem => throw new NotImplementedException();
     }
 
     [DefaultMember("Item")]
@@ -176,10 +176,10 @@ namespace IdeHost
         public Project ContainingProject => collection.ContainingProject;
         public DTE DTE => collection.DTE;
         public Document Document => IsFolder ? null : doc ?? (doc = new Doc((Dte)DTE, this, Path));
-        public bool get_IsOpen(string ViewKind = "{FFFFFFFF-FFFF-FFFF-FFFF-FFFFFFFFFFFF}") => doc != null;
+        public bool get_IsOpen(string ViewKind = "{FFFFFFFF-FFFF-FFFF-FFFF-FFFFFFFFFFFF}") => throw new NotImplementedException();
         public FileCodeModel FileCodeModel => model ?? (model = Model.For(this));
-        public Project SubProject => null;
-        public object Object => null;
+        public Project SubProject => throw new NotImplementedException();
+        public object Object => throw new NotImplementedException();
     }
 
     // An open file: the text document with its selection (the cursor).
@@ -236,7 +236,7 @@ namespace IdeHost
         public DTE DTE { get; }
         public DTE Parent => DTE;
         public int Count => list.Count;
-        public bool MultiSelect => false;
+        public bool MultiSelect => throw new NotImplementedException();
         public SelectedItem Item(object index) => list[Convert.ToInt32(index) - 1];
         public IEnumerator GetEnumerator() => list.GetEnumerator();
     }
@@ -257,12 +257,12 @@ namespace IdeHost
         public DTE DTE { get; }
         public DTE Parent => DTE;
         public bool IsOpen { get; private set; }
-        public bool IsStrict { get; private set; }
-        public bool IsAborted { get; private set; }
+        public bool IsStrict => throw new NotImplementedException();
+        public bool IsAborted => throw new NotImplementedException();
         // Nothing here edits a document (SmartFormat leaves the text as it is), so there is nothing to undo.
-        public void Open(string Name, bool Strict = false) { if (IsOpen) throw new InvalidOperationException("Undo context already open"); IsOpen = true; IsStrict = Strict; IsAborted = false; }
+        public void Open(string Name, bool Strict = false) { if (IsOpen) throw new InvalidOperationException("Undo context already open"); IsOpen = true; }
         public void Close() => IsOpen = false;
-        public void SetAborted() { IsAborted = true; IsOpen = false; }
+        public void SetAborted() => IsOpen = false;
     }
 
     public partial class AddInObj : AddIn
@@ -271,8 +271,8 @@ namespace IdeHost
         public DTE DTE { get; }
         public string ProgID { get; }
         public string Name => ProgID;
-        public string Guid => Object.GetType().GUID.ToString("B").ToUpperInvariant();
-        public string Description { get; set; } = "";
+        public string Guid => throw new NotImplementedException();
+        public string Description { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
         public object Object { get; set; }
         public bool Connected { get; set; }
         public string SatelliteDllPath { get; }
@@ -281,11 +281,11 @@ namespace IdeHost
     public partial class Evts : Events
     {
         readonly SlnEvents sln = new SlnEvents();
-        readonly ItemEvents items = new ItemEvents(), misc = new ItemEvents();
+        readonly ItemEvents items = new ItemEvents();
         public CommandBarEvents get_CommandBarEvents(object CommandBarControl) { var e = new BarEvents(); ((Ctl)CommandBarControl).Listeners.Add(e); return e; }
         public SolutionEvents SolutionEvents => sln;
         public ProjectItemsEvents SolutionItemsEvents => items;
-        public ProjectItemsEvents MiscFilesEvents => misc;
+        public ProjectItemsEvents MiscFilesEvents => throw new NotImplementedException();
     }
 
     // The folder does not change while the host runs, so these events are never raised.

@@ -53,40 +53,37 @@ namespace IdeHost
         public TextDocument Parent => T;
         public int Line => L0 + 1;
         public int LineCharOffset => Off - T.Starts[L0] + 1;
-        public int AbsoluteCharOffset => Off + 1;
-        public int DisplayColumn
-        {
-            get { int c = 1; for (int i = T.Starts[L0]; i < Off; i++) c = T.S[i] == '\t' ? ((c - 1) / T.TabSize + 1) * T.TabSize + 1 : c + 1; return c; }
-        }
-        public int VirtualCharOffset => LineCharOffset;
-        public int VirtualDisplayColumn => DisplayColumn;
-        public bool AtStartOfDocument => Off == 0;
-        public bool AtEndOfDocument => Off >= T.S.Length;
-        public bool AtStartOfLine => Off == T.Starts[L0];
-        public bool AtEndOfLine => Off == T.LineEnd(L0);
-        public int LineLength => T.LineEnd(L0) - T.Starts[L0];
-        public bool EqualTo(TextPoint Point) => Off == ((Pt)Point).Off;
-        public bool LessThan(TextPoint Point) => Off < ((Pt)Point).Off;
-        public bool GreaterThan(TextPoint Point) => Off > ((Pt)Point).Off;
+        public int AbsoluteCharOffset => throw new NotImplementedException();
+        public int DisplayColumn => throw new NotImplementedException();
+        public int VirtualCharOffset => throw new NotImplementedException();
+        public int VirtualDisplayColumn => throw new NotImplementedException();
+        public bool AtStartOfDocument => throw new NotImplementedException();
+        public bool AtEndOfDocument => throw new NotImplementedException();
+        public bool AtStartOfLine => throw new NotImplementedException();
+        public bool AtEndOfLine => throw new NotImplementedException();
+        public int LineLength => throw new NotImplementedException();
+        public bool EqualTo(TextPoint Point) => throw new NotImplementedException();
+        public bool LessThan(TextPoint Point) => throw new NotImplementedException();
+        public bool GreaterThan(TextPoint Point) => throw new NotImplementedException();
         public EditPoint CreateEditPoint() => new Pt(T, Off);
-        public CodeElement get_CodeElement(vsCMElement Scope) => (T.Doc.Item?.FileCodeModel as Model)?.At(Line, LineCharOffset, Scope);
-        public void CharLeft(int Count = 1) => Off = Step(Off, -Count);
-        public void CharRight(int Count = 1) => Off = Step(Off, Count);
+        public CodeElement get_CodeElement(vsCMElement Scope) => throw new NotImplementedException();
+        public void CharLeft(int Count = 1) => throw new NotImplementedException();
+        public void CharRight(int Count = 1) => throw new NotImplementedException();
         internal int Step(int off, int n)    // a line break counts as one character
         {
             for (; n > 0 && off < T.S.Length; n--) off += T.S[off] == '\r' && off + 1 < T.S.Length && T.S[off + 1] == '\n' ? 2 : 1;
             for (; n < 0 && off > 0; n++) off -= T.S[off - 1] == '\n' && off > 1 && T.S[off - 2] == '\r' ? 2 : 1;
             return off;
         }
-        public void StartOfLine() => Off = T.Starts[L0];
-        public void EndOfLine() => Off = T.LineEnd(L0);
-        public void StartOfDocument() => Off = 0;
-        public void EndOfDocument() => Off = T.S.Length;
-        public void LineUp(int Count = 1) => Off = T.Offset(Line - Count, LineCharOffset);
-        public void LineDown(int Count = 1) => Off = T.Offset(Line + Count, LineCharOffset);
-        public void MoveToPoint(TextPoint Point) => Off = ((Pt)Point).Off;
+        public void StartOfLine() => throw new NotImplementedException();
+        public void EndOfLine() => throw new NotImplementedException();
+        public void StartOfDocument() => throw new NotImplementedException();
+        public void EndOfDocument() => throw new NotImplementedException();
+        public void LineUp(int Count = 1) => throw new NotImplementedException();
+        public void LineDown(int Count = 1) => throw new NotImplementedException();
+        public void MoveToPoint(TextPoint Point) => throw new NotImplementedException();
         public void MoveToLineAndOffset(int Line, int Offset) => Off = T.Offset(Line, Offset);
-        public void MoveToAbsoluteOffset(int Offset) => Off = Math.Max(0, Math.Min(Offset - 1, T.S.Length));
+        public void MoveToAbsoluteOffset(int Offset) => throw new NotImplementedException();
         public string GetText(object PointOrCount)
         {
             int other = PointOrCount is Pt p ? p.Off : Step(Off, Convert.ToInt32(PointOrCount));
@@ -113,40 +110,35 @@ namespace IdeHost
         public DTE DTE => T.DTE;
         public TextDocument Parent => T;
         public VirtualPoint ActivePoint => active;
-        public VirtualPoint AnchorPoint => anchor;
+        public VirtualPoint AnchorPoint => throw new NotImplementedException();
         public VirtualPoint TopPoint => Top;
         public VirtualPoint BottomPoint => Bottom;
-        public int TopLine => Top.Line;
-        public int BottomLine => Bottom.Line;
+        public int TopLine => throw new NotImplementedException();
+        public int BottomLine => throw new NotImplementedException();
         public int CurrentLine => active.Line;
         public int CurrentColumn => active.LineCharOffset;
-        public int AnchorColumn => anchor.LineCharOffset;
+        public int AnchorColumn => throw new NotImplementedException();
         public bool IsEmpty => anchor.Off == active.Off;
-        public bool IsActiveEndGreater => active.Off > anchor.Off;
+        public bool IsActiveEndGreater => throw new NotImplementedException();
         public string Text { get => Top.GetText(Bottom); set => throw new NotSupportedException("The stand-in does not edit text"); }
-        public void CharLeft(bool Extend = false, int Count = 1) => Move(p => p.CharLeft(Count), Extend);
-        public void CharRight(bool Extend = false, int Count = 1) => Move(p => p.CharRight(Count), Extend);
-        public void LineUp(bool Extend = false, int Count = 1) => Move(p => p.LineUp(Count), Extend);
-        public void LineDown(bool Extend = false, int Count = 1) => Move(p => p.LineDown(Count), Extend);
-        public void StartOfLine(vsStartOfLineOptions Where = vsStartOfLineOptions.vsStartOfLineOptionsFirstColumn, bool Extend = false) => Move(p => p.StartOfLine(), Extend);
-        public void EndOfLine(bool Extend = false) => Move(p => p.EndOfLine(), Extend);
-        public void StartOfDocument(bool Extend = false) => Move(p => p.StartOfDocument(), Extend);
-        public void EndOfDocument(bool Extend = false) => Move(p => p.EndOfDocument(), Extend);
-        public void MoveToPoint(TextPoint Point, bool Extend = false) => Move(p => p.MoveToPoint(Point), Extend);
+        public void CharLeft(bool Extend = false, int Count = 1) => throw new NotImplementedException();
+        public void CharRight(bool Extend = false, int Count = 1) => throw new NotImplementedException();
+        public void LineUp(bool Extend = false, int Count = 1) => throw new NotImplementedException();
+        public void LineDown(bool Extend = false, int Count = 1) => throw new NotImplementedException();
+        public void StartOfLine(vsStartOfLineOptions Where = vsStartOfLineOptions.vsStartOfLineOptionsFirstColumn, bool Extend = false) => throw new NotImplementedException();
+        public void EndOfLine(bool Extend = false) => throw new NotImplementedException();
+        public void StartOfDocument(bool Extend = false) => throw new NotImplementedException();
+        public void EndOfDocument(bool Extend = false) => throw new NotImplementedException();
+        public void MoveToPoint(TextPoint Point, bool Extend = false) => throw new NotImplementedException();
         public void MoveToLineAndOffset(int Line, int Offset, bool Extend = false) => Move(p => p.MoveToLineAndOffset(Line, Offset), Extend);
-        public void MoveToAbsoluteOffset(int Offset, bool Extend = false) => Move(p => p.MoveToAbsoluteOffset(Offset), Extend);
-        public void MoveTo(int Line, int Column, bool Extend = false) => MoveToLineAndOffset(Line, Column, Extend);
-        public void GotoLine(int Line, bool Select = false)
-        {
-            MoveToLineAndOffset(Line, 1);
-            if (Select) Move(NextLine, true);
-        }
-        static void NextLine(Pt p) { int l = p.Line; p.LineDown(); if (p.Line == l) p.EndOfLine(); else p.StartOfLine(); }
-        public void SelectLine() { StartOfLine(); Move(NextLine, true); }
-        public void SelectAll() { StartOfDocument(); EndOfDocument(true); }
-        public void Collapse() => anchor.Off = active.Off;
-        public void Cancel() => Collapse();
-        public void SwapAnchor() { int a = anchor.Off; anchor.Off = active.Off; active.Off = a; }
+        public void MoveToAbsoluteOffset(int Offset, bool Extend = false) => throw new NotImplementedException();
+        public void MoveTo(int Line, int Column, bool Extend = false) => throw new NotImplementedException();
+        public void GotoLine(int Line, bool Select = false) => throw new NotImplementedException();
+        public void SelectLine() => throw new NotImplementedException();
+        public void SelectAll() => throw new NotImplementedException();
+        public void Collapse() => throw new NotImplementedException();
+        public void Cancel() => throw new NotImplementedException();
+        public void SwapAnchor() => throw new NotImplementedException();
         public void SmartFormat() { }
     }
 }

@@ -59,13 +59,13 @@ namespace IdeHost
         public int Top { get => Form.Top; set => Form.Top = value; }
         public int Width { get => Form.Width; set => Form.Width = value; }
         public int Height { get => Form.Height; set => Form.Height = value; }
-        public bool IsFloating { get; set; } = true;
-        public bool Linkable { get; set; }
+        public bool IsFloating { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
+        public bool Linkable { get => throw new NotImplementedException(); set => throw new NotImplementedException(); }
         public vsWindowType Type => vsWindowType.vsWindowTypeToolWindow;
-        public object TabPicture { get; private set; }
-        public void SetTabPicture(object Picture) => TabPicture = Picture;
+        public object TabPicture => throw new NotImplementedException();
+        public void SetTabPicture(object Picture) => throw new NotImplementedException();
         public void Activate() { Form.Show(); Form.Activate(); }
-        public void SetFocus() => Activate();
+        public void SetFocus() => throw new NotImplementedException();
         public void Close(vsSaveChanges SaveChanges = vsSaveChanges.vsSaveChangesNo) { owner.List.Remove(this); Form.Dispose(); }
     }
 

@@ -137,8 +137,8 @@ namespace VSPrinterStandIn {
         // ---- page layout ----
         public double PageWidth { get { return orientation == OrientationSettings.orLandscape ? paperH : paperW; } set { throw NI(); } }
         public double PageHeight { get { return orientation == OrientationSettings.orLandscape ? paperW : paperH; } set { throw NI(); } }
-        public float PaperWidth { get { return paperW; } set { paperW = value; } }
-        public float PaperHeight { get { return paperH; } set { paperH = value; } }
+        public float PaperWidth { get { throw NI(); } set { throw NI(); } }
+        public float PaperHeight { get { throw NI(); } set { throw NI(); } }
         public OrientationSettings Orientation { get { return orientation; } set { orientation = value; } }
         public PaperSizeSettings PaperSize {
             get { return paperSize; }
@@ -161,12 +161,12 @@ namespace VSPrinterStandIn {
         public object MarginHeader { get { return marginHdr; } set { marginHdr = D(value, marginHdr); } }
         public object MarginFooter { get { return marginFtr; } set { marginFtr = D(value, marginFtr); } }
         public object IndentLeft { get { return indentL; } set { indentL = D(value, 0); } }
-        public object IndentRight { get { return indentR; } set { indentR = D(value, 0); } }
-        public object IndentFirst { get { return indentF; } set { indentF = D(value, 0); } }
-        public object SpaceBefore { get { return spaceB; } set { spaceB = D(value, 0); } }
+        public object IndentRight { get { throw NI(); } set { throw NI(); } }
+        public object IndentFirst { get { throw NI(); } set { throw NI(); } }
+        public object SpaceBefore { get { throw NI(); } set { throw NI(); } }
         public object SpaceAfter { get { return spaceA; } set { spaceA = D(value, 0); } }
         public object LineSpacing { get { return lineSpacing; } set { lineSpacing = D(value, 100); } }
-        public object ColumnSpacing { get { return colSpacing; } set { colSpacing = D(value, colSpacing); } }
+        public object ColumnSpacing { get { throw NI(); } set { throw NI(); } }
         public short Columns { get { return columns; } set { columns = Math.Max((short)1, value); column = Math.Min(column, columns); } }
         public short CurrentColumn { get { return (short)column; } set { column = Math.Max(1, Math.Min(value, (int)columns)); } }
         public short CurrentLine { get; set; }
@@ -464,8 +464,8 @@ namespace VSPrinterStandIn {
         public PrintQualitySettings PrintQuality { get; set; }
         public ColorModeSettings ColorMode { get; set; }
         public DuplexSettings Duplex { get; set; }
-        public TrueTypeSettings TrueType { get; set; }
-        public CollateSettings Collate { get; set; }
+        public TrueTypeSettings TrueType { get { throw NI(); } set { throw NI(); } }
+        public CollateSettings Collate { get { throw NI(); } set { throw NI(); } }
         public short ScaleOutput { get; set; }
         public PaperBinSettings PaperBin { get; set; }
 

@@ -78,9 +78,7 @@ Friend Module Previewing
             Return IO.File.ReadAllLines(saved).Skip(1).Select(Function(l) l.Split(ControlChars.Tab)).Where(Function(f) f.Length >= 8).ToList()
         Finally
             IO.File.Delete(saved)
-            For Each f As frmPreview In Application.OpenForms.OfType(Of frmPreview)().ToList()
-                f.Close()
-            Next
+            OutputTests.ClosePreview()
             StopIde(ide)
         End Try
     End Function
