@@ -9,7 +9,7 @@ Public Class DecorationTests
     Shared ReadOnly LineColor As Color = Color.FromArgb(1, 2, 3)
 
     ' Previews the sample solution with the options that Setup sets, then runs Check on it.
-    Private Shared Sub Preview(setup As Action(Of IdeHost.Ide), check As Action, Optional output As enOutputType = enOutputType.otPreview)
+    Friend Shared Sub Preview(setup As Action(Of IdeHost.Ide), check As Action, Optional output As enOutputType = enOutputType.otPreview)
         Dim ide As IdeHost.Ide = StartIde()
         Try
             g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSolution
@@ -152,14 +152,7 @@ Public Class DecorationTests
                 Dim file As String = Path.Combine(Path.GetDirectoryName(ide.DTE.Solution.FullName), "CsApp", "Program.cs")
                 IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("// add them", "// <Img SRC=""logo.bmp"">"))
                 g_objOptions.Bitmaps.Directory = folder
-                DialogHandler = Sub(f)
-                                    Dim dialog As frmExport = TryCast(f, frmExport)
-                                    If dialog Is Nothing Then Exit Sub
-                                    dialog.rbtnHTMLPlain.Checked = True
-                                    dialog.chkViewExportedFile.Checked = False
-                                    exported = dialog.txtFileName.Text
-                                    dialog.cmdOK.PerformClick()
-                                End Sub
+                OutputTests.AnswerExport(VSPrinter7Lib.ExportFormatSettings.vpxDHTML, Sub(name) exported = name)
             End Sub
         Directory.CreateDirectory(folder)
         Using bmp As New Bitmap(48, 24)

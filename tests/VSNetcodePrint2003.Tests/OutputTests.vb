@@ -6,6 +6,21 @@ Imports VSPrinter7Lib
 Public Class OutputTests
     Const Watermark As String = "Evaluation Version"
 
+    ' Answers the export dialog with the format, no viewer, and hands on the file name it offered.
+    Friend Shared Sub AnswerExport(format As ExportFormatSettings, exported As Action(Of String))
+        DialogHandler = Sub(f)
+                            Dim dialog As frmExport = TryCast(f, frmExport)
+                            If dialog Is Nothing Then Exit Sub
+                            dialog.rbtnPDF.Checked = (format = ExportFormatSettings.vpxPDF)
+                            dialog.rbtnRtf.Checked = (format = ExportFormatSettings.vpxRTF)
+                            dialog.rbtnHTMLPlain.Checked = (format = ExportFormatSettings.vpxDHTML)
+                            dialog.rbtnHTMLPaged.Checked = (format = ExportFormatSettings.vpxPagedDHMTL)
+                            dialog.chkViewExportedFile.Checked = False
+                            exported(dialog.txtFileName.Text)
+                            dialog.cmdOK.PerformClick()
+                        End Sub
+    End Sub
+
     Friend Shared Sub ClosePreview()
         For Each f As Form In Application.OpenForms.OfType(Of frmPreview)().ToArray()
             f.Close()
@@ -123,17 +138,7 @@ Public Class OutputTests
     Public Sub ExportWritesTheChosenFormat(format As ExportFormatSettings, extension As String, expected As String)
         Dim ide As IdeHost.Ide = StartIde()
         Dim exported As String = Nothing
-        DialogHandler = Sub(f)
-                            Dim dialog As frmExport = TryCast(f, frmExport)
-                            If dialog Is Nothing Then Exit Sub
-                            dialog.rbtnPDF.Checked = (format = ExportFormatSettings.vpxPDF)
-                            dialog.rbtnRtf.Checked = (format = ExportFormatSettings.vpxRTF)
-                            dialog.rbtnHTMLPlain.Checked = (format = ExportFormatSettings.vpxDHTML)
-                            dialog.rbtnHTMLPaged.Checked = (format = ExportFormatSettings.vpxPagedDHMTL)
-                            dialog.chkViewExportedFile.Checked = False
-                            exported = dialog.txtFileName.Text
-                            dialog.cmdOK.PerformClick()
-                        End Sub
+        AnswerExport(format, Sub(file) exported = file)
         Try
             g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSolution
             g_objCodeProcessor.OutputSourceCode(enOutputType.otExport, Nothing)

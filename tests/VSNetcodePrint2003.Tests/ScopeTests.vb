@@ -6,15 +6,10 @@ Public Class ScopeTests
 
     ' Previews one scope with the file open and the cursor on the line, then checks the pages.
     Private Shared Sub Preview(scope As enPrintWhat, file As String, line As Integer, check As Action)
-        Dim ide As IdeHost.Ide = StartIde(file, line)
-        Try
-            g_objOptions.General.PrintWhat = scope
-            g_objCodeProcessor.OutputSourceCode(enOutputType.otPreview, Nothing)
-            check()
-        Finally
-            OutputTests.ClosePreview()
-            StopIde(ide)
-        End Try
+        DecorationTests.Preview(Sub(ide)
+                                    ide.Open(file, line)
+                                    g_objOptions.General.PrintWhat = scope
+                                End Sub, check)
     End Sub
 
     Private Shared Function Found(text As String) As Boolean
