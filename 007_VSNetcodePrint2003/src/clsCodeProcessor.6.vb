@@ -366,6 +366,7 @@ Partial Friend Class clsCodeProcessor
                     ' ENTRY POINTS
                     '''''''''''''''''
                     g_CurrentProject = Nothing
+                    g_CurrentProjectItem = Nothing
 
                     g_objTrace.Context = "Start generating preview"
                     ' Every scope below draws into this single document; if none produces output,

@@ -83,7 +83,13 @@ Public Class ScopeTests
 
     <Fact>
     Public Sub DetailsListTheItemsAndMembersInLandscape()
-        Preview(enPrintWhat.pwProjectDetails, "VbApp/Module1.vb", 1,
+        ' An item printed before does not head the details pages.
+        DecorationTests.Preview(Sub(ide)
+                                    ide.Open("CsApp/Program.cs", 1)
+                                    g_CurrentProjectItem = ide.DTE.ActiveDocument.ProjectItem
+                                    ide.Open("VbApp/Module1.vb", 1)
+                                    g_objOptions.General.PrintWhat = enPrintWhat.pwProjectDetails
+                                End Sub,
                 Sub()
                     Assert.Equal(OrientationSettings.orLandscape, g_vsPrinter.Orientation)
                     Assert.True(Found("Module1.vb"))
