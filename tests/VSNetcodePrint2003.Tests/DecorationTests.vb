@@ -8,20 +8,6 @@ Imports VSNetcodePrint2003
 Public Class DecorationTests
     Shared ReadOnly LineColor As Color = Color.FromArgb(1, 2, 3)
 
-    ' Previews the sample solution with the options that Setup sets, then runs Check on it.
-    Friend Shared Sub Preview(setup As Action(Of IdeHost.Ide), check As Action, Optional output As enOutputType = enOutputType.otPreview)
-        Dim ide As IdeHost.Ide = StartIde()
-        Try
-            g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSolution
-            setup(ide)
-            g_objCodeProcessor.OutputSourceCode(output, Nothing)
-            check()
-        Finally
-            OutputTests.ClosePreview()
-            StopIde(ide)
-        End Try
-    End Sub
-
     ' The items of one kind (L line, P picture) that the document holds, as SaveDoc writes them:
     ' page, x, y, width, height, colour.
     Private Shared Function Items(kind As String) As List(Of Double())

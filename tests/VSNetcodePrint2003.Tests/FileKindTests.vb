@@ -78,7 +78,7 @@ Friend Module Previewing
             Return IO.File.ReadAllLines(saved).Skip(1).Select(Function(l) l.Split(ControlChars.Tab)).Where(Function(f) f.Length >= 8).ToList()
         Finally
             IO.File.Delete(saved)
-            OutputTests.ClosePreview()
+            ClosePreview()
             StopIde(ide)
         End Try
     End Function

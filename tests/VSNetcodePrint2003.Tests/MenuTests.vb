@@ -23,7 +23,7 @@ Public Class MenuTests
             End Using
             Assert.StartsWith("Register VS.NETcodePrint", ShownDialogs.Last())
         Finally
-            OutputTests.ClosePreview()
+            ClosePreview()
             StopIde(ide)
         End Try
     End Sub

@@ -21,30 +21,18 @@ Public Class OutputTests
                         End Sub
     End Sub
 
-    Friend Shared Sub ClosePreview()
-        For Each f As Form In Application.OpenForms.OfType(Of frmPreview)().ToArray()
-            f.Close()
-            f.Dispose()
-        Next
-    End Sub
-
     <Fact>
     Public Sub PreviewShowsTheSourcesOfBothProjectsOnNumberedPages()
-        Dim ide As IdeHost.Ide = StartIde()
-        Try
-            g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSolution
-            g_objCodeProcessor.OutputSourceCode(enOutputType.otPreview, Nothing)
-
-            Assert.True(Application.OpenForms.OfType(Of frmPreview)().Single().Visible)
-            Assert.True(g_vsPrinter.PageCount >= 3)
-            Assert.True(g_vsPrinter.get_FindText("Return Value * Factor") > 0)
-            Assert.True(g_vsPrinter.get_FindText("return a + b;") > 0)
-            ' Preview is not cut, but every page carries the evaluation watermark.
-            Assert.Equal(CInt(g_vsPrinter.PageCount), g_vsPrinter.get_FindText(Watermark, False, g_vsPrinter.PageCount))
-        Finally
-            ClosePreview()
-            StopIde(ide)
-        End Try
+        Preview(Sub(ide)
+                End Sub,
+                Sub()
+                    Assert.True(Application.OpenForms.OfType(Of frmPreview)().Single().Visible)
+                    Assert.True(g_vsPrinter.PageCount >= 3)
+                    Assert.True(g_vsPrinter.get_FindText("Return Value * Factor") > 0)
+                    Assert.True(g_vsPrinter.get_FindText("return a + b;") > 0)
+                    ' Preview is not cut, but every page carries the evaluation watermark.
+                    Assert.Equal(CInt(g_vsPrinter.PageCount), g_vsPrinter.get_FindText(Watermark, False, g_vsPrinter.PageCount))
+                End Sub)
     End Sub
 
     <Fact>
@@ -86,26 +74,21 @@ Public Class OutputTests
 
     <Fact>
     Public Sub ThePageLayoutOptionsSetUpThePrinter()
-        Dim ide As IdeHost.Ide = StartIde()
-        Try
-            With g_objOptions.PageLayout
-                .Orientation = OrientationSettings.orLandscape
-                .Columns = 2
-                .MeasuringSystem = "Centimeters"
-                .MarginLeft = 2.54
-                .MarginTop = 1
-            End With
-            g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSolution
-            g_objCodeProcessor.OutputSourceCode(enOutputType.otPreview, Nothing)
-
-            Assert.Equal(OrientationSettings.orLandscape, g_vsPrinter.Orientation)
-            Assert.Equal(2, CInt(g_vsPrinter.Columns))
-            Assert.Equal(1440.0, CDbl(g_vsPrinter.MarginLeft), 3)
-            Assert.Equal(1440 / 2.54, CDbl(g_vsPrinter.MarginTop), 3)
-        Finally
-            ClosePreview()
-            StopIde(ide)
-        End Try
+        Preview(Sub(ide)
+                    With g_objOptions.PageLayout
+                        .Orientation = OrientationSettings.orLandscape
+                        .Columns = 2
+                        .MeasuringSystem = "Centimeters"
+                        .MarginLeft = 2.54
+                        .MarginTop = 1
+                    End With
+                End Sub,
+                Sub()
+                    Assert.Equal(OrientationSettings.orLandscape, g_vsPrinter.Orientation)
+                    Assert.Equal(2, CInt(g_vsPrinter.Columns))
+                    Assert.Equal(1440.0, CDbl(g_vsPrinter.MarginLeft), 3)
+                    Assert.Equal(1440 / 2.54, CDbl(g_vsPrinter.MarginTop), 3)
+                End Sub)
     End Sub
 
     <Fact>
@@ -136,21 +119,15 @@ Public Class OutputTests
     <InlineData(ExportFormatSettings.vpxDHTML, ".htm", ">WriteLine<")>
     <InlineData(ExportFormatSettings.vpxPagedDHMTL, ".htm", "Page 1 of ")>
     Public Sub ExportWritesTheChosenFormat(format As ExportFormatSettings, extension As String, expected As String)
-        Dim ide As IdeHost.Ide = StartIde()
         Dim exported As String = Nothing
-        AnswerExport(format, Sub(file) exported = file)
-        Try
-            g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSolution
-            g_objCodeProcessor.OutputSourceCode(enOutputType.otExport, Nothing)
-
-            Assert.EndsWith(extension, exported)
-            Assert.Equal(format, g_objOptions.Export.Format)
-            Dim text As String = File.ReadAllText(exported)
-            Assert.Contains(expected, text)
-            Assert.Contains(Watermark, text)
-        Finally
-            StopIde(ide)
-        End Try
+        Preview(Sub(ide) AnswerExport(format, Sub(file) exported = file),
+                Sub()
+                    Assert.EndsWith(extension, exported)
+                    Assert.Equal(format, g_objOptions.Export.Format)
+                    Dim text As String = File.ReadAllText(exported)
+                    Assert.Contains(expected, text)
+                    Assert.Contains(Watermark, text)
+                End Sub, enOutputType.otExport)
     End Sub
 
     <Fact>

@@ -6,10 +6,10 @@ Public Class ScopeTests
 
     ' Previews one scope with the file open and the cursor on the line, then checks the pages.
     Private Shared Sub Preview(scope As enPrintWhat, file As String, line As Integer, check As Action)
-        DecorationTests.Preview(Sub(ide)
-                                    ide.Open(file, line)
-                                    g_objOptions.General.PrintWhat = scope
-                                End Sub, check)
+        TestHost.Preview(Sub(ide)
+                             ide.Open(file, line)
+                             g_objOptions.General.PrintWhat = scope
+                         End Sub, check)
     End Sub
 
     Private Shared Function Found(text As String) As Boolean
@@ -64,32 +64,29 @@ Public Class ScopeTests
 
     <Fact>
     Public Sub CurrentSelectionPrintsTheSelectedLinesOnly()
-        Dim ide As IdeHost.Ide = StartIde("CsApp/Program.cs", 25)
-        Try
-            Dim selection As EnvDTE.TextSelection = ide.DTE.ActiveDocument.Selection
-            selection.MoveToLineAndOffset(27, 1, True)
-            g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSelection
-            g_objCodeProcessor.OutputSourceCode(enOutputType.otPreview, Nothing)
-
-            Assert.True(Found("// add them"))
-            Assert.True(Found("return a + b;"))
-            Assert.False(Found("public int Sum"))
-            Assert.False(Found("}"))
-        Finally
-            OutputTests.ClosePreview()
-            StopIde(ide)
-        End Try
+        TestHost.Preview(Sub(ide)
+                             ide.Open("CsApp/Program.cs", 25)
+                             Dim selection As EnvDTE.TextSelection = ide.DTE.ActiveDocument.Selection
+                             selection.MoveToLineAndOffset(27, 1, True)
+                             g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSelection
+                         End Sub,
+                         Sub()
+                             Assert.True(Found("// add them"))
+                             Assert.True(Found("return a + b;"))
+                             Assert.False(Found("public int Sum"))
+                             Assert.False(Found("}"))
+                         End Sub)
     End Sub
 
     <Fact>
     Public Sub DetailsListTheItemsAndMembersInLandscape()
         ' An item printed before does not head the details pages.
-        DecorationTests.Preview(Sub(ide)
-                                    ide.Open("CsApp/Program.cs", 1)
-                                    g_CurrentProjectItem = ide.DTE.ActiveDocument.ProjectItem
-                                    ide.Open("VbApp/Module1.vb", 1)
-                                    g_objOptions.General.PrintWhat = enPrintWhat.pwProjectDetails
-                                End Sub,
+        TestHost.Preview(Sub(ide)
+                             ide.Open("CsApp/Program.cs", 1)
+                             g_CurrentProjectItem = ide.DTE.ActiveDocument.ProjectItem
+                             ide.Open("VbApp/Module1.vb", 1)
+                             g_objOptions.General.PrintWhat = enPrintWhat.pwProjectDetails
+                         End Sub,
                 Sub()
                     Assert.Equal(OrientationSettings.orLandscape, g_vsPrinter.Orientation)
                     Assert.True(Found("Module1.vb"))

@@ -1,10 +1,12 @@
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports VSNetcodePrint2003
 
 ''' <summary>
 ''' Shared test helper: starts the IDE stand-in (IdeHost) over a fresh copy of samples/Solution1 and
-''' connects the add-in as the IDE does. A watcher closes every modal form or message box that opens
-''' and records its title and text in ShownDialogs, so a dialog never hangs a test.
+''' connects the add-in as the IDE does; Preview runs one output over it. A watcher closes every
+''' modal form or message box that opens and records its title and text in ShownDialogs, so a
+''' dialog never hangs a test.
 ''' </summary>
 Public Module TestHost
     Public ReadOnly ShownDialogs As New List(Of String)
@@ -57,6 +59,27 @@ Public Module TestHost
             DialogHandler = Nothing
         End Try
         If m_HandlerError IsNot Nothing Then Throw New Exception("In a dialog: " & m_HandlerError.Message, m_HandlerError)
+    End Sub
+
+    ' Previews the sample solution with the options that Setup sets, then runs Check on it.
+    Friend Sub Preview(setup As Action(Of IdeHost.Ide), check As Action, Optional output As enOutputType = enOutputType.otPreview)
+        Dim ide As IdeHost.Ide = StartIde()
+        Try
+            g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSolution
+            setup(ide)
+            g_objCodeProcessor.OutputSourceCode(output, Nothing)
+            check()
+        Finally
+            ClosePreview()
+            StopIde(ide)
+        End Try
+    End Sub
+
+    Friend Sub ClosePreview()
+        For Each f As Form In Application.OpenForms.OfType(Of frmPreview)().ToArray()
+            f.Close()
+            f.Dispose()
+        Next
     End Sub
 
     Private Sub CloseDialogs(sender As Object, e As EventArgs)
