@@ -597,9 +597,10 @@ Partial Friend Class clsCodeProcessor
     End Function
 
     ''' <summary>
-    ''' Puts the picture of an &lt;Img SRC=...&gt; comment tag at X on its own lines, on a new page
-    ''' when it does not fit, and with MoveDown moves CurrentY below it. An HTML export gets the
-    ''' picture's reference written into the HTML instead.
+    ''' Puts the picture of an &lt;Img SRC=...&gt; comment tag on its own lines, as Options' Bitmaps
+    ''' alignment says: at X (Left), centred between X and the right margin (Center) or ending at the
+    ''' right margin (Right); on a new page when it does not fit, and with MoveDown moves CurrentY below
+    ''' it. An HTML export gets the picture's reference written into the HTML instead.
     ''' </summary>
     Friend Sub ExportPicture(ByVal X As Integer, ByVal FileName As String, ByVal MoveDown As Boolean)
         Dim Y As Double
@@ -615,6 +616,11 @@ Partial Friend Class clsCodeProcessor
                 Using Input As FileStream = File.OpenRead(FileName), bmp As Bitmap = CType(Image.FromStream(Input), Bitmap)
                     If CDbl(.CurrentY) + PixelsToTwips(bmp.Height, enDirections.DIRECTION_Y) > .PageHeight - .MarginBottom Then NewPage(False)
                     Y = CDbl(.CurrentY)
+                    .GetMargins()
+                    Select Case g_objOptions.Bitmaps.Alignment
+                        Case "Center" : X = CInt((X + .X2 - PixelsToTwips(bmp.Width, enDirections.DIRECTION_X)) / 2)
+                        Case "Right" : X = CInt(.X2 - PixelsToTwips(bmp.Width, enDirections.DIRECTION_X))
+                    End Select
                     .X1 = X
                     .Y1 = Y
                     .X2 = X + PixelsToTwips(bmp.Width, enDirections.DIRECTION_X)

@@ -169,13 +169,13 @@ Partial Friend Class clsCodeProcessor
                 g_LineNumber = CurrentLineNumber
             End If
 
-            If Not SkipLineNumber Then OutputLineNumber()
-
-            'output divider line(s)
+            'output divider line(s) before the line number, so the code stays on the number's line
             If m_OutputDivider <> enDividers.MIN Then
                 DrawDividerLine(m_OutputDivider, m_CurrentIndentSpaces)
                 m_OutputDivider = enDividers.MIN
             End If
+
+            If Not SkipLineNumber Then OutputLineNumber()
 
             '*************************************
             'parse lines into an Arraylist of tokens

@@ -145,12 +145,21 @@ Public Class DecorationTests
             bmp.Save(Path.Combine(folder, "logo.bmp"))
         End Using
         Try
-            Preview(setup,
-                    Sub()
-                        Dim page As Integer = FindText("return a + b;")
-                        Dim width As Integer = PixelsToTwips(48, enDirections.DIRECTION_X)
-                        Assert.Single(Items("P"), Function(i) i(0) = page AndAlso i(3) = width AndAlso i(4) = PixelsToTwips(24, enDirections.DIRECTION_Y))
-                    End Sub)
+            ' Options' alignment: Left after the line numbers, Center between there and the right margin, Right ending at it.
+            Dim x As New Dictionary(Of String, Double)
+            For Each alignment As String In {"Left", "Center", "Right"}
+                Preview(Sub(ide)
+                            setup(ide)
+                            g_objOptions.Bitmaps.Alignment = alignment
+                        End Sub,
+                        Sub()
+                            Dim page As Integer = FindText("return a + b;")
+                            Dim width As Integer = PixelsToTwips(48, enDirections.DIRECTION_X)
+                            x(alignment) = Assert.Single(Items("P"), Function(i) i(0) = page AndAlso i(3) = width AndAlso i(4) = PixelsToTwips(24, enDirections.DIRECTION_Y))(1)
+                            If alignment = "Right" Then Assert.Equal(CDbl(g_vsPrinter.PageWidth) - CDbl(g_vsPrinter.MarginRight), x(alignment) + width, 0)
+                            If alignment = "Center" Then Assert.Equal((x("Left") + CDbl(g_vsPrinter.PageWidth) - CDbl(g_vsPrinter.MarginRight) - width) / 2, x(alignment), 0)
+                        End Sub)
+            Next
             Preview(setup, Sub() Assert.Contains("<img src=""" & folder & "\logo.bmp"">", IO.File.ReadAllText(exported)), enOutputType.otExport)
         Finally
             If exported IsNot Nothing Then IO.File.Delete(exported)

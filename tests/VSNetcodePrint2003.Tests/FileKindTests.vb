@@ -40,6 +40,34 @@ Public Class FileKindTests
         AssertFont(items, "Hello", enFONTS.FONT_HTML_TAG_TEXT)
     End Sub
 
+    <Fact>
+    Public Sub CSharpMemberStartsOnTheLineOfItsNumberBelowItsDivider()
+        Dim items As List(Of String()) = PreviewItem("CsApp/Program.cs")
+        For Each member As String In {"Main", "Sum"}
+            Dim code As String() = items.First(Function(i) i(0) = "T" AndAlso i(11) = member)
+            Dim number As String() = items.Last(Function(i) i(0) = "T" AndAlso IsNumeric(i(11)) AndAlso Val(i(2)) <= Val(code(2)))
+            Assert.Equal(code(2), number(2))
+            Assert.Contains(items, Function(i) i(0) = "L" AndAlso Val(i(2)) < Val(code(2)) AndAlso Val(i(2)) > Val(code(2)) - 400)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub JSharpFilePreviewsItsKeywordsAndADividerBeforeEachMethod()
+        Dim items As List(Of String()) = PreviewItem("JsApp/Counter.jsl")
+        AssertFont(items, "boolean", enFONTS.FONT_KEYWORD)
+        ' The lines of add and isEmpty, each after a divider.
+        For Each number As String In {"00008", "00013"}
+            Assert.Equal("L", items(items.FindIndex(Function(i) i(0) = "T" AndAlso i(11) = number) - 1)(0))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub WebSitePreviewsItsPagesAndStyleSheets()
+        Dim items As List(Of String()) = PreviewItem("WebSite/Default.aspx", enPrintWhat.pwCurrentSolution)
+        AssertFont(items, "form", enFONTS.FONT_HTML_ELEMENT_NAME)
+        AssertFont(items, "margin", enFONTS.FONT_CSS_PROPERTY_NAME)
+    End Sub
+
     Private Shared Sub AssertFont(items As List(Of String()), text As String, font As enFONTS)
         Assert.Contains(items, Function(i) i(0) = "T" AndAlso i(11) = text AndAlso i(7) = g_ObjFonts.Font(font).Name)
     End Sub
@@ -56,18 +84,18 @@ End Class
 Friend Module Previewing
 
     ''' <summary>
-    ''' Opens a sample file, previews it as the Current Project Item with numbered lines, and returns
+    ''' Opens a sample file, previews Scope (its item by default) with numbered lines, and returns
     ''' the drawn items (SaveDoc's fields: kind, x, y, w, h, colour, fill, font, size, style, angle,
     ''' text). Each font is renamed after its key first, so an item's font tells which it was.
     ''' </summary>
-    Friend Function PreviewItem(file As String) As List(Of String())
+    Friend Function PreviewItem(file As String, Optional scope As enPrintWhat = enPrintWhat.pwCurrentProjectItem) As List(Of String())
         Dim ide As IdeHost.Ide = StartIde(file)
         Dim saved As String = Path.GetTempFileName()
         Try
             For Each key As String In g_ObjFonts.Keys()
                 g_ObjFonts.Font(key).Name = key
             Next
-            g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentProjectItem
+            g_objOptions.General.PrintWhat = scope
             g_objOptions.LineNumbers.Print = True
             g_objOptions.LineNumbers.LineStep = 1
             g_objOptions.LineNumbers.ResetOn = enResetLineNumber.RESET_LINE_NUMBER_START_OF_PROJECT_ITEM
