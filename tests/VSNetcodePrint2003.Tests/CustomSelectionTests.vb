@@ -28,8 +28,10 @@ Public Class CustomSelectionTests
         bar.GetType().GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(bar, {New ToolBarButtonClickEventArgs(button)})
     End Sub
 
-    ' Answers the file dialog with the file name, as a user types it and presses Save or Open.
+    ' Answers the file dialog with the file name, as a user types it and presses Save or Open. The
+    ' dialog starts in the file's folder, not in one that Mono remembers from an earlier run.
     Private Shared Sub Answer(dialog As FileDialog, fileName As String)
+        dialog.InitialDirectory = Path.GetDirectoryName(fileName)
         DialogHandler = Sub(f)
                             Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
                             CType(field("fileNameComboBox"), ComboBox).Text = fileName
@@ -42,7 +44,7 @@ Public Class CustomSelectionTests
         Dim ide As IdeHost.Ide = StartIde()
         Try
             Dim cs As CustomSelection = OpenWindow(ide)
-            Assert.Equal({"CsApp", "VbApp"}, cs.trwSolution.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Assert.Equal({"CsApp", "JsApp", "VbApp", "WebSite"}, cs.trwSolution.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
             Assert.Equal({"Class1.vb", "Data.xml", "Module1.vb", "Page.aspx", "Site.css"}, Node(cs, "VbApp").Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).Where(Function(t) t.Contains(".")).ToArray())
             Assert.Equal("Double", CType(Node(cs, "VbApp", "Class1.vb", "Shapes", "Class1", "Width (Double)").Tag, EnvDTE.CodeProperty).Type.AsString)
             Dim twice As TreeNode = Node(cs, "VbApp", "Module1.vb", "Module1", "Twice (Value AS Integer, Factor AS Integer)")

@@ -67,7 +67,8 @@ Public Class DecorationTests
                     g_objOptions.ConnectingLines.Color = LineColor
                 End Sub,
                 Sub()
-                    Dim lines As List(Of Double()) = ConnectingLines()
+                    ' The J# sample's braces are joined on its own page.
+                    Dim lines As List(Of Double()) = ConnectingLines().Where(Function(l) l(0) <> FindText("isEmpty")).ToList()
                     Dim page As Integer = FindText("return a + b;")
                     ' Namespace, class and method braces, each level at its own indent.
                     Assert.True(lines.Count >= 3)
@@ -167,62 +168,31 @@ Public Class DecorationTests
         End Try
     End Sub
 
-    ' Writes Basic lines on a preview's printer as the statement writer does: the indent, the
-    ' connection analysis at the first keyword, the line, then the finished lines drawn.
-    ' "<NewPage>" starts a new page.
-    Private Shared Sub BasicLines(check As Action, ParamArray lines As String())
-        Dim ide As IdeHost.Ide = StartIde()
-        Dim preview As New frmPreview
-        Try
-            g_objOptions.ConnectingLines.Color = LineColor
-            g_objCodeProcessor.InitialisePrinter(preview.vsPrinter, False)
-            g_vsPrinter.StartDoc()
-            For Each text As String In lines
-                If text = "<NewPage>" Then
-                    g_vsPrinter.NewPage()
-                Else
-                    Dim tokens As New ArrayList
-                    g_objCodeProcessor.ParseBasicStatement(text & vbCr, tokens, False)
-                    g_vsPrinter.CtlText = Space(text.Length - text.TrimStart().Length)
-                    g_objDrawConnections.AnalyseVBStatementForConnections(text, tokens, False)
-                    g_vsPrinter.Paragraph = text.TrimStart()
-                    g_objDrawConnections.DrawConnections(clsDrawConnections.ConnectionReasons.CLOSED_CONNECTIONS)
-                End If
-            Next
-            check()
-        Finally
-            g_objDrawConnections.UnstackAll()
-            g_vsPrinter.KillDoc()
-            preview.Dispose()
-            StopIde(ide)
-        End Try
-    End Sub
-
     <Fact>
-    Public Sub BasicBlocksNestAndBreakAroundTheirMiddleKeyword()
-        BasicLines(Sub()
-                       Dim lines As List(Of Double()) = ConnectingLines()
-                       Assert.Equal(3, lines.Count)
-                       Dim outer As Double()() = lines.Where(Function(l) l(1) = lines.Min(Function(m) m(1))).OrderBy(Function(l) l(2)).ToArray()
-                       ' The If line stops above its Else and goes on below it; the For line is further in.
-                       Assert.Equal(2, outer.Length)
-                       Assert.True(outer(0)(2) + outer(0)(4) < outer(1)(2))
-                       Assert.True(lines.Max(Function(l) l(1)) > outer(0)(1))
-                   End Sub,
-                   "If a Then", "    For i = 1 To 2", "        x = i", "    Next", "Else", "    c = 1", "End If")
-    End Sub
-
-    <Fact>
-    Public Sub BasicBlockGoesOnOverAPageBreakAndOneLineIfsOpenNone()
-        BasicLines(Sub()
-                       Dim lines As List(Of Double()) = ConnectingLines()
-                       Assert.Equal(2, lines.Count)
-                       Assert.Equal({1.0, 2.0}, lines.Select(Function(l) l(0)))
-                       Assert.Equal(lines(0)(1), lines(1)(1))
-                       Assert.Equal(CDbl(g_vsPrinter.PageHeight) - CDbl(g_vsPrinter.MarginBottom), lines(0)(2) + lines(0)(4))
-                       Assert.Equal(CDbl(g_vsPrinter.MarginTop), lines(1)(2))
-                   End Sub,
-                   "If b Then c = 1", "If a Then", "    c = 1", "<NewPage>", "    c = 2", "End If")
+    Public Sub BasicBlocksNestBreakAroundTheirMiddleKeywordAndGoOnOverAPageBreak()
+        Preview(Sub(ide)
+                    ' Main's first line becomes nested blocks with an Else, a one-line If and a page break.
+                    Dim file As String = Path.Combine(Path.GetDirectoryName(ide.DTE.Solution.FullName), "VbApp", "Module1.vb")
+                    IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("        Dim sb As New StringBuilder", String.Join(vbCrLf,
+                        "        If b Then c = 1", "        If a Then", "            For i = 1 To 2", "                x = i", "            Next",
+                        "        Else", "            c = 1", "            ' <NewPage>", "            c = 2", "        End If", "        Dim sb As New StringBuilder")))
+                    ide.Open("VbApp/Module1.vb", 1)
+                    g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentProjectItem
+                    g_objOptions.General.PrintConnections = True
+                    g_objOptions.ConnectingLines.Color = LineColor
+                End Sub,
+                Sub()
+                    ' The one-line If opens none; the If line stops above its Else, goes on below it to the
+                    ' page's end and on from the next page's top; the For line is further in.
+                    Dim lines As List(Of Double()) = ConnectingLines()
+                    Assert.Equal(4, lines.Count)
+                    Dim outer As Double()() = lines.Where(Function(l) l(1) = lines.Min(Function(m) m(1))).OrderBy(Function(l) l(0) * 100000 + l(2)).ToArray()
+                    Assert.Equal({1.0, 1.0, 2.0}, outer.Select(Function(l) l(0)))
+                    Assert.True(outer(0)(2) + outer(0)(4) < outer(1)(2))
+                    Assert.Equal(CDbl(g_vsPrinter.PageHeight) - CDbl(g_vsPrinter.MarginBottom), outer(1)(2) + outer(1)(4), 3)
+                    Assert.Equal(CDbl(g_vsPrinter.MarginTop), outer(2)(2))
+                    Assert.True(lines.Max(Function(l) l(1)) > outer(0)(1))
+                End Sub)
     End Sub
 
 End Class

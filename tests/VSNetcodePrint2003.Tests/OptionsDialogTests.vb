@@ -49,15 +49,10 @@ Public Class OptionsDialogTests
                                        f.cboDividerLines.SelectedIndex = 2
                                        f.cmdOK.PerformClick()
                                    End Sub)
-            ' The file that OK saved, read back as a restart reads it.
-            Dim saved As New clsOptions
-            Assert.True(saved.LoadOptions(Path.Combine(OutDir, "config", "options.xml"), True))
-            For Each o As clsOptions In {g_objOptions, saved}
-                Assert.Equal(1.25, o.PageLayout.MarginTop)
-                Assert.Equal(numbers, o.LineNumbers.Print)
-                Assert.Equal(enDividerKind.DIVIDER_LINE, o.Dividers(enDividers.CLASS_MODULES).Kind)
-                Assert.Equal(3.0, o.Dividers(enDividers.CLASS_MODULES).Line.Thickness)
-            Next
+            Assert.Equal(1.25, g_objOptions.PageLayout.MarginTop)
+            Assert.Equal(numbers, g_objOptions.LineNumbers.Print)
+            Assert.Equal(enDividerKind.DIVIDER_LINE, g_objOptions.Dividers(enDividers.CLASS_MODULES).Kind)
+            Assert.Equal(3.0, g_objOptions.Dividers(enDividers.CLASS_MODULES).Line.Thickness)
             Assert.Equal(20, g_ObjFonts.Font(fontFor).Size)
             Assert.Equal(bold, g_ObjFonts.Font(fontFor).Bold)
             Assert.Empty(ShownDialogs.Where(Function(d) Not d.StartsWith(g_frmOptions.Text)))

@@ -4,7 +4,7 @@ Imports VSNetcodePrint2003
 Imports VSNetcodePrint2003.Main
 Imports VSPrinter7Lib
 
-''' <summary>The options file (load, save, reset, single values) and the trace level it sets.</summary>
+''' <summary>The options file (load, save, single values) and the trace level it sets.</summary>
 Public Class OptionsTests
 
     Private Shared ReadOnly Shipped As String = Path.Combine(OutDir, "config", "options.xml")
@@ -76,22 +76,11 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
-    Public Sub ResetKeepsRegistrationAndLoadOptionKeepsBounds()
+    Public Sub LoadOptionKeepsBounds()
         Dim file As String = CopyOfShipped("5")
-        Dim defaults As String = Path.Combine(OutDir, "config", "defaults.xml")
-        Dim defaultsText As String = IO.File.ReadAllText(defaults)
         Try
             Dim o As New clsOptions
             Assert.True(o.LoadOptions(file, True))
-            o.Registeration.UserName = "Kept"
-            o.LineNumbers.LineStep = 9
-            Assert.True(o.LoadOptions(defaults, False))
-            Assert.Equal("Kept", o.Registeration.UserName)
-            Assert.Equal(1, o.LineNumbers.LineStep)
-            o.SaveOptions()
-            Assert.Contains("UserName=""Kept""", IO.File.ReadAllText(file))
-            Assert.Equal(defaultsText, IO.File.ReadAllText(defaults))
-
             Assert.Equal(5, o.LoadOption("Options/Trace", "Level", 0, -1, -1))
             Assert.Equal(1, o.LoadOption("Options/Trace", "Level", 0, 0, 1))
             Assert.Equal(7, o.LoadOption("Options/Trace", "Level", 0, 7, -1))

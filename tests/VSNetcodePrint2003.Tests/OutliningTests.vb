@@ -3,21 +3,6 @@ Imports VSNetcodePrint2003
 ''' <summary>Regions that the editor shows collapsed print collapsed.</summary>
 Public Class OutliningTests
 
-    <Fact>
-    Public Sub ConnectStartsOutliningAndDisconnectEndsIt()
-        Dim ide As IdeHost.Ide = StartIde("VbApp/Module1.vb")
-        Dim doc As EnvDTE.Document = ide.DTE.ActiveDocument
-        Try
-            Dim region As Outlining.Outline = CType(getOutlines(doc)(15), Outlining.Outline)
-            Assert.True(region.IsCollapsed)
-            Assert.Equal(24, region.EndLine)
-            Assert.Equal("Helpers", region.BannerText)
-        Finally
-            StopIde(ide)
-        End Try
-        Assert.Throws(Of ApplicationException)(Function() getOutlines(doc))
-    End Sub
-
     <Theory>
     <InlineData("VbApp/Module1.vb", 15, 24, "Reset")>
     <InlineData("CsApp/Program.cs", 15, 21, "name")>

@@ -31,7 +31,9 @@ Public Class OutputTests
                     Assert.True(g_vsPrinter.get_FindText("Return Value * Factor") > 0)
                     Assert.True(g_vsPrinter.get_FindText("return a + b;") > 0)
                     ' Preview is not cut, but every page carries the evaluation watermark.
-                    Assert.Equal(CInt(g_vsPrinter.PageCount), g_vsPrinter.get_FindText(Watermark, False, g_vsPrinter.PageCount))
+                    For page As Integer = 1 To g_vsPrinter.PageCount
+                        Assert.Equal(page, g_vsPrinter.get_FindText(Watermark, False, page, page))
+                    Next
                 End Sub)
     End Sub
 
@@ -70,6 +72,17 @@ Public Class OutputTests
             ClosePreview()
             StopIde(ide)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExcludedFilesAreNotPrinted()
+        ' One pattern a line, matched against the file's path or name, blanks round it ignored.
+        Preview(Sub(ide) g_objOptions.ExcludeFiles = "*/VbApp/*.xml" & vbCrLf & "  Class1.vb  ",
+                Sub()
+                    Assert.Equal(0, g_vsPrinter.get_FindText("Return m_Width * m_Height"))
+                    Assert.Equal(0, g_vsPrinter.get_FindText("<settings>"))
+                    Assert.True(g_vsPrinter.get_FindText("Return Value * Factor") > 0)
+                End Sub)
     End Sub
 
     <Fact>

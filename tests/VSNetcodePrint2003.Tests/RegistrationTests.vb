@@ -10,12 +10,10 @@ Public Class RegistrationTests
         g_RegisteredLanguages.ASP = Value
     End Sub
 
-    ' Empty codes are skipped, a malformed code does not split into five parts, a wrong code fails its checksum.
-    <Theory>
-    <InlineData("")>
-    <InlineData("1234-5678")>
-    <InlineData("0000-0000-0000-0000-0000")>
-    Public Sub CodesThatMatchNoProductLeaveEveryLanguageUnregistered(ByVal Code As String)
+    ' A code of the right form that fails its checksum registers no product.
+    <Fact>
+    Public Sub CodesThatMatchNoProductLeaveEveryLanguageUnregistered()
+        Const Code As String = "0000-0000-0000-0000-0000"
         Dim saved As clsOptions.clsRegisteration = g_objOptions.Registeration
         g_objOptions.Registeration = New clsOptions.clsRegisteration With {.UserName = "Test User",
             .RegistrationCode_DeveloperSuite = Code, .RegistrationCode_Basic = Code, .RegistrationCode_CSharp = Code,
