@@ -1,5 +1,6 @@
 // Stand-in for the IDE's code model (EnvDTE FileCodeModel, CodeElements and the Code* elements): the
-// declarations of a .vb or .cs file, read from Roslyn's syntax tree of the file's text.
+// declarations of a .vb, .cs or .jsl file, read from Roslyn's syntax tree of the file's text (J# by the C#
+// parser: its class and method declarations read as C#'s; what it cannot read is no element).
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -23,7 +24,7 @@ namespace IdeHost
         internal static Model For(Item item)
         {
             var ext = System.IO.Path.GetExtension(item.Path).ToLowerInvariant();
-            return ext == ".vb" || ext == ".cs" ? new Model(item, ext == ".vb") : null;
+            return ext == ".vb" || ext == ".cs" || ext == ".jsl" ? new Model(item, ext == ".vb") : null;
         }
         Model(Item item, bool vb)
         {
@@ -34,7 +35,7 @@ namespace IdeHost
         }
         public DTE DTE => Item.DTE;
         public ProjectItem Parent => Item;
-        public string Language => Vb ? CodeModelLanguageConstants.vsCMLanguageVB : CodeModelLanguageConstants.vsCMLanguageCSharp;
+        public string Language => Vb ? CodeModelLanguageConstants.vsCMLanguageVB : Item.Path.EndsWith(".jsl") ? "{E6FDF8BF-F3D1-11D4-8576-0002A516ECE8}" : CodeModelLanguageConstants.vsCMLanguageCSharp;
         public CodeElements CodeElements => top;
 
         void Add(IEnumerable<SyntaxNode> nodes, Elem parent, Elems into)

@@ -1,6 +1,6 @@
 // Stand-in for the Visual Studio .NET 2003 IDE as the add-in's host: it loads the add-in by path, creates
 // the class whose ProgId is VSNETcodePrint2003.Connect and calls it as the IDE does.
-//   IdeHost.exe <folder> [--open <file>[:<line>]] [--click "<caption path>"]... [--exit]
+//   IdeHost.exe <folder> [--open <file>[:<line>[-<last>]]] [--click "<caption path>"]... [--exit]
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -38,13 +38,15 @@ namespace IdeHost
             return obj;
         }
 
-        // Opens the file (relative to the folder, or full) as the active document, the cursor on the line.
-        public void Open(string file, int line = 1)
+        // Opens the file (relative to the folder, or full) as the active document, the cursor on the line;
+        // with a last line, the lines line..last are selected (start of the first to end of the last).
+        public void Open(string file, int line = 1, int last = 0)
         {
             var path = Path.GetFullPath(Path.Combine(Dte.Sln.Folder, file));
             var item = (Item)Dte.Sln.FindProjectItem(path);
             var doc = item != null ? (Doc)item.Document : new Doc(Dte, null, path);
             doc.Sel.MoveToLineAndOffset(Math.Max(1, line), 1);
+            if (last > 0) doc.Sel.MoveToLineAndOffset(last, int.MaxValue, true);
             doc.Activate();
         }
 
@@ -85,7 +87,7 @@ namespace IdeHost
         {
             if (args.Length == 0 || !Directory.Exists(args[0]))
             {
-                Console.Error.WriteLine("usage: IdeHost.exe <folder> [--open <file>[:<line>]] [--click \"<caption path>\"]... [--exit]");
+                Console.Error.WriteLine("usage: IdeHost.exe <folder> [--open <file>[:<line>[-<last>]]] [--click \"<caption path>\"]... [--exit]");
                 return 2;
             }
             Application.EnableVisualStyles();
@@ -104,9 +106,8 @@ namespace IdeHost
             ide.Connect();
             if (open != null)
             {
-                int colon = open.LastIndexOf(':');
-                bool hasLine = colon > 1 && int.TryParse(open.Substring(colon + 1), out _);
-                ide.Open(hasLine ? open.Substring(0, colon) : open, hasLine ? int.Parse(open.Substring(colon + 1)) : 1);
+                var m = System.Text.RegularExpressions.Regex.Match(open, @"^(.+):(\d+)(?:-(\d+))?$");
+                ide.Open(m.Success ? m.Groups[1].Value : open, m.Success ? int.Parse(m.Groups[2].Value) : 1, m.Groups[3].Success ? int.Parse(m.Groups[3].Value) : 0);
             }
             int rc = 0;
             window.Shown += (s, e) => window.BeginInvoke((Action)(() =>

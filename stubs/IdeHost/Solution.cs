@@ -1,6 +1,7 @@
 // Stand-in for the Visual Studio .NET 2003 IDE's automation model (EnvDTE), which cannot be had here:
-// the DTE over a folder of sources. The folder is the solution, each *.vbproj / *.csproj in it or below
-// is a project, the files beside it are its items. Members the add-in never calls are in NotCalled.cs.
+// the DTE over a folder of sources. The folder is the solution, each *.vbproj / *.csproj / *.vjsproj in it
+// or below is a project, the files beside it are its items; so is each folder with a Web.config and no
+// project file (a web site). Members the add-in never calls are in NotCalled.cs.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -34,7 +35,7 @@ namespace IdeHost
         public SelectedItems SelectedItems => new SelItems(this);    // the active document's item
         public Properties get_Properties(string Category, string Page)
         {
-            if (Category == "TextEditor" && new[] { "Basic", "CSharp", "HTML/XML" }.Contains(Page))
+            if (Category == "TextEditor" && new[] { "Basic", "CSharp", "Visual JSharp", "HTML/XML" }.Contains(Page))
                 return new Props(this, "IndentSize", 4);
             throw new ArgumentException("No properties page " + Category + "/" + Page);
         }
@@ -78,7 +79,9 @@ namespace IdeHost
         {
             Dte = dte; Folder = folder;
             FullName = Directory.GetFiles(folder, "*.sln").FirstOrDefault() ?? Path.Combine(folder, Path.GetFileName(folder) + ".sln");
-            Projs = Files(folder, true).Where(f => f.EndsWith(".vbproj") || f.EndsWith(".csproj")).Select(f => new Proj(this, f)).ToList();
+            Projs = Files(folder, true).Where(f => f.EndsWith(".vbproj") || f.EndsWith(".csproj") || f.EndsWith(".vjsproj")
+                    || Path.GetFileName(f).Equals("Web.config", StringComparison.OrdinalIgnoreCase) && !Directory.GetFiles(Path.GetDirectoryName(f), "*.*proj").Any())
+                .Select(f => new Proj(this, f.EndsWith("proj") ? f : Path.GetDirectoryName(f) + Path.DirectorySeparatorChar)).ToList();
         }
         // The files of a folder and below, without build output, hidden folders and (below the top) other projects.
         internal static IEnumerable<string> Files(string dir, bool all)
@@ -88,7 +91,7 @@ namespace IdeHost
         }
         internal static IEnumerable<string> SubDirs(string dir, bool skipProjects) => Directory.GetDirectories(dir)
             .Where(d => !Path.GetFileName(d).StartsWith(".") && !new[] { "bin", "obj" }.Contains(Path.GetFileName(d).ToLowerInvariant()))
-            .Where(d => !skipProjects || !Directory.GetFiles(d, "*.??proj").Any())
+            .Where(d => !skipProjects || !Directory.GetFiles(d, "*.*proj").Any())
             .OrderBy(d => d, StringComparer.OrdinalIgnoreCase);
         public DTE DTE => Dte;
         public DTE Parent => Dte;
@@ -118,11 +121,13 @@ namespace IdeHost
             Sln = sln; FullName = file;
             Items = new Items(this, this, Path.GetDirectoryName(file));
         }
-        public string Name { get => Path.GetFileNameWithoutExtension(FullName); set => throw new NotSupportedException(); }
+        public string Name { get => Path.GetFileNameWithoutExtension(FullName.TrimEnd(Path.DirectorySeparatorChar)); set => throw new NotSupportedException(); }
         public string FullName { get; }
         public string FileName => FullName;
         public string UniqueName => FullName.Substring(Sln.Folder.Length).TrimStart(Path.DirectorySeparatorChar);
-        public string Kind => FullName.EndsWith(".vbproj") ? "{F184B08F-C81C-45F6-A57F-5ABD9991F28F}" : "{FAE04EC0-301F-11D3-BF4B-00C04F79EFBC}";
+        // A web site's FullName is its folder.
+        public string Kind => FullName.EndsWith(".vbproj") ? "{F184B08F-C81C-45F6-A57F-5ABD9991F28F}" : FullName.EndsWith(".csproj") ? "{FAE04EC0-301F-11D3-BF4B-00C04F79EFBC}"
+            : FullName.EndsWith(".vjsproj") ? "{E6FDF86B-F3D1-11D4-8576-0002A516ECE8}" : "{E24C65DC-7377-472B-9ABA-BC803B73C61A}";
         public DTE DTE => Sln.Dte;
         public Projects Collection => Sln;
         public ProjectItems ProjectItems => Items;

@@ -29,7 +29,7 @@ namespace IdeHost
         internal int Offset(int line, int col)    // 1-based line and column, kept inside the text
         {
             line = Math.Max(1, Math.Min(line, Starts.Length)) - 1;
-            return Math.Max(Starts[line], Math.Min(Starts[line] + col - 1, LineEnd(line)));
+            return Starts[line] + Math.Max(0, Math.Min(col - 1, LineEnd(line) - Starts[line]));
         }
         public DTE DTE => Doc.DTE;
         public Document Parent => Doc;

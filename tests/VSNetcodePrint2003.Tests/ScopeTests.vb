@@ -65,9 +65,7 @@ Public Class ScopeTests
     <Fact>
     Public Sub CurrentSelectionPrintsTheSelectedLinesOnly()
         TestHost.Preview(Sub(ide)
-                             ide.Open("CsApp/Program.cs", 25)
-                             Dim selection As EnvDTE.TextSelection = ide.DTE.ActiveDocument.Selection
-                             selection.MoveToLineAndOffset(27, 1, True)
+                             ide.Open("CsApp/Program.cs", 25, 26)
                              g_objOptions.General.PrintWhat = enPrintWhat.pwCurrentSelection
                          End Sub,
                          Sub()
@@ -99,6 +97,38 @@ Public Class ScopeTests
                     Assert.True(Found("Program.cs"))
                     Assert.True(Found("Sum"))
                 End Sub)
+    End Sub
+
+    ' Clicks a Preview menu entry with the file open: the IDE's selection is that file's item and project.
+    Private Shared Sub PreviewFromMenu(entry As String, file As String, check As Action)
+        Dim ide As IdeHost.Ide = StartIde(file)
+        Try
+            ide.Click("VS.NetcodePrint/Preview/" & entry)
+            check()
+        Finally
+            ClosePreview()
+            StopIde(ide)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SelectedProjectsPrintTheSelectedProjectOnly()
+        PreviewFromMenu("Selected Projects", "CsApp/Program.cs",
+                        Sub()
+                            Assert.Equal(enPrintWhat.pwSelectedProjects, g_objOptions.General.PrintWhat)
+                            Assert.True(Found("return a + b;"))
+                            Assert.False(Found("Return Value * Factor"))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SelectedProjectItemsPrintTheSelectedItemOnly()
+        PreviewFromMenu("Selected Project Items", "VbApp/Class1.vb",
+                        Sub()
+                            Assert.Equal(enPrintWhat.pwSelectedProjectItems, g_objOptions.General.PrintWhat)
+                            Assert.True(Found("Return m_Width * m_Height"))
+                            Assert.False(Found("Return Value * Factor"))
+                        End Sub)
     End Sub
 
 End Class
