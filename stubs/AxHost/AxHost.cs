@@ -31,6 +31,7 @@ namespace AxVSPrinter7Lib
             CreateSink();
             Control view = instance as Control;
             if (view != null) { view.Dock = DockStyle.Fill; Controls.Add(view); }
+            else Visible = false;
         }
 
         private static Type FindStandIn(Guid clsid) {

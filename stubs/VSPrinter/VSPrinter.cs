@@ -36,7 +36,7 @@ namespace VSPrinterStandIn {
         readonly Dictionary<int, _IVSPrinterEvents> sinks = new Dictionary<int, _IVSPrinterEvents>();
         readonly Dictionary<short, string> navBars = new Dictionary<short, string>();
         List<Item> page;
-        bool docOpen, finishing, headerDone;
+        bool docOpen, finishing;
         int cookies, column = 1, printFrom = 1, printTo = 1, previewPage = 1;
         double cx, cy, lineH, marginL = 1440, marginT = 1440, marginR = 1440, marginB = 1440, marginHdr = 720, marginFtr = 720;
         double indentL, indentR, indentF, spaceB, spaceA, colSpacing = 360, lineSpacing = 100, penWidth, x1, y1, x2, y2;
@@ -201,15 +201,16 @@ namespace VSPrinterStandIn {
 
         void StartPage() {
             page = new List<Item>(); pages.Add(page);
-            column = 1; cx = ColLeft + indentL; cy = marginT; lineH = 0; CurrentLine = 1; headerDone = false;
+            column = 1; cx = ColLeft + indentL; cy = marginT; lineH = 0; CurrentLine = 1;
             Raise(e => e.NewPage());
             Raise(e => e.NewColumn());
         }
 
         void FinishPage() {
+            string header = Header;
             finishing = true;
             Raise(e => e.EndPage());
-            PageHeader();
+            PageHeader(header);
             Raise(e => e.BeforeFooter());
             HeaderFooter(Footer, PageHeight - marginFtr - LineHeight(GetFont(HdrFontName, HdrFontSize, 0)));
             Raise(e => e.AfterFooter());
@@ -223,12 +224,10 @@ namespace VSPrinterStandIn {
             finishing = false;
         }
 
-        // The header goes on when the page gets its first item (or at its end), with the Header text of then.
-        void PageHeader() {
-            if (headerDone) return;
-            headerDone = true;
+        // The header goes on at the page's end, with the Header text the add-in set for the page (before EndPage sets it again).
+        void PageHeader(string header) {
             Raise(e => e.BeforeHeader());
-            HeaderFooter(Header, marginHdr);
+            HeaderFooter(header, marginHdr);
             Raise(e => e.AfterHeader());
         }
 
@@ -272,7 +271,7 @@ namespace VSPrinterStandIn {
         public ReadyStateSettings ReadyState { get { return ready; } }
         public PrinterErrorSettings Error { get { return PrinterErrorSettings.peNone; } }
 
-        void Add(Item i) { if (page == null) return; if (!finishing && i.Kind != 'H') PageHeader(); page.Add(i); }
+        void Add(Item i) { if (page == null) return; page.Add(i); }
         void Line(double ax, double ay, double bx, double by) { Add(new Item { Kind = 'L', X = ax, Y = ay, W = bx - ax, H = by - ay, Pen = (float)penWidth, Color = PenColor }); }
 
         // Draws text at the current position; past the bottom margin it goes on in the next column or page.
@@ -559,8 +558,9 @@ namespace VSPrinterStandIn {
         }
 
         // ---- preview ----
-        public double Zoom { get; set; }
-        public ZoomModeSettings ZoomMode { get; set; }
+        double zoom; ZoomModeSettings zoomMode;
+        public double Zoom { get { return zoom; } set { zoom = value; Invalidate(); } }
+        public ZoomModeSettings ZoomMode { get { return zoomMode; } set { zoomMode = value; Invalidate(); } }
         public short PreviewPage { get { return (short)previewPage; } set { previewPage = Math.Max(1, Math.Min(value, (int)Math.Max((short)1, PageCount))); Invalidate(); } }
 
         // The user pages with PageUp/PageDown/Home/End or the wheel, and zooms with Ctrl+wheel.
@@ -583,7 +583,7 @@ namespace VSPrinterStandIn {
             if ((ModifierKeys & Keys.Control) == 0) { UserPage(previewPage - Math.Sign(e.Delta)); return; }
             short z = (short)Math.Max(10, Zoom + 10 * Math.Sign(e.Delta));
             Raise(s => s.BeforeUserZoom(ref z));
-            Zoom = z; ZoomMode = ZoomModeSettings.zmPercentage; Invalidate();
+            Zoom = z; ZoomMode = ZoomModeSettings.zmPercentage;
             Raise(s => s.AfterUserZoom());
         }
 
@@ -591,13 +591,24 @@ namespace VSPrinterStandIn {
             Graphics g = e.Graphics;
             g.Clear(C(EmptyColor));
             if (pages.Count == 0) return;
-            double fit = Math.Min((ClientSize.Width - 20) / PageWidth, (ClientSize.Height - 20) / PageHeight);
-            float scale = (float)(ZoomMode == ZoomModeSettings.zmPercentage ? Zoom / 100 / 15 : ZoomMode == ZoomModeSettings.zmPageWidth ? (ClientSize.Width - 20) / PageWidth : fit);
+            // Two Pages shows the current page and the next side by side; Thumbnail the pages from the current one, small and wrapped.
+            int across = ZoomMode == ZoomModeSettings.zmTwoPages ? 2 : 1, first = Math.Min(previewPage, pages.Count);
+            double fit = Math.Min((ClientSize.Width - 10 - 10 * across) / across / PageWidth, (ClientSize.Height - 20) / PageHeight);
+            float scale = (float)(ZoomMode == ZoomModeSettings.zmPercentage ? Zoom / 100 / 15 : ZoomMode == ZoomModeSettings.zmPageWidth ? (ClientSize.Width - 20) / PageWidth : ZoomMode == ZoomModeSettings.zmThumbnail ? fit / 4 : fit);
             if (scale <= 0) return;
-            g.TranslateTransform(10, 10);
-            g.ScaleTransform(scale, scale);
+            float w = (float)PageWidth * scale + 10, h = (float)PageHeight * scale + 10;
+            int perRow = Math.Max(across, (int)((ClientSize.Width - 10) / w));
+            for (int k = 0; first + k <= pages.Count && (ZoomMode == ZoomModeSettings.zmThumbnail ? k / perRow * h < ClientSize.Height : k < across); k++) {
+                g.ResetTransform();
+                g.TranslateTransform(10 + k % perRow * w, 10 + k / perRow * h);
+                g.ScaleTransform(scale, scale);
+                PaintPage(g, pages[first + k - 1], scale);
+            }
+        }
+
+        void PaintPage(Graphics g, List<Item> items, float scale) {
             g.FillRectangle(Brushes.White, 0, 0, (float)PageWidth, (float)PageHeight);
-            foreach (Item i in pages[Math.Min(previewPage, pages.Count) - 1]) {
+            foreach (Item i in items) {
                 using (var pen = new Pen(C(i.Color), Math.Max(i.Pen, 1 / scale))) {
                     if (i.Kind == 'L') g.DrawLine(pen, (float)i.X, (float)i.Y, (float)(i.X + i.W), (float)(i.Y + i.H));
                     else if (i.Kind == 'P') g.DrawImage(i.Image, (float)i.X, (float)i.Y, (float)i.W, (float)i.H);
