@@ -121,7 +121,7 @@ namespace IdeHost
             Sln = sln; FullName = file;
             Items = new Items(this, this, Path.GetDirectoryName(file));
         }
-        public string Name { get => Path.GetFileNameWithoutExtension(FullName.TrimEnd(Path.DirectorySeparatorChar)); set => throw new NotSupportedException(); }
+        public string Name { get => FullName.EndsWith("proj") ? Path.GetFileNameWithoutExtension(FullName) : Path.GetFileName(FullName.TrimEnd(Path.DirectorySeparatorChar)); set => throw new NotSupportedException(); }
         public string FullName { get; }
         public string FileName => FullName;
         public string UniqueName => FullName.Substring(Sln.Folder.Length).TrimStart(Path.DirectorySeparatorChar);

@@ -381,10 +381,11 @@ namespace VSPrinterStandIn {
             PropertyInfo p = picture == null ? null : picture.GetType().GetProperty("Image");
             return p == null ? null : p.GetValue(picture, null) as Image;
         }
-        static double Twips(int pixels, float dpi) { return pixels * 1440.0 / (dpi > 0 ? dpi : 96); }
+        // The control gets a picture as pixels only (an OLE picture of the bitmap's handle), sized at 96 per inch.
+        static double Twips(int pixels) { return pixels * 1440.0 / 96; }
 
         public stdole.IPictureDisp CalcPicture {
-            set { Image img = ImageOf(value); if (img != null) { x2 = x1 + Twips(img.Width, img.HorizontalResolution); y2 = y1 + Twips(img.Height, img.VerticalResolution); } }
+            set { Image img = ImageOf(value); if (img != null) { x2 = x1 + Twips(img.Width); y2 = y1 + Twips(img.Height); } }
         }
 
         public stdole.IPictureDisp Picture {
@@ -392,7 +393,7 @@ namespace VSPrinterStandIn {
             set {
                 Image img = ImageOf(value);
                 if (img == null) return;
-                double w = x2 > x1 ? x2 - x1 : Twips(img.Width, img.HorizontalResolution), h = y2 > y1 ? y2 - y1 : Twips(img.Height, img.VerticalResolution);
+                double w = x2 > x1 ? x2 - x1 : Twips(img.Width), h = y2 > y1 ? y2 - y1 : Twips(img.Height);
                 Add(new Item { Kind = 'P', X = x1, Y = y1, W = w, H = h, Image = new Bitmap(img) });
             }
         }
