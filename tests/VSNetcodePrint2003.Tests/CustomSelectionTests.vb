@@ -60,7 +60,6 @@ Public Class CustomSelectionTests
             Assert.Equal(0, CInt(g_vsPrinter.get_FindText("Sub Reset()")))
             Assert.Equal(1, CInt(g_vsPrinter.PageCount))
         Finally
-            ClosePreview()
             StopIde(ide)
         End Try
     End Sub

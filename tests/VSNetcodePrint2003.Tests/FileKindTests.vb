@@ -106,7 +106,6 @@ Friend Module Previewing
             Return IO.File.ReadAllLines(saved).Skip(1).Select(Function(l) l.Split(ControlChars.Tab)).Where(Function(f) f.Length >= 8).ToList()
         Finally
             IO.File.Delete(saved)
-            ClosePreview()
             StopIde(ide)
         End Try
     End Function

@@ -23,7 +23,6 @@ Public Class MenuTests
             End Using
             Assert.StartsWith("Register VS.NETcodePrint", ShownDialogs.Last())
         Finally
-            ClosePreview()
             StopIde(ide)
         End Try
     End Sub

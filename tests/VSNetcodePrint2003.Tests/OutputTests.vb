@@ -69,7 +69,6 @@ Public Class OutputTests
         Finally
             Environment.SetEnvironmentVariable("VSPRINTER_PRINT_FILE", Nothing)
             File.Delete(printed)
-            ClosePreview()
             StopIde(ide)
         End Try
     End Sub

@@ -106,7 +106,6 @@ Public Class ScopeTests
             ide.Click("VS.NetcodePrint/Preview/" & entry)
             check()
         Finally
-            ClosePreview()
             StopIde(ide)
         End Try
     End Sub

@@ -48,8 +48,10 @@ Public Module TestHost
         Return ide
     End Function
 
+    ' Closes any preview the test left open, then disconnects the add-in and removes the solution copy.
     Public Sub StopIde(ide As IdeHost.Ide)
         Try
+            ClosePreview()
             ide.Disconnect()
         Finally
             If m_OptionsCopy IsNot Nothing Then File.Copy(m_OptionsCopy, Path.Combine(OutDir, "config", "options.xml"), True)
@@ -70,12 +72,11 @@ Public Module TestHost
             g_objCodeProcessor.OutputSourceCode(output, Nothing)
             check()
         Finally
-            ClosePreview()
             StopIde(ide)
         End Try
     End Sub
 
-    Friend Sub ClosePreview()
+    Private Sub ClosePreview()
         For Each f As Form In Application.OpenForms.OfType(Of frmPreview)().ToArray()
             f.Close()
             f.Dispose()
