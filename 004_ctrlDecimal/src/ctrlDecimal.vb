@@ -47,7 +47,8 @@ Public Class ctrlDecimal
                         Throw New Exception("Value > Expected maximum")
                     End If
                 End If
-            Catch ex As Exception
+            Catch ex As SystemException
+                ' Only a failed parse lands here; the range errors above are passed on as they are.
                 Throw New Exception("Non numeric value")
             End Try
         End If
@@ -58,13 +59,15 @@ Public Class ctrlDecimal
         Try
             ValidateInput()
         Catch ex As Exception
+            e.Cancel = True
+            Me.ErrorProvider.SetError(Me.NumericUpDown, ex.Message)
         End Try
     End Sub
 
     Private Sub HandleValidated(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDown.Validated
         Me.ErrorProvider.SetError(Me.NumericUpDown, "")
         If (Me.NumericUpDown.DecimalPlaces > 0) Then
-            Me.NumericUpDown.Text = String.Format(Me.NumericUpDown.Text, "0:F" & Me.NumericUpDown.DecimalPlaces.ToString)
+            Me.NumericUpDown.Text = String.Format("{0:F" & Me.NumericUpDown.DecimalPlaces.ToString & "}", Decimal.Parse(Me.NumericUpDown.Text))
             m_ControlEntered = False
         End If
     End Sub

@@ -42,6 +42,12 @@ Public Class OptionsDialogTests
                                        bold = Not f.tbrBold.Pushed
                                        f.tbrBold.Pushed = bold
                                        Raise(f.tbFontAttributes, "OnButtonClick", New ToolBarButtonClickEventArgs(f.tbrBold))
+                                       ' An amount typed that is no number is refused with its message.
+                                       f.txtTopMargin.NumericUpDown.Controls.OfType(Of TextBox)().Single().Text = "abc"
+                                       Dim validating As New System.ComponentModel.CancelEventArgs
+                                       Raise(f.txtTopMargin.NumericUpDown, "OnValidating", validating)
+                                       Assert.True(validating.Cancel)
+                                       Assert.Equal("Non numeric value", f.txtTopMargin.ErrorProvider.GetError(f.txtTopMargin.NumericUpDown))
                                        f.txtTopMargin.Value = 1.25D
                                        f.chkPrintLineNumbers.Checked = numbers
                                        f.lstDividerFor.SelectedIndex = 1
