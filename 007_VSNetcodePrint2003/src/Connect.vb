@@ -531,7 +531,7 @@ Imports VSNetcodePrint2003.Outlining
     Public Sub Dispose() Implements System.IDisposable.Dispose
         ' Not sure why the menus are not released. (Specifically Compile menu
         ' but this prevents crashes so all good)
-        g_objCommands.Dispose()
+        If Not g_objCommands Is Nothing Then g_objCommands.Dispose()
         ' Cleared after disposal, so later checks for Nothing in OnDisconnection see that the
         ' commands are gone.
         g_objCommands = Nothing

@@ -59,8 +59,8 @@ Public Class CustomSelection
                 ' OpenMode.Output replaces any existing file with that name.
                 FileOpen(intFile, strFile, OpenMode.Output)
 
-                ' Saving starts at the single root node. If the tree is empty, Item(0) throws and
-                ' the error goes to ShowError.
+                ' Saving starts at the single root node. If the tree is empty, Item(0) throws, the
+                ' file is closed and the error goes to ShowError.
                 SaveNode(Me.trwSolution.Nodes.Item(0), intFile)
 
                 FileClose(intFile)
@@ -69,6 +69,7 @@ Public Class CustomSelection
 
 
         Catch ex As Exception
+            If intFile <> 0 Then FileClose(intFile)
             ShowError(ex, strSource)
         End Try
 
@@ -157,6 +158,7 @@ Public Class CustomSelection
                 FileClose(intFile)
             End If
         Catch ex As Exception
+            If intFile <> 0 Then FileClose(intFile)
             ShowError(ex, strSource)
         End Try
 

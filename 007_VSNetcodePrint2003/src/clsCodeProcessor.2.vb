@@ -329,15 +329,15 @@ Partial Friend Class clsCodeProcessor
                         objToken.Append(strCurrentToken)
                         Dim bIn_Escape As Boolean = False
 
-                        ' Either quote character ends the literal, whatever character opened it. A
-                        ' backslash escapes the next character, so in "a\"b" the inner quote is
-                        ' kept, while "\\" is a literal backslash and lets the next quote close.
+                        ' Only the quote character that opened the literal ends it, so "it's" is one
+                        ' literal. A backslash escapes the next character, so in "a\"b" the inner
+                        ' quote is kept, while "\\" is a literal backslash and lets the next quote close.
                         Do While (True)
                             strCurrentToken = GetNextChar(strTemp)
                             Select Case strCurrentToken
                                 Case """", "'"
                                     objToken.Append(strCurrentToken)
-                                    If Not bIn_Escape Then
+                                    If Not bIn_Escape And strCurrentToken = objToken.Chars(0) Then
                                         ' The closing quote is consumed here so the outer loop
                                         ' does not read it as the start of a new string.
                                         strCurrentToken = GetNextChar(strTemp)
@@ -393,12 +393,12 @@ Partial Friend Class clsCodeProcessor
                         objToken.Append(strCurrentToken)
                         TokenArray.Add(New TokenEntry(TOKEN_KINDS.TOKEN_TEXT, objToken.ToString, inHeader, inAttribute))
                         strCurrentToken = GetNextChar(strTemp)
-                    ' Every character not matched above still becomes a one-character token, so no
-                    ' input is dropped from the output.
+                    ' Every character not matched above still becomes a one-character text token,
+                    ' so no input is dropped from the output.
                     Case Else
                         objToken = New System.Text.StringBuilder
                         objToken.Append(strCurrentToken)
-                        TokenArray.Add(New TokenEntry(TOKEN_KINDS.TOKEN_NUMBER, objToken.ToString, inHeader, inAttribute))
+                        TokenArray.Add(New TokenEntry(TOKEN_KINDS.TOKEN_TEXT, objToken.ToString, inHeader, inAttribute))
                         strCurrentToken = GetNextChar(strTemp)
                 End Select
             Loop

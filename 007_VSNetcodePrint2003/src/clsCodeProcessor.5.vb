@@ -459,7 +459,7 @@ Partial Friend Class clsCodeProcessor
           If .CurrentY + .TextHei > .PageHeight - .MarginBottom Then
             NewPage(False)
             .GetMargins()
-            .CurrentX = .CurrentX
+            .CurrentX = dblCurrentX
           End If
           .Paragraph = RTrim(Text)
         End With

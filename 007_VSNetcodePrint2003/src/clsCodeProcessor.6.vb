@@ -189,7 +189,7 @@ Partial Friend Class clsCodeProcessor
                                 'use supplied export directory
 
                                 If Directory.Exists(g_objOptions.Export.ExportDirectory) Then
-                                    Path = System.IO.Path.Combine(g_objOptions.Export.ExportDirectory, CType(g_objDTE.Solution, Solution).FullName)
+                                    Path = System.IO.Path.Combine(g_objOptions.Export.ExportDirectory, System.IO.Path.GetFileName(CType(g_objDTE.Solution, Solution).FullName))
                                 Else
                                     Path = System.IO.Path.Combine(Directory.GetCurrentDirectory, CType(g_objDTE.Solution, Solution).FullName)
                                 End If
@@ -972,7 +972,7 @@ Partial Friend Class clsCodeProcessor
 
                                             DrawPara("")
                                             DrawPara("Custom Selection Output: '" & g_CurrentProjectItem.Name)
-                                            SmartFormat(CurrentCodeelement)
+                                            SmartFormat(g_CurrentProjectItem)
 
                                             ' Get the CodeElements of a namespace.
                                             Dim CurrentModuleElements As CodeElements
@@ -1254,15 +1254,17 @@ Partial Friend Class clsCodeProcessor
                         ' one page.
                         If Not g_ExportFile = "" And g_objOptions.Export.Format = ExportFormatSettings.vpxPDF And g_vsPrinter.PageCount > 0 Then
 
+                            Dim psName As String = ""
                             Try
 
                                 g_vsPrinter.EndDoc()
 
                                 'convert to PDF - requires the saved version of the postscript file or a bug in the object returns garbled output
                                 'get a temp filename
-                                Dim psName As String = System.IO.Path.GetTempFileName
+                                psName = System.IO.Path.GetTempFileName
                                 ' GetTempFileName creates an empty file and returns its name;
-                                ' SaveDoc writes the document into it for ConvertFile.
+                                ' SaveDoc writes the document into it for ConvertFile, and it is
+                                ' deleted once the conversion is over.
                                 g_vsPrinter.SaveDoc(psName)
 
 
@@ -1274,6 +1276,8 @@ Partial Friend Class clsCodeProcessor
                                 ' Cleared so the failed file is not opened below.
                                 g_ExportFile = ""
 
+                            Finally
+                                If psName <> "" Then System.IO.File.Delete(psName)
                             End Try
 
                         End If

@@ -372,7 +372,7 @@ Partial Friend Class clsCodeProcessor
         '---------------------------------------------------------------------
         Const PROCEDURE As String = ""
         ' Re-entrancy guard. A call that arrives while a page is already being prepared returns at
-        ' once without adding another page. The flag is cleared only on the normal path.
+        ' once without adding another page. The flag is cleared on the normal path and on an error.
         Static bPreparingPage As Boolean
         Dim vsPrinter As AxVSPrinter7Lib.AxVSPrinter
 
@@ -398,6 +398,7 @@ Partial Friend Class clsCodeProcessor
 
         Catch ex As Exception
 
+            bPreparingPage = False
             ShowError(ex, PROCEDURE)
 
         End Try
@@ -449,13 +450,13 @@ Partial Friend Class clsCodeProcessor
 
                         Dim strCoverSheetTitle As String = ""
 
-                        ' String.EndsWith is not affected by Option Compare Text, so the extension
-                        ' test is case-sensitive. For example, ".RTF" falls to the error branch.
-                        If g_objOptions.General.CoverSheetFileName.EndsWith(".txt") Then
+                        ' String.EndsWith is not affected by Option Compare Text, so the name is
+                        ' lower-cased first and ".RTF" is taken as ".rtf".
+                        If LCase(g_objOptions.General.CoverSheetFileName).EndsWith(".txt") Then
 
                             rtfctrl.LoadFile(g_objOptions.General.CoverSheetFileName, RichTextBoxStreamType.PlainText)
 
-                        ElseIf g_objOptions.General.CoverSheetFileName.EndsWith(".rtf") Then
+                        ElseIf LCase(g_objOptions.General.CoverSheetFileName).EndsWith(".rtf") Then
 
                             rtfctrl.LoadFile(g_objOptions.General.CoverSheetFileName, RichTextBoxStreamType.RichText)
 
@@ -466,6 +467,7 @@ Partial Friend Class clsCodeProcessor
                                 "File '" & g_objOptions.General.CoverSheetFileName & "' must have .txt or .rtf extension.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly + MsgBoxStyle.MsgBoxSetForeground)
 
                             StartPage = -1
+                            Exit Sub
 
                         End If
 
@@ -530,6 +532,7 @@ Partial Friend Class clsCodeProcessor
                                vbNewLine & vbNewLine & _
                                "File '" & g_objOptions.General.CoverSheetFileName & "' does not exist.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly + MsgBoxStyle.MsgBoxSetForeground)
 
+                        FileClose(1)
                         StartPage = -1
 
                     End Try
@@ -571,9 +574,9 @@ Partial Friend Class clsCodeProcessor
         lookVar = ""
         lookRep = ""
         n = True
-        ' The search starts at index 1, so a "<" at the very first character of the text is not
-        ' examined.
-        i = 1
+        ' The search starts at index 0, so a "<" at the very first character of the text is
+        ' examined too.
+        i = 0
         Do While n = True
 
             i = ctrl.Find("<", i, RichTextBoxFinds.None)

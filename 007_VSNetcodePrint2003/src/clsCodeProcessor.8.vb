@@ -120,6 +120,7 @@ Partial Friend Class clsCodeProcessor
                                 g_objTrace.LogTrace("Output sub projects")
                                 OutputProjectItems(ProjectItem.ContainingProject, ProjectItem.ProjectItems, 0)
                             Catch objError
+                                ShowError(objError, Progress)
                             End Try
                         End If
 
@@ -338,6 +339,7 @@ Partial Friend Class clsCodeProcessor
                     Case vsCMElement.vsCMElementFunction
                         If m_indexEntries Is Nothing = True Then
                             Progress = "Add " & CodeElement.Name & " to Index entries"
+                            m_indexEntries = New SortedList
                             m_indexEntries.Add(CodeElement.Name, CodeElement.Name)
                         Else
                             If m_indexEntries.Contains(CodeElement.Name) = False Then
@@ -629,7 +631,7 @@ DoNowtForOtherTypes:
                                     SourceCode = ReplaceTabsWithSpaces(getLines(StartPoint, intCurrentLineNumber, intCurrentLineNumber + 1), 0, enSupportedLanguages.NONE)
                                     SourceCode = NormaliseSourceCode(SourceCode)
                                     If m_OutputDivider = enDividers.PROCEDURES Then
-                                        DrawDividerLine(enDividers.PROCEDURES, CInt(SourceCode))
+                                        DrawDividerLine(enDividers.PROCEDURES, m_CurrentIndentSpaces)
                                     End If
                                     OutputBasicStatement(intCurrentLineNumber, SourceCode, enElementType, SourceCode, blnContinuingLine, False, False)
                                 Loop

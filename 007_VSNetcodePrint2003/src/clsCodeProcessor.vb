@@ -286,8 +286,8 @@ PROCESS_STR_LITERAL:
                     Select Case currentChar
                         Case """" 'double quotes "
                             SB.Append(currentChar)
-                            ' A quote right after a backslash does not end the literal. A doubled
-                            ' quote does, so "a""b" comes out as two adjacent string tokens.
+                            ' Basic has no backslash escapes, so every quote ends the literal, and
+                            ' "a""b" comes out as two adjacent string tokens.
                             If currentCharIsEscaped Then
                                 currentCharIsEscaped = False
                             Else
@@ -296,7 +296,7 @@ PROCESS_STR_LITERAL:
                                 GoTo PROCESS_STR_LITERAL_DONE
                             End If
                         Case "\"
-                            currentCharIsEscaped = True 'the current character could be escaped...
+                            currentCharIsEscaped = False 'a backslash escapes nothing in Basic
                             SB.Append(currentChar)
                         Case vbCr '--> End of Line
                             'should never occur

@@ -329,7 +329,7 @@ Friend Class clsCommands
                     ' Show the toolbar
                     g_objToolbar.Visible = True
                 Catch e As Exception
-
+                    ShowError(e, lsMessage)
                 End Try
             Catch e As Exception
                 ShowError(e, lsMessage)
@@ -371,13 +371,14 @@ Friend Class clsCommands
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        g_objMenu.Dispose()
+        If Not g_objMenu Is Nothing Then g_objMenu.Dispose()
         g_objMenu = Nothing
     End Sub
 	
     Private Sub oRegister_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) Handles oRegister.Click
         Dim oForm As New frmRegister
         oForm.ShowDialog()
+        oForm.Dispose()
     End Sub
 
     Private Sub oOptions_Click(ByVal Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) Handles oOptions.Click

@@ -184,7 +184,7 @@ L0:
     ''' </summary>
     Private Function FinaliseRow(ByVal szBuffer As String) As String
         On Error GoTo L0
-        If Len(szBuffer) > 2 Then
+        If Len(szBuffer) > 1 Then
             Return Mid(szBuffer, 1, Len(szBuffer) - 1) & vbCr
         Else
             Return vbCr

@@ -359,6 +359,7 @@ Friend Class clsMenu
     Dim frmRegister As New frmRegister()
 
     frmRegister.ShowDialog()
+    frmRegister.Dispose()
   End Sub
 
   Private Sub Help_Click(ByVal CommandBarControl As Object, ByRef handled As Boolean, ByRef CancelDefault As Boolean) Handles Help.Click
@@ -372,6 +373,7 @@ Friend Class clsMenu
     Dim frmAbout As New frmAbout()
 
     frmAbout.ShowDialog()
+    frmAbout.Dispose()
   End Sub
 
 #End Region

@@ -76,6 +76,7 @@ Public Class clsPictures
 
                 ' Set the size
                 ' Lines appear if these settings are incremented improperly
+                .X2 = .X1 + Width
                 .Y2 = .Y1 + Height
                 'Set the image
                 .Picture = bmp
@@ -90,6 +91,7 @@ Public Class clsPictures
             bmp.Dispose()
 
         Catch ex As Exception
+            If Not bmp Is Nothing Then bmp.Dispose()
             ShowError(ex, msg)
 
         End Try

@@ -276,13 +276,13 @@ Class clsCssProcessor
                             'Get the next character
                             ch = GetNextChar(S)
                             Select Case ch
-                                ' Either quote character ends the string, whichever one opened it,
-                                ' unless a backslash came right before it. The closing quote is
-                                ' kept in the token and skipped past.
+                                ' Only the quote character that opened the string ends it, unless a
+                                ' backslash came right before it. The closing quote is kept in the
+                                ' token and skipped past.
                                 Case """", "'"
                                     sb.Append(ch)
-                                    If bEsc Then
-                                        'last character was Escape so, this is ok, and we're still in the string
+                                    If bEsc Or ch <> sb.Chars(0) Then
+                                        'last character was Escape, or this is the other quote, so we're still in the string
                                         bEsc = False
                                     Else
                                         'found the end

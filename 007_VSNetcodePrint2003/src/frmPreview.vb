@@ -444,6 +444,8 @@ Friend Class frmPreview
 			
 		Catch excError As Exception
 			
+			vsPrinter.Visible = True
+			cmdPrint.Enabled = True
 			Call ShowError(excError, stStage)
 			
 		End Try
@@ -554,6 +556,8 @@ Friend Class frmPreview
 	
 	Private Sub vsPrinter_AfterUserZoom(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles vsPrinter.AfterUserZoom
 		
+		' Stored first, so the switch to Percentage below keeps the user's zoom.
+		g_objOptions.Preview.Zoom = vsPrinter.Zoom
 		cmbZoomMode.SelectedIndex = 0
 		With cmbZoom
 			
@@ -801,6 +805,7 @@ Friend Class frmPreview
 						
 					Catch excWatermark As Exception
 						
+						If Not objBitmap Is Nothing Then objBitmap.Dispose()
 						With vsPrinter
 							Dim stMessage As String = ""
 							stMessage = "Failure to render Watermark. Error= " & CStr(Err.Number) & "/" & Err.Description & " File name ='" & g_objOptions.General.WatermarkBitmapFile & "'"

@@ -100,6 +100,7 @@ Public Class DecorationTests
     <Fact>
     Public Sub CoversheetComesFirstWithItsTagsFilled()
         Dim cover As String = Path.GetTempFileName() & ".txt"
+        Dim pages As Integer
         IO.File.WriteAllText(cover, "Cover of <Solution Name>" & vbLf & "<Project Name> for <H7_READER>")
         Environment.SetEnvironmentVariable("H7_READER", "the reviewer")
         Try
@@ -109,6 +110,15 @@ Public Class DecorationTests
                         Assert.Equal(1, FindText("Cover of " & solution))
                         Assert.Equal(1, FindText(g_CurrentProject.Name & " for the reviewer"))
                         Assert.True(FindText("return a + b;") > 1)
+                        pages = g_vsPrinter.PageCount
+                    End Sub)
+            ' A file of another kind is refused with a message, and no cover page is added.
+            IO.File.Move(cover, cover & ".doc")
+            cover &= ".doc"
+            Preview(Sub(ide) g_objOptions.General.CoverSheetFileName = cover,
+                    Sub()
+                        Assert.Contains(ShownDialogs, Function(d) d.Contains("must have .txt or .rtf extension"))
+                        Assert.Equal(pages - 1, CInt(g_vsPrinter.PageCount))
                     End Sub)
         Finally
             Environment.SetEnvironmentVariable("H7_READER", Nothing)
@@ -119,12 +129,18 @@ Public Class DecorationTests
     <Fact>
     Public Sub WatermarkPictureIsOnEveryPage()
         Dim picture As String = Path.GetTempFileName() & ".bmp"
-        Using bmp As New Bitmap(40, 30)
+        ' Wider than the page, so it keeps its own width rather than stretching to the margin.
+        Using bmp As New Bitmap(1000, 30)
             bmp.Save(picture)
         End Using
         Try
             Preview(Sub(ide) g_objOptions.General.WatermarkBitmapFile = picture,
-                    Sub() Assert.Equal(CInt(g_vsPrinter.PageCount), Items("P").Select(Function(i) i(0)).Distinct().Count()))
+                    Sub()
+                        Assert.Equal(CInt(g_vsPrinter.PageCount), Items("P").Select(Function(i) i(0)).Distinct().Count())
+                        Dim watermarks As List(Of Double()) = Items("P").Where(Function(i) i(4) = 450).ToList()
+                        Assert.True(watermarks.Count >= g_vsPrinter.PageCount)
+                        Assert.All(watermarks, Sub(i) Assert.Equal(15000.0, i(3)))
+                    End Sub)
         Finally
             IO.File.Delete(picture)
         End Try

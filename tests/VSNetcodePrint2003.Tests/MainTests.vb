@@ -18,12 +18,20 @@ Public Class MainTests
             list.AddRange(lineTokens)
         Next
         Assert.Equal({"KEYWORD:End If", "EOL:", "KEYWORD:On Error Resume Next", "EOL:", "KEYWORD:If", "IDENTIFIER:Count", "OPERATOR:>", "NUMBER:1", "KEYWORD:Then", "EOL:"}, Tokens(list))
+        ' A backslash escapes nothing in Basic, so the quote after it ends the string.
+        list.Clear()
+        g_objCodeProcessor.ParseBasicStatement("f = ""C:\"" + Name", list, False)
+        Assert.Equal({"IDENTIFIER:f", "TEXT:=", "STRING:""C:\""", "TEXT:+", "IDENTIFIER:Name", "EOL:"}, Tokens(list))
         Assert.True(g_objKeywords.isKeyword("End If", enSupportedLanguages.BASIC) AndAlso g_objKeywords.ConnectionEnd)
 
         list.Clear()
         Dim inHeader, inAttribute, inComment As Boolean
         g_objCodeProcessor.ParseSharpStatement(enSupportedLanguages.CSHARP, "    else if (count) {", list, inHeader, inAttribute, inComment)
         Assert.Equal({"KEYWORD:else if", "TEXT:(", "IDENTIFIER:count", "TEXT:)", "KEYWORD:{", "EOL:"}, Tokens(list))
+        ' A character no rule matches is plain text, not a number.
+        list.Clear()
+        g_objCodeProcessor.ParseSharpStatement(enSupportedLanguages.CSHARP, "a * b", list, inHeader, inAttribute, inComment)
+        Assert.Equal({"IDENTIFIER:a", "TEXT:*", "IDENTIFIER:b", "EOL:"}, Tokens(list))
         Assert.True(g_objKeywords.isKeyword("{", enSupportedLanguages.JSHARP) AndAlso g_objKeywords.ConnectionStart)
         Assert.False(g_objKeywords.isKeyword("foo", enSupportedLanguages.JSHARP))
     End Sub

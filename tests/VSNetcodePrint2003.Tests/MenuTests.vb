@@ -30,6 +30,7 @@ Public Class MenuTests
     <Fact>
     Public Sub ToolbarComboAndButtonsReachTheirHandlers()
         Dim ide As IdeHost.Ide = StartIde()
+        Dim printed As String = Path.GetTempFileName()
         Try
             ide.Click("VSNetcodePrintToolbar/Print What?/Current Class")
             Assert.Equal(enPrintWhat.pwCurrentClass, g_objOptions.General.PrintWhat)
@@ -39,7 +40,26 @@ Public Class MenuTests
             Assert.StartsWith("Register VS.NETcodePrint", ShownDialogs.Single())
             ide.Click("VSNetcodePrintToolbar/Options")
             Assert.StartsWith(g_frmOptions.Text & ":", ShownDialogs(1))
+
+            ' Preview and Print output the chosen scope; Export asks for its file; Custom Selection and
+            ' Help open their windows (Help, with no viewer here, Mono's message).
+            ide.Click("VSNetcodePrintToolbar/Print What?/Current Solution")
+            ide.Click("VSNetcodePrintToolbar/Preview")
+            Assert.True(g_vsPrinter.get_FindText("return a + b;") > 0)
+            Environment.SetEnvironmentVariable("VSPRINTER_PRINT_FILE", printed)
+            ide.Click("VSNetcodePrintToolbar/Print")
+            Assert.Contains("return a + b;", File.ReadAllText(printed))
+            ShownDialogs.Clear()
+            ide.Click("VSNetcodePrintToolbar/Export")
+            Assert.StartsWith("Export:", ShownDialogs(0))
+            ide.Click("VSNetcodePrintToolbar/Custom Selection")
+            Assert.True(g_wndCustomSelection.Visible)
+            ShownDialogs.Clear()
+            ide.Click("VSNetcodePrintToolbar/Help")
+            Assert.NotEmpty(ShownDialogs)
         Finally
+            Environment.SetEnvironmentVariable("VSPRINTER_PRINT_FILE", Nothing)
+            File.Delete(printed)
             StopIde(ide)
         End Try
     End Sub

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports VSNetcodePrint2003
 Imports VSPrinter7Lib
@@ -58,6 +59,10 @@ Public Class OutputTests
             Assert.Equal(2, CInt(g_vsPrinter.PreviewPage))
             preview.cmdFullPage.PerformClick()
             Assert.Equal(ZoomModeSettings.zmWholePage, g_vsPrinter.ZoomMode)
+            ' A zoom the user makes on the page turns the mode to Percentage and keeps that zoom.
+            g_vsPrinter.Zoom = 120
+            g_vsPrinter.GetType().GetMethod("RaiseOnAfterUserZoom", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g_vsPrinter, {g_vsPrinter, EventArgs.Empty})
+            Assert.Equal({"0", "120", "120%"}, {CStr(preview.cmbZoomMode.SelectedIndex), CStr(g_vsPrinter.Zoom), preview.cmbZoom.Text})
             preview.cmbZoomMode.SelectedIndex = 0
             preview.cmbZoom.SelectedItem = "150%"
             Assert.Equal(150.0, g_vsPrinter.Zoom)
@@ -66,6 +71,12 @@ Public Class OutputTests
             Dim text As String = File.ReadAllText(printed)
             Assert.Contains("--- Page 2 ---", text)
             Assert.DoesNotContain("--- Page 3 ---", text)
+
+            ' A printer that fails is reported, and the page and the Print button come back.
+            Environment.SetEnvironmentVariable("VSPRINTER_PRINT_FILE", Path.GetTempPath())
+            preview.cmdPrint.PerformClick()
+            Assert.Contains(ShownDialogs, Function(d) d.Contains("Error"))
+            Assert.True(preview.cmdPrint.Enabled AndAlso g_vsPrinter.Visible)
         Finally
             Environment.SetEnvironmentVariable("VSPRINTER_PRINT_FILE", Nothing)
             File.Delete(printed)

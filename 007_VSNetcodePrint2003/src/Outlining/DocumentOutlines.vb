@@ -120,7 +120,7 @@ Public Class DocumentOutlines
             ' and add this object to OutlineList
 
             Dim StartLine As Integer = GetStartLine(i) + 1
-            If StartLine = -1 Then ' Error occurs
+            If StartLine = 0 Then ' Error occurs (-1 before the one is added)
                 Throw New IndexOutOfRangeException()
             End If
             Dim StartLineOffset As Integer = GetStartLineOffset(i)
@@ -128,7 +128,7 @@ Public Class DocumentOutlines
                 Throw New IndexOutOfRangeException()
             End If
             Dim EndLine As Integer = GetEndLine(i) + 1
-            If EndLine = -1 Then
+            If EndLine = 0 Then ' Error occurs (-1 before the one is added)
                 Throw New IndexOutOfRangeException()
             End If
             Dim EndLineOffset As Integer = GetEndLineOffset(i)
