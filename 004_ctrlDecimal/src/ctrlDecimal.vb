@@ -31,19 +31,19 @@ Public Class ctrlDecimal
         Else
             Try
                 If (Me.NumericUpDown.DecimalPlaces > 0) Then
-                    Dim dblValue As Decimal = Decimal.Parse(Me.NumericUpDown.Text)
-                    If (dblValue < Me.NumericUpDown.Minimum) Then
+                    Dim decValue As Decimal = Decimal.Parse(Me.NumericUpDown.Text)
+                    If (decValue < Me.NumericUpDown.Minimum) Then
                         Throw New Exception("Value < Expected minimum")
-                    ElseIf (dblValue > Me.NumericUpDown.Maximum) Then
+                    ElseIf (decValue > Me.NumericUpDown.Maximum) Then
                         Throw New Exception("Value > Expected maximum")
                     End If
                 Else
                     ' With no decimal places the text must parse as a whole number, so text like
                     ' "1.5" fails here.
-                    Dim dblValue As Long = Long.Parse(Me.NumericUpDown.Text)
-                    If (dblValue < Me.NumericUpDown.Minimum) Then
+                    Dim lngValue As Long = Long.Parse(Me.NumericUpDown.Text)
+                    If (lngValue < Me.NumericUpDown.Minimum) Then
                         Throw New Exception("Value < Expected minimum")
-                    ElseIf (dblValue > Me.NumericUpDown.Maximum) Then
+                    ElseIf (lngValue > Me.NumericUpDown.Maximum) Then
                         Throw New Exception("Value > Expected maximum")
                     End If
                 End If
