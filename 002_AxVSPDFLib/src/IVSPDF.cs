@@ -1,4 +1,4 @@
-// The VSPDF type library's interface and enumeration that 002's wrapper forwards to.
+// The VSPDF type library's interface and enumeration that the AxVSPDF wrapper forwards to.
 namespace VSPDFLib {
     public interface IVSPDF {
         int _ConvInfo { get; set; }
