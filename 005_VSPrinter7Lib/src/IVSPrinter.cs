@@ -1,4 +1,4 @@
-// The VSPrinter 7 type library's interfaces and enumerations that 003's wrapper forwards to
+// The VSPrinter 7 type library's interfaces and enumerations that the AxVSPrinter wrapper forwards to
 // (the members its ocx calls use, with the types they pass; enum values as the callers use them).
 namespace VSPrinter7Lib {
     public interface IVSPrinter {
