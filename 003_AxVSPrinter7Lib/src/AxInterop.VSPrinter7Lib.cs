@@ -118,8 +118,7 @@ namespace AxVSPrinter7Lib
                 base("a8561647-e93c-11d3-ac3b-ce6078f7b616") {
             // Routes the designer's About Box command to the control's own About method, which
             // throws if the control has not been created yet.
-            AboutBoxDelegate d = new AboutBoxDelegate(this.About);
-            base.SetAboutBoxDelegate(d);
+            base.SetAboutBoxDelegate(new AboutBoxDelegate(this.About));
         }
         
         /// <summary>

@@ -1,5 +1,5 @@
 // Stand-in for System.Windows.Forms.AxHost, whose Mono version cannot host a control (no COM here).
-// Compiled into each wrapper (003, 002) in the wrapper's own namespace. It creates the managed class
+// Compiled into each wrapper (AxVSPrinter, AxVSPDF) in the wrapper's own namespace. It creates the managed class
 // whose [Guid] is the wrapper's CLSID, hands it to the wrapper as its ocx, and connects its events.
 using System;
 using System.Collections.Generic;
