@@ -205,7 +205,7 @@ Friend Partial Class frmOptions
     ''' Nothing until a Collection is created, so it must be created before the first Add.
     ''' </summary>
     Private m_FontKeys As VB.Collection
-    Private m_LaclsFontName As String
+    Private m_LastFontName As String
 
     ''' <summary>
     ''' A Boolean field starts False, so all four loading flags read as not loading until code

@@ -236,7 +236,7 @@ Partial Friend Class frmOptions
     End Sub
 
     ''' <summary>Gives the changed name, size or colour to every selected font.</summary>
-    Private Sub FontChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboFontName.SelectedIndexChanged, cboFontSize.SelectedIndexChanged, clrFonts.ColorChanged
+    Private Sub FontSettingChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboFontName.SelectedIndexChanged, cboFontSize.SelectedIndexChanged, clrFonts.ColorChanged
         If m_LoadingFont Or m_FontKeys Is Nothing Then Exit Sub
         If TypeOf sender Is ComboBox AndAlso CType(sender, ComboBox).SelectedIndex < 0 Then Exit Sub
         For Each Key As String In m_FontKeys
