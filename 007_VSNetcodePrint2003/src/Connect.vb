@@ -121,7 +121,7 @@ Imports VSNetcodePrint2003.Outlining
                         ' The value itself is not used. Reading the HTML/XML editor's Indentsize
                         ' property throws when that editor is not installed, and the exception is
                         ' what marks the language as missing.
-                        iValue = CType(CType(g_objDTE, EnvDTE._DTE).Properties("TextEditor", "HTML/XML").Item("Indentsize").Value, Integer)
+                        iValue = CType(g_objDTE.Properties("TextEditor", "HTML/XML").Item("Indentsize").Value, Integer)
                         g_InstalledLanguages.HTML = True
                         g_objTrace.LogTrace("ASP is installed")
                     Catch err As Exception
@@ -134,7 +134,7 @@ Imports VSNetcodePrint2003.Outlining
                         ' check if VB is installed (in XP)
                         Dim iValue As Integer
                         ' Same probe as above, for the Basic text editor.
-                        iValue = CType(CType(g_objDTE, EnvDTE._DTE).Properties("TextEditor", "Basic").Item("Indentsize").Value, Integer)
+                        iValue = CType(g_objDTE.Properties("TextEditor", "Basic").Item("Indentsize").Value, Integer)
                         g_InstalledLanguages.Basic = True
                         g_objTrace.LogTrace("Basic is installed")
                     Catch err As Exception
@@ -148,7 +148,7 @@ Imports VSNetcodePrint2003.Outlining
                         ' check if C# is installed
                         Dim iValue As Integer
                         ' Same probe as above, for the C# text editor.
-                        iValue = CType(CType(g_objDTE, EnvDTE._DTE).Properties("TextEditor", "CSharp").Item("Indentsize").Value, Integer)
+                        iValue = CType(g_objDTE.Properties("TextEditor", "CSharp").Item("Indentsize").Value, Integer)
                         g_InstalledLanguages.CSharp = True
                         g_objTrace.LogTrace("C# is Installed")
                     Catch err As Exception
@@ -162,7 +162,7 @@ Imports VSNetcodePrint2003.Outlining
                         ' check if Visual J# is installed
                         Dim iValue As Integer
                         ' Same probe as above, for the Visual J# text editor.
-                        iValue = CType(CType(g_objDTE, EnvDTE._DTE).Properties("TextEditor", "Visual JSharp").Item("Indentsize").Value, Integer)
+                        iValue = CType(g_objDTE.Properties("TextEditor", "Visual JSharp").Item("Indentsize").Value, Integer)
                         g_InstalledLanguages.JSharp = True
                         g_objTrace.LogTrace("J# is installed")
                     Catch err As Exception

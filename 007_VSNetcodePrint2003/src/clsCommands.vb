@@ -82,8 +82,8 @@ Friend Class clsCommands
 
                     lsMessage = "Remove toolbar"
                     Dim ctlBar As CommandBar
-                    Dim tTokens As CommandBars
-                    tTokens = m_objDTE.CommandBars
+                    Dim objCommandBars As CommandBars
+                    objCommandBars = m_objDTE.CommandBars
 
                     ' Option Compare Text makes this name match case-insensitive. Only the first
                     ' bar with this name is deleted.
@@ -200,8 +200,8 @@ Friend Class clsCommands
 
                 Try
                     Dim ctlBar As CommandBar
-                    Dim tTokens As CommandBars
-                    tTokens = m_objDTE.CommandBars
+                    Dim objCommandBars As CommandBars
+                    objCommandBars = m_objDTE.CommandBars
 
                     ' Any bar already named "VS.NetcodePrintPro" is deleted before the new bar is
                     ' added.
@@ -386,7 +386,7 @@ Friend Class clsCommands
         ' InitialiseForm does not run again.
         If g_frmOptions Is Nothing Then
             g_frmOptions = New frmOptions
-            DirectCast(g_frmOptions, frmOptions).InitialiseForm()
+            g_frmOptions.InitialiseForm()
         End If
         g_frmOptions.ShowDialog()
     End Sub

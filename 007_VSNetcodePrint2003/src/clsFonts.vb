@@ -163,13 +163,13 @@ Friend Class clsFonts
     ''' The names returned here are the keys that Font(enFONTS) reads, so they must match the
     ''' upper-cased FontFor values stored by Add.
     ''' </summary>
-    Friend Function FromFontEnum(ByVal Name As enFONTS) As String
+    Friend Function FromFontEnum(ByVal FontFor As enFONTS) As String
         Dim ExitProc As String = ""
         FromFontEnum = ""
         Try
             Main.g_objTrace.SetContext(COMPONENT_NAME, "FromFontEnum")
 
-            Select Case Name
+            Select Case FontFor
                 Case enFONTS.FONT_TEXT : FromFontEnum = "TEXT"
                 Case enFONTS.FONT_CLASS_MODULE_HEADER : FromFontEnum = "CLASS MODULE HEADER"
                 Case enFONTS.FONT_COLLAPSIBLE_TEXT : FromFontEnum = "COLLAPSIBLE TEXT"
@@ -216,7 +216,7 @@ Friend Class clsFonts
                 ' Err.Raise jumps straight to the Catch, which reports the error and returns
                 ' "Text".
                 Case Else
-                    Err.Raise(999, "FromFontEnum", Name.ToString & " cannot be translated to FontFor ENUMS")
+                    Err.Raise(999, "FromFontEnum", FontFor.ToString & " cannot be translated to FontFor ENUMS")
                     FromFontEnum = "Text"
 
             End Select
@@ -225,7 +225,7 @@ Friend Class clsFonts
             FromFontEnum = "Text"
         End Try
         ' Logged on every path, including the "Text" fallback.
-        g_objTrace.LogTrace(Name.ToString() & " = " & FromFontEnum)
+        g_objTrace.LogTrace(FontFor.ToString() & " = " & FromFontEnum)
     End Function
 
     ''' <summary>

@@ -64,10 +64,10 @@ Friend Class clsKeywords
     Dim myEnumerator As IDictionaryEnumerator = myList.GetEnumerator()
     Dim i As Integer = 0
 
-    System.Console.WriteLine(Chr(9) & "-INDEX-" & Chr(9) & "-KEY-" & Chr(9) & "-VALUE-")
+    System.Console.WriteLine(vbTab & "-INDEX-" & vbTab & "-KEY-" & vbTab & "-VALUE-")
     While myEnumerator.MoveNext()
       i = i + 1
-      System.Console.WriteLine(Chr(9) & "[{0}]:" & Chr(9) & "{1}" & Chr(9) & "{2}", i, myEnumerator.Key, myEnumerator.Value)
+      System.Console.WriteLine(vbTab & "[{0}]:" & vbTab & "{1}" & vbTab & "{2}", i, myEnumerator.Key, myEnumerator.Value)
     End While
     System.Console.WriteLine()
   End Sub
@@ -125,7 +125,7 @@ Friend Class clsKeywords
     Dim myName As String, myConnect As String, myIndents() As String
     Dim myE As String, myC1 As String, myC2 As String, myB As String, myA As String
     Dim myIndent As String, mySplitConnect() As String
-    Dim myTemp As String
+    Dim myC3 As String
 
     Try
       g_objTrace.SetContext(COMPONENT_NAME, "LoadLanguageKeywords", "")
@@ -153,7 +153,7 @@ Friend Class clsKeywords
             myKeyword = New clsKeyword
             myName = myKeywordNode.Attributes("Name").Value()
             ' remove tabs from name
-            myName = myName.Replace(Chr(9), "").Trim()
+            myName = myName.Replace(vbTab, "").Trim()
 
             myIndent = Trim(myKeywordNode.Attributes("Indent").Value())
             myConnect = Trim(myKeywordNode.Attributes("Connect").Value())
@@ -183,12 +183,12 @@ Friend Class clsKeywords
                   Else
                     myC1 = Trim(mySplitConnect(0))
                     myC2 = Trim(mySplitConnect(1))
-                    myTemp = Trim(mySplitConnect(2))
+                    myC3 = Trim(mySplitConnect(2))
                     If Not IsNumeric(myC1) Then
                     Else
                       If Not IsNumeric(myC2) Then
                       Else
-                        If Not IsNumeric(myTemp) Then
+                        If Not IsNumeric(myC3) Then
                         Else
                           With myKeyword
                             .Name = myName
@@ -197,7 +197,7 @@ Friend Class clsKeywords
                             .TwoWordKeyword = InStr(myName, " ") > 0
                             .ConnectionStart = (myC1 = "1")
                             .ConnectionMiddle = (myC2 = "1")
-                            .ConnectionEnd = (myTemp = "1")
+                            .ConnectionEnd = (myC3 = "1")
                             .ExpectOpenBracketAfter = (myE = "1")
                           End With
                           Select Case Language

@@ -224,7 +224,7 @@ Class clsCssProcessor
                                 m = regSearch(0)
                                 sb.Append(m.Value)
                                 TokenArray.Add(New TokenEntry(TOKEN_KINDS.TOKEN_COMMENT, sb.ToString, inValue, bCssParsing))
-                                S = Mid(S, CType(m.Length + 1, Integer))
+                                S = Mid(S, m.Length + 1)
                                 ch = GetNextChar(S)
                             End If
                         ElseIf PeekNextChar(S) = "*" Then
