@@ -277,7 +277,7 @@ Public Class CustomSelection
                 If (Projects.Count > 0) Then
                     ' Automation collections are one-based, so the loop runs from 1 to Count.
                     For intProject = 1 To Projects.Count
-                        objProject = DirectCast(Projects.Item(intProject), Project)
+                        objProject = Projects.Item(intProject)
                         If Not objProject Is Nothing Then
                             LoadProject(ParentNode, objProject)
                         End If
@@ -347,7 +347,6 @@ Public Class CustomSelection
         Dim strParams As String
         Dim objParam As CodeParameter
         Dim objProp As CodeProperty
-        Dim strPropTypeAsString As String
 
         If thisCodeElement Is Nothing Then Exit Sub
         ' Any failure is swallowed. The nodes built so far stay, and the caller goes on with the
@@ -444,8 +443,7 @@ Public Class CustomSelection
 
                 Case vsCMElement.vsCMElementProperty
                     objProp = DirectCast(thisCodeElement, CodeProperty)
-                    strPropTypeAsString = objProp.Type.AsString
-                    ChildNode = parentNode.Nodes.Add(objProp.Name & " (" & strPropTypeAsString & ")")
+                    ChildNode = parentNode.Nodes.Add(objProp.Name & " (" & objProp.Type.AsString & ")")
                     ChildNode.Tag = objProp
                     ChildNode.ImageIndex = 6
                     ChildNode.SelectedImageIndex = 6
@@ -551,14 +549,14 @@ Public Class CustomSelection
                         objCodeElements = ProjectItem.FileCodeModel.CodeElements()
                         If Not objCodeElements Is Nothing Then
                             If objCodeElements.Count Then
-                                Dim t As Long = getLineNumberOfFirstClassInProjectItem(ProjectItem)
+                                Dim lngFirstClassLine As Long = getLineNumberOfFirstClassInProjectItem(ProjectItem)
                                 ProjectItemNode = ParentNode.Nodes.Add(ProjectItem.Name)
                                 ProjectItemNode.ForeColor = System.Drawing.Color.Blue
                                 ProjectItemNode.Tag = ProjectItem
                                 ProjectItemNode.ImageIndex = 1
                                 ProjectItemNode.SelectedImageIndex = 1
 
-                                If (t <> 0) Then
+                                If (lngFirstClassLine <> 0) Then
                                     Dim DeclarationsNode As TreeNode
                                     DeclarationsNode = ProjectItemNode.Nodes.Add("[Project Item Declarations]")
                                     DeclarationsNode.Tag = ProjectItem
@@ -974,7 +972,7 @@ Public Class CustomSelection
         RefreshTreeView()
     End Sub
 
-    Private Sub _SolutionEvents_ProjctRemovd(ByVal Project As EnvDTE.Project) Handles _SolutionEvents.ProjectRemoved
+    Private Sub _SolutionEvents_ProjectRemoved(ByVal Project As EnvDTE.Project) Handles _SolutionEvents.ProjectRemoved
         RefreshTreeView()
 
     End Sub

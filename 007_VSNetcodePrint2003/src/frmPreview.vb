@@ -39,7 +39,7 @@ Friend Class frmPreview
 	
 	Private Sub frmPreview_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Dim stStage As String = ""
-		Dim intPage As Integer
+		Dim intZoom As Integer
 		
 		Try
 			g_objTrace.SetContext(COMPONENT_NAME, "frmPreview_Load", "")
@@ -73,9 +73,9 @@ Friend Class frmPreview
 				.BeginUpdate()
 				' This fills 36 entries, from 200% down to 25% in steps of 5. A stored zoom that
 				' is not one of them makes FindString return -1, leaving no selection.
-				For intPage = 200 To 25 Step -5
+				For intZoom = 200 To 25 Step -5
 					
-					.Items.Add(CStr(intPage) & "%")
+					.Items.Add(CStr(intZoom) & "%")
 				Next 
 				.EndUpdate()
 			End With
@@ -87,8 +87,9 @@ Friend Class frmPreview
 				.BeginUpdate()
 				
 				' The list order must match the control's ZoomMode values, because the selected
-				' index is assigned straight to ZoomMode (see 108 and 619). Inserting or
-				' reordering items changes which mode each entry selects.
+				' index is assigned straight to ZoomMode (see frmPreview_Load and
+				' cmbZoomMode_SelectedIndexChanged). Inserting or reordering items changes which mode
+				' each entry selects.
 				.Items.Add("Percentage")
 				.Items.Add("Thumbnails")
 				.Items.Add("Two Pages")
@@ -103,11 +104,10 @@ Friend Class frmPreview
 				.Zoom = g_objOptions.Preview.Zoom
 				.ZoomMode = g_objOptions.Preview.ZoomMode
 				
-				' The percentage box is usable only in mode 0, Percentage.
-				cmbZoom.Enabled = (.ZoomMode = 0)
+				' The percentage box is usable only in the Percentage mode.
+				cmbZoom.Enabled = (.ZoomMode = VSPrinter7Lib.ZoomModeSettings.zmPercentage)
 				
-				Dim iZoomIndex As Integer = cmbZoom.FindString(CStr(g_objOptions.Preview.Zoom) & "%")
-				cmbZoom.SelectedIndex = iZoomIndex
+				cmbZoom.SelectedIndex = cmbZoom.FindString(CStr(g_objOptions.Preview.Zoom) & "%")
 				
 				cmbZoomMode.SelectedIndex = .ZoomMode
 				
@@ -220,7 +220,7 @@ Friend Class frmPreview
 				
 			Else
 				
-				stPageInfo = NewPage.ToString
+				stPageInfo = NewPage
 				
 			End If
 			
@@ -467,9 +467,9 @@ Friend Class frmPreview
 		
 		With vsPrinter
 			
-			' While the control reports ReadyState 3, closing is refused and the cancel flags are
+			' While the control reports ReadyState rsBusy, closing is refused and the cancel flags are
 			' raised instead. Window coordinates are saved only on a close that goes through.
-			If .ReadyState = 3 Then
+			If .ReadyState = VSPrinter7Lib.ReadyStateSettings.rsBusy Then
 				
 				eventArgs.Cancel = True
 				cmdCancel.Text = "&Close"
@@ -486,30 +486,30 @@ Friend Class frmPreview
 		End With
 	End Sub
 	
-	Dim a_Shift As Boolean
+	Dim m_Synchronising As Boolean
 	
 	
 	Private Sub Synchronise()
 		' Setting SelectedIndex raises cmbZoomMode_SelectedIndexChanged. This flag stops a nested
 		' call from re-entering.
-		If a_Shift Then Exit Sub
-		a_Shift = True
+		If m_Synchronising Then Exit Sub
+		m_Synchronising = True
 		
 		With vsPrinter
 			Select Case .ZoomMode
-				Case 4
+				Case VSPrinter7Lib.ZoomModeSettings.zmPageWidth
 					cmbZoomMode.SelectedIndex = 4
-				Case 3
+				Case VSPrinter7Lib.ZoomModeSettings.zmWholePage
 					cmbZoomMode.SelectedIndex = 4
-				Case 2
+				Case VSPrinter7Lib.ZoomModeSettings.zmTwoPages
 					cmbZoomMode.SelectedIndex = 2
-				Case 1
+				Case VSPrinter7Lib.ZoomModeSettings.zmThumbnail
 					cmbZoomMode.SelectedIndex = 1
 				Case Else
 					cmbZoomMode.SelectedIndex = 5
 			End Select
 		End With
-		a_Shift = False
+		m_Synchronising = False
 	End Sub
 	
 	Private Sub vsPrinter_AfterUserPage(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles vsPrinter.AfterUserPage
@@ -571,27 +571,27 @@ Friend Class frmPreview
 		Dim stStage As String = ""
 		Select Case vsPrinter.Error
 			
-			Case 6        ' only one printer job per key allowed
+			Case VSPrinter7Lib.PrinterErrorSettings.peOneJob        ' only one printer job per key allowed
 				MsgBox("Print/preview already open", vbOKOnly, Nothing)
 				
-			Case 3    'printer not available
+			Case VSPrinter7Lib.PrinterErrorSettings.peNoPrinters    'printer not available
 				MsgBox("Printer is not available", vbOKOnly, Nothing)
 				
-			Case 9    'can't access disk when running in browser safety mode
+			Case VSPrinter7Lib.PrinterErrorSettings.peSafeMode    'can't access disk when running in browser safety mode
 				MsgBox("Can't access disk when running in browser safety mode", vbOKOnly, Nothing)
 				
-			Case 4
+			Case VSPrinter7Lib.PrinterErrorSettings.peNotResponding
 				
 				MsgBox("Printer is not responding", vbOKOnly, Nothing)
 				
-			Case 8    'Control does not support Rendering
+			Case VSPrinter7Lib.PrinterErrorSettings.peNoRender    'Control does not support Rendering
 				MsgBox("Control does not support Rendering", vbOKOnly, Nothing)
 				
-			Case 5 ' user aborted the printing
+			Case VSPrinter7Lib.PrinterErrorSettings.peUserAbort ' user aborted the printing
 				MsgBox("User aborted the print/preview", vbOKOnly, Nothing)
 				
-			' No message is shown for 7; a page ended by the user's click is silent.
-			Case 7 ' page terminated by user's click
+			' No message is shown for peUserClick; a page ended by the user's click is silent.
+			Case VSPrinter7Lib.PrinterErrorSettings.peUserClick ' page terminated by user's click
 				
 			Case Else
 				MsgBox("Print preview(): Unexpected Printer error", vbOKOnly, Nothing)
@@ -790,11 +790,11 @@ Friend Class frmPreview
 							.CalcPicture = objBitmap
 							
 							
-							Dim iPictureTop As Integer = ((.PageWidth - .X2) - .X1) / 2
-							Dim iPictureLeft As Integer = ((.PageHeight - .Y2) - .Y1) / 2
+							Dim iPictureLeft As Integer = ((.PageWidth - .X2) - .X1) / 2
+							Dim iPictureTop As Integer = ((.PageHeight - .Y2) - .Y1) / 2
 							
 							
-							objPictures.DrawPicture(g_objOptions.General.WatermarkBitmapFile, iPictureTop, iPictureLeft, .X2 - .X1, .Y2 - .Y1)
+							objPictures.DrawPicture(g_objOptions.General.WatermarkBitmapFile, iPictureLeft, iPictureTop, .X2 - .X1, .Y2 - .Y1)
 							
 							
 							objBitmap.Dispose()
@@ -1193,7 +1193,7 @@ Friend Class frmPreview
 	
 	Private Sub vsPrinter_ReadyStateChange(ByVal eventSender As System.Object, ByVal eventArgs As AxVSPrinter7Lib._IVSPrinterEvents_ReadyStateChangeEvent) Handles vsPrinter.ReadyStateChange
 		
-		If vsPrinter.ReadyState = 2 Then
+		If vsPrinter.ReadyState = VSPrinter7Lib.ReadyStateSettings.rsReady Then
 			cmdCancel.Text = "&Close"
 		End If
 		
