@@ -17,13 +17,13 @@ Partial Friend Class clsCodeProcessor
     ' ALL white space needs to be represented in the tokens.
     Friend Sub ParseSharpStatement(ByVal Language As enSupportedLanguages, ByVal Text As String, ByRef TokenArray As ArrayList, ByRef inHeader As Boolean, ByRef inAttribute As Boolean, ByRef inMultiLineComment As Boolean)
 
-        Dim sTokenString As String = ""
+        Dim strCurrTrace As String = ""
         Dim objToken As System.Text.StringBuilder
         Dim strCurrentToken As String
         Dim strTempBuffer As String
         Dim strTemp As String
         Dim strBuffer As String
-        Dim iTokenArrayCount As Integer
+        Dim iLastEntry As Integer
         Dim strTestString As String
         Dim objToken1 As TokenEntry
         Dim objToken2 As TokenEntry
@@ -50,7 +50,7 @@ Partial Friend Class clsCodeProcessor
                 Return
             End If
             strCurrentToken = GetNextChar(strTemp)
-            iTokenArrayCount = -1
+            iLastEntry = -1
             If inMultiLineComment Then
                 objToken = New System.Text.StringBuilder
                 Do While (True)
@@ -77,7 +77,7 @@ Partial Friend Class clsCodeProcessor
             Do While (True)
                 Select Case strCurrentToken
                     Case vbCr, vbLf
-                        sTokenString = "Processing 'End of Line'"
+                        strCurrTrace = "Processing 'End of Line'"
                         TokenArray.Add(New TokenEntry(TOKEN_KINDS.TOKEN_EOL, "", inHeader, inAttribute))
                         Exit Do
                     Case " "
@@ -100,7 +100,7 @@ Partial Friend Class clsCodeProcessor
                         ' keyword
                         objToken = New System.Text.StringBuilder
                         objToken.Append(strCurrentToken)
-                        sTokenString = "Processing a keyword"
+                        strCurrTrace = "Processing a keyword"
                         Do
                             strCurrentToken = GetNextChar(strTemp)
                             Select Case strCurrentToken
@@ -114,14 +114,14 @@ Partial Friend Class clsCodeProcessor
                         ' with this word and tested as one keyword, for example "else" + " " +
                         ' "if". On a match, those two tokens are replaced by a single keyword
                         ' token. With three tokens, the first one is kept.
-                        iTokenArrayCount = TokenArray.Count - 1
-                        If iTokenArrayCount > 0 And iTokenArrayCount <= 2 Then
+                        iLastEntry = TokenArray.Count - 1
+                        If iLastEntry > 0 And iLastEntry <= 2 Then
                             strTestString = ""
-                            objToken1 = TokenArray.Item(iTokenArrayCount - 1)
-                            objToken2 = TokenArray.Item(iTokenArrayCount)
+                            objToken1 = TokenArray.Item(iLastEntry - 1)
+                            objToken2 = TokenArray.Item(iLastEntry)
                             strTestString = objToken1.Value & objToken2.Value & objToken.ToString
                             If g_objKeywords.isKeyword(strTestString, Language) Then
-                                TokenArray.RemoveRange(iTokenArrayCount - 1, 2)
+                                TokenArray.RemoveRange(iLastEntry - 1, 2)
                                 TokenArray.Add(New TokenEntry(TOKEN_KINDS.TOKEN_KEYWORD, strTestString, inHeader, inAttribute))
                             ElseIf g_objKeywords.isKeyword(objToken.ToString, Language) Then
                                 TokenArray.Add(New TokenEntry(TOKEN_KINDS.TOKEN_KEYWORD, objToken.ToString, inHeader, inAttribute))
@@ -199,7 +199,7 @@ Partial Friend Class clsCodeProcessor
                         TokenArray.Add(New TokenEntry(TOKEN_KINDS.TOKEN_NUMBER, objToken.ToString, inHeader, inAttribute))
                     Case "&"
                         bGotVerilogHexNumber = False
-                        sTokenString = "Processing a possible Hex value or && operator"
+                        strCurrTrace = "Processing a possible Hex value or && operator"
                         objToken = New System.Text.StringBuilder
                         objToken.Append(strCurrentToken)
                         strCurrentToken = GetNextChar(strTemp)
@@ -404,9 +404,9 @@ Partial Friend Class clsCodeProcessor
             Loop
             TokenArray.TrimToSize()
         Catch ex As Exception
-            ' sTokenString holds the label of the last branch that set one, as context for the
+            ' strCurrTrace holds the label of the last branch that set one, as context for the
             ' error report.
-            ShowError(ex, sTokenString)
+            ShowError(ex, strCurrTrace)
         End Try
     End Sub
 

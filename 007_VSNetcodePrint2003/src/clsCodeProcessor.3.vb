@@ -207,9 +207,9 @@ Partial Friend Class clsCodeProcessor
                 If Not CalledFromFlushComments Then
                     Dim trimmedLine As String = Line.Trim()
                     If trimmedLine.StartsWith("'") Or (bHeader And trimmedLine = "") Then
-                        ' Buffered record: line number, member kind as an integer, 1, then the raw
-                        ' line, separated by vbCr.
-                        m_Comments.Add(CurrentLineNumber & vbCr & CInt(MemberKind) & vbCr & 1 & vbCr & Line)
+                        ' Buffered record: line number, member kind as an integer, the language, then
+                        ' the raw line, separated by vbCr.
+                        m_Comments.Add(CurrentLineNumber & vbCr & CInt(MemberKind) & vbCr & CInt(enSupportedLanguages.BASIC) & vbCr & Line)
                         bHeader = True
                         Return Nothing
                     End If
@@ -358,9 +358,7 @@ Partial Friend Class clsCodeProcessor
                     End If
                     ' A token beginning with "REM " is drawn as comment text, and the line ends
                     ' there. Any tokens after it are not drawn.
-                    Dim s As String = LTrim(UCase(keyword))
-                    Dim t As String = "REM "
-                    If StartsWith(s, t) Then
+                    If StartsWith(LTrim(UCase(keyword)), "REM ") Then
                         SetFonts(enFONTS.FONT_COMMENT, inHeader, MemberKind)
                         Dim textchars() As Char = td.Value.ToCharArray
                         For x = 0 To textchars.Length - 1
@@ -469,11 +467,11 @@ Partial Friend Class clsCodeProcessor
                                         SetFonts(enFONTS.FONT_LINE_NUMBERS, False, EnvDTE.vsCMElement.vsCMElementFunction)
                                         ' Starts the picture after the line-number column when
                                         ' numbers are printed, so it lines up with the code.
-                                        Dim x2 As Integer = CType(.MarginLeft, Integer)
+                                        Dim bmpX As Integer = CType(.MarginLeft, Integer)
                                         If g_objOptions.LineNumbers.Print = True Then
-                                            x2 = CType(.MarginLeft + getTextWidth("9999999"), Integer)
+                                            bmpX = CType(.MarginLeft + getTextWidth("9999999"), Integer)
                                         End If
-                                        ExportPicture(x2, img, True)
+                                        ExportPicture(bmpX, img, True)
                                         DrawPara("")
                                     End With
                                 End If
@@ -508,7 +506,7 @@ Partial Friend Class clsCodeProcessor
                                 ' occurrence becomes both key and value, and later duplicates are
                                 ' skipped.
                                 If Not (m_indexEntries.ContainsKey(td.Value)) Then
-                                    Dim chr As Char = CType(td.Value.Chars(0), Char)
+                                    Dim chr As Char = td.Value.Chars(0)
                                     If Char.IsLetter(chr) Then
                                         m_indexEntries.Add(td.Value, td.Value)
                                     End If
@@ -539,7 +537,7 @@ Partial Friend Class clsCodeProcessor
                             'Add this keyword to the index list
                             SetFonts(enFONTS.FONT_IDENTIFIER, inHeader, MemberKind)
                             If Not (m_indexEntries.ContainsKey(td.Value)) Then
-                                Dim chr As Char = CType(td.Value.Chars(0), Char)
+                                Dim chr As Char = td.Value.Chars(0)
                                 If Char.IsLetter(chr) Then
                                     m_indexEntries.Add(td.Value, td.Value)
                                 End If

@@ -31,7 +31,7 @@ Partial Friend Class clsCodeProcessor
         Dim Action As String
         Dim LastTokenwasEOL As Boolean
         Dim ConnectionEnd As Boolean
-        Dim QADone As Boolean
+        Dim ConnectionsAnalysed As Boolean
         Dim SharpText As String
         Dim TokenX As Double
         Dim CollapsedOutlineX As Double
@@ -227,7 +227,7 @@ Partial Friend Class clsCodeProcessor
             End If
 
 
-            QADone = False
+            ConnectionsAnalysed = False
 
             Dim tokenIsColored As Boolean
             tokenIsColored = False
@@ -451,8 +451,8 @@ Partial Friend Class clsCodeProcessor
                                 ' The SortedList rejects duplicate keys, so each identifier is
                                 ' added once. Only names that start with a letter are indexed.
                                 If Not m_indexEntries.ContainsKey(LineToken.Value) Then
-                                    Dim key As Char = LineToken.Value(0)
-                                    If Char.IsLetter(key) Then
+                                    Dim firstChar As Char = LineToken.Value(0)
+                                    If Char.IsLetter(firstChar) Then
                                         m_indexEntries.Add(LineToken.Value, LineToken.Value)
                                     End If
                                 End If
@@ -467,8 +467,8 @@ Partial Friend Class clsCodeProcessor
                                     ' stored previous offset forward, unless the line ends here or
                                     ' the next token starts with "[". Collapsed outlines are not
                                     ' analysed.
-                                    If QADone = False Then
-                                        QADone = True
+                                    If ConnectionsAnalysed = False Then
+                                        ConnectionsAnalysed = True
                                         If inHeader Then
                                             If TokenX > m_PreviousCodeLineTokenX Then
                                                 Dim LT As TokenEntry
@@ -499,8 +499,8 @@ Partial Friend Class clsCodeProcessor
                             DrawText(LineToken.Value)
 
                             If Not m_indexEntries.ContainsKey(LineToken.Value) Then
-                                Dim key As Char = LineToken.Value(0)
-                                If Char.IsLetter(key) Then
+                                Dim firstChar As Char = LineToken.Value(0)
+                                If Char.IsLetter(firstChar) Then
                                     m_indexEntries.Add(LineToken.Value, LineToken.Value)
                                 End If
                             End If
@@ -544,15 +544,15 @@ Partial Friend Class clsCodeProcessor
             If isLineOutputAsCollapsedOutline() Then
                 Dim objGraph As AxVSPrinter
                 Dim Y1 As Double
-                Dim rgb As System.Drawing.Color
-                Dim rgb2 As System.Drawing.Color
+                Dim oldBrushColor As System.Drawing.Color
+                Dim oldPenColor As System.Drawing.Color
                 Dim oldPenStyle As Double
                 Dim lPage As Long
 
                 objGraph = g_vsPrinter
                 Y1 = objGraph.CurrentY
-                rgb = objGraph.BrushColor
-                rgb2 = objGraph.PenColor
+                oldBrushColor = objGraph.BrushColor
+                oldPenColor = objGraph.PenColor
                 oldPenStyle = objGraph.PenStyle
                 objGraph.PenWidth = 0
                 objGraph.PenColor = Drawing.Color.DimGray
@@ -564,8 +564,8 @@ Partial Friend Class clsCodeProcessor
                                        objGraph.CurrentY - objGraph.get_TextHeight("X"), _
                                        m_OutlinedLine.x2 + 30.0, _
                                        objGraph.CurrentY + 20)
-                objGraph.PenColor = rgb2
-                objGraph.BrushColor = rgb
+                objGraph.PenColor = oldPenColor
+                objGraph.BrushColor = oldBrushColor
                 objGraph.PenStyle = oldPenStyle
                 objGraph = Nothing
             End If
