@@ -565,7 +565,7 @@ Partial Friend Class clsCodeProcessor
         'This will be looked up in the environment table.
 
 
-        Dim n As Boolean
+        Dim blnSearching As Boolean
         Dim i, j As Integer
         Dim lookVar, lookRep As String
         Dim strout As String
@@ -573,11 +573,11 @@ Partial Friend Class clsCodeProcessor
         strout = ""
         lookVar = ""
         lookRep = ""
-        n = True
+        blnSearching = True
         ' The search starts at index 0, so a "<" at the very first character of the text is
         ' examined too.
         i = 0
-        Do While n = True
+        Do While blnSearching = True
 
             i = ctrl.Find("<", i, RichTextBoxFinds.None)
             If i >= 0 Then
@@ -590,7 +590,7 @@ Partial Friend Class clsCodeProcessor
 
                     'No closing > -  Exit
 
-                    n = False
+                    blnSearching = False
 
                 ElseIf j > i + 1 Then
 
@@ -632,7 +632,7 @@ Partial Friend Class clsCodeProcessor
             Else
 
                 'No < found - Exit
-                n = False
+                blnSearching = False
 
             End If
 
@@ -893,7 +893,7 @@ Partial Friend Class clsCodeProcessor
 
                         ' This edits the open document, so line positions of code elements can
                         ' change. The member list is refreshed right after for that reason.
-                        txtDoc.StartPoint.CreateEditPoint.SmartFormat(CType(txtDoc.EndPoint.CreateEditPoint, EnvDTE.TextPoint))
+                        txtDoc.StartPoint.CreateEditPoint.SmartFormat(txtDoc.EndPoint.CreateEditPoint)
 
                         'Refresh the appropriate Member List
                         RefreshProjectItemMembers()
@@ -949,7 +949,7 @@ Partial Friend Class clsCodeProcessor
 
                         txtDoc = CType(ProjectItem.Document.Object(""), EnvDTE.TextDocument)
 
-                        txtDoc.StartPoint.CreateEditPoint.SmartFormat(CType(txtDoc.EndPoint.CreateEditPoint, EnvDTE.TextPoint))
+                        txtDoc.StartPoint.CreateEditPoint.SmartFormat(txtDoc.EndPoint.CreateEditPoint)
 
                         'Refresh the appropriate Members List
                         RefreshProjectItemMembers()

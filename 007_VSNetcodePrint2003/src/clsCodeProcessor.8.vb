@@ -285,7 +285,7 @@ Partial Friend Class clsCodeProcessor
     ''' </summary>
     Friend Sub OutputCodeElement(ByVal CodeElement As CodeElement, ByRef CodeElementLastLine As Integer, Optional ByVal OutputFunctionComments As Boolean = False)
         Dim intCurrentLineNumber As Integer
-        Dim intParameterStartLineNumber As Integer
+        Dim intMemberEndLine As Integer
         Dim ce As CodeElement
         Dim TOCPath As String
         Dim StartPoint As EditPoint
@@ -294,7 +294,7 @@ Partial Friend Class clsCodeProcessor
         Dim intFirstLine As Integer
         Dim blnContinuingLine As Boolean
         Dim blnLastContinuingLine As Boolean
-        Dim tocEntries As tocEntry
+        Dim Entry As tocEntry
         Dim strPath As String
         Dim ParseKey As String = ""
         Dim Progress As String = "Entry"
@@ -348,9 +348,7 @@ Partial Friend Class clsCodeProcessor
                             End If
                         End If
                         Progress = "Check if divider is required"
-                        ' Dividers(1) configures procedures, Dividers(2) classes and modules, and
-                        ' Dividers(3) namespaces.
-                        If g_objOptions.Dividers(1).Kind = enDividerKind.DIVIDER_LINE Then
+                        If g_objOptions.Dividers(enDividers.PROCEDURES).Kind = enDividerKind.DIVIDER_LINE Then
                             m_OutputDivider = enDividers.PROCEDURES
                         End If
 
@@ -382,7 +380,7 @@ Partial Friend Class clsCodeProcessor
 
                         ' m_Outlines is keyed by the outline's start line, so only that line picks
                         ' up the outline.
-                        If CBool(m_Outlines.ContainsKey(intCurrentLineNumber)) = True Then
+                        If m_Outlines.ContainsKey(intCurrentLineNumber) = True Then
                             Progress = "Line number " & intCurrentLineNumber.ToString & " is Outlined"
                             m_CurrentOutline = CType(m_Outlines.Item(intCurrentLineNumber), Outlining.Outline)
                         Else
@@ -458,11 +456,10 @@ Partial Friend Class clsCodeProcessor
 
                         blnContinuingLine = True
                         enElementType = Member.Kind
-                        ' intFirstLine holds the body start and intParameterStartLineNumber holds
-                        ' the member's end line. Both feed the progress size and the keep-together
-                        ' estimate below.
+                        ' The body start and the member's end line feed the progress size and the
+                        ' keep-together estimate below.
                         intFirstLine = Member.BodyStartLine
-                        intParameterStartLineNumber = Member.EndLine
+                        intMemberEndLine = Member.EndLine
 DoNowtForOtherTypes:
 
                         ce = CodeElement
@@ -477,7 +474,7 @@ DoNowtForOtherTypes:
                             If g_objOptions.General.PrintTOC = True Then
 
                                 TOCPath = ""
-                                With tocEntries
+                                With Entry
                                     .Kind = enElementType
                                     .KindName = After(enElementType.ToString, "vsCMElement")
 
@@ -500,7 +497,7 @@ DoNowtForOtherTypes:
                                     .LineNumber = g_LineNumber
                                     .Indexed = False
                                 End With
-                                ParseKey = tocEntries.Path
+                                ParseKey = Entry.Path
                                 Dim blnAddOK As Boolean = False
                                 Dim i As Integer
 
@@ -508,19 +505,19 @@ DoNowtForOtherTypes:
                                 ' Duplicate paths, such as overloads, are stored under a numbered
                                 ' suffix (_1, _2 and so on) until Add succeeds. The entry's own
                                 ' Path keeps the unsuffixed value.
-                                If m_tocEntries.ContainsKey(tocEntries.Path) = True Then
+                                If m_tocEntries.ContainsKey(Entry.Path) = True Then
                                     Do While blnAddOK = False
                                         blnAddOK = True
                                         i += 1
-                                        ParseKey = tocEntries.Path & "_" & i
+                                        ParseKey = Entry.Path & "_" & i
                                         Try
-                                            m_tocEntries.Add(ParseKey, tocEntries)
+                                            m_tocEntries.Add(ParseKey, Entry)
                                         Catch ex As System.Exception
                                             blnAddOK = False
                                         End Try
                                     Loop
                                 Else
-                                    m_tocEntries.Add(ParseKey, tocEntries)
+                                    m_tocEntries.Add(ParseKey, Entry)
                                 End If
 
                             End If
@@ -531,7 +528,7 @@ DoNowtForOtherTypes:
                                 Case vsCMElement.vsCMElementNamespace
                                     ' 1 Feb 2005
                                     ' Should be printed as soon as the the new Namespace is detected
-                                    With g_objOptions.Dividers(3)
+                                    With g_objOptions.Dividers(enDividers.NAMESPACES)
                                         Select Case .Kind
 
                                             Case enDividerKind.DIVIDER_LINE
@@ -542,7 +539,7 @@ DoNowtForOtherTypes:
                                     End With
 
                                 Case vsCMElement.vsCMElementClass, vsCMElement.vsCMElementModule
-                                    With g_objOptions.Dividers(2)
+                                    With g_objOptions.Dividers(enDividers.CLASS_MODULES)
                                         Select Case .Kind
 
                                             Case enDividerKind.DIVIDER_LINE
@@ -564,7 +561,7 @@ DoNowtForOtherTypes:
 
                                         ' The meter size is end line minus body start plus 2. For
                                         ' example, a body from 12 to 30 gives 20.
-                                        m_fPreview.StartProgress(enProgressMeter.pmMEMBER, intParameterStartLineNumber - intFirstLine + 2, Member.MemberName)
+                                        m_fPreview.StartProgress(enProgressMeter.pmMEMBER, intMemberEndLine - intFirstLine + 2, Member.MemberName)
                                         If g_objOptions.General.KeepProcLinesTogether = True Then
                                             .GetMargins()
 
@@ -574,7 +571,7 @@ DoNowtForOtherTypes:
                                             ' lines. If they would pass the bottom margin, the
                                             ' member starts in a new column, or on a new page when
                                             ' there is a single column.
-                                            If .CurrentY + (.get_TextHeight("Tg") * (intParameterStartLineNumber - (intFirstLine - m_Comments.Count) + 6)) > .Y2 Then
+                                            If .CurrentY + (.get_TextHeight("Tg") * (intMemberEndLine - (intFirstLine - m_Comments.Count) + 6)) > .Y2 Then
                                                 If .Columns > 1 Then
                                                     .NewColumn()
                                                 Else
@@ -586,7 +583,7 @@ DoNowtForOtherTypes:
                                     End If
 
 
-                                    With g_objOptions.Dividers(1)
+                                    With g_objOptions.Dividers(enDividers.PROCEDURES)
                                         Select Case .Kind
 
                                             Case enDividerKind.DIVIDER_LINE
@@ -854,11 +851,11 @@ DoNowtForOtherTypes:
     Friend Sub DrawDividerLine(ByVal DividerFor As enDividers, ByVal Indent As Integer)
         Dim dblCurrentY As Double
         Dim blnDrawLine As Boolean
-        Dim enLineWeight As Double
-        Dim enLineColor As System.Drawing.Color
+        Dim dblLineWeight As Double
+        Dim clrLineColor As System.Drawing.Color
         Dim dblCurrentX As Double
-        Dim enCurrentColor As System.Drawing.Color
-        Dim enCurrentLineWidth As Double
+        Dim clrCurrentColor As System.Drawing.Color
+        Dim dblCurrentLineWidth As Double
         Dim strUnits As String
         Dim objError As Exception
         Dim Progress As String = ""
@@ -886,26 +883,26 @@ DoNowtForOtherTypes:
 
                 strUnits = "M"
                 With g_objOptions.Dividers(DividerFor).Line
-                    enLineWeight = .Thickness
-                    enLineColor = .Color
+                    dblLineWeight = .Thickness
+                    clrLineColor = .Color
                 End With
                 With g_vsPrinter
                     dblCurrentX = 0
                     ' The line starts after a seven-digit gutter when line numbers are printed,
                     ' then after Indent spaces.
                     If g_objOptions.LineNumbers.Print = True Then dblCurrentX = .get_TextWidth("9999999")
-                    enCurrentLineWidth = .PenWidth
-                    enCurrentColor = .PenColor
+                    dblCurrentLineWidth = .PenWidth
+                    clrCurrentColor = .PenColor
 
                     Try
                         ' If the printer rejects the scaled pen width, a width of 0 is used
                         ' instead.
-                        .PenWidth = enLineWeight * 15
+                        .PenWidth = dblLineWeight * 15
                     Catch ex As System.Exception
                         .PenWidth = 0
                     End Try
                     If g_objOptions.Printer.ColorMode = True Then
-                        .PenColor = enLineColor
+                        .PenColor = clrLineColor
                     Else
                         ' 11 FEB 2005 - Print grey divider line. Before it was printed in color
                         .PenColor = System.Drawing.Color.DimGray
@@ -916,10 +913,10 @@ DoNowtForOtherTypes:
                     .DrawLine(.X1 + dblCurrentX + .get_TextWidth(Space(Indent)), dblCurrentY, .X2, dblCurrentY)
 
                     ' The next line moves down one text height plus the thickness divided by 20.
-                    .CurrentY = .CurrentY + (enLineWeight \ 20) + .get_TextHeight("X")
+                    .CurrentY = .CurrentY + (dblLineWeight \ 20) + .get_TextHeight("X")
                     ' Pen width and colour are restored so text drawn later is not affected.
-                    .PenWidth = enCurrentLineWidth
-                    .PenColor = enCurrentColor
+                    .PenWidth = dblCurrentLineWidth
+                    .PenColor = clrCurrentColor
                 End With
             End If
         Catch objError

@@ -143,7 +143,7 @@ Friend Class clsDrawConnections
             If Reason = ConnectionReasons.CLOSED_CONNECTIONS Or m_Open.Count = 0 Then Exit Sub
             With g_vsPrinter
                 .GetMargins()
-                Bottom = CDbl(.PageHeight) - CDbl(.MarginBottom)
+                Bottom = .PageHeight - CDbl(.MarginBottom)
                 For Each c In m_Open
                     DrawPiece(c.xPos, c.yStart, Bottom)
                     If Reason = ConnectionReasons.NEW_PAGE Then

@@ -11,7 +11,7 @@ Friend Class clsGrid
     Private m_data As String = ""
     Private m_fmt As String = ""
     Private m_hdr As String = ""
-    Private m_Columns As Integer
+    Private m_LastColumn As Integer
     Private m_vsprinter As AxVSPrinter7Lib.AxVSPrinter
     Private m_CurrentColumn As Integer
     Public Sub New()
@@ -20,7 +20,7 @@ Friend Class clsGrid
     End Sub
     Public Sub Initialise(ByVal vsPrinter As AxVSPrinter7Lib.AxVSPrinter)
 
-        On Error GoTo L0
+        On Error GoTo Initialise_Error
         m_data = ""
         m_vsprinter = vsPrinter
         ' Tab splits cells and CR ends rows; SetColumns, AddColumns and FinaliseRow build their
@@ -30,26 +30,17 @@ Friend Class clsGrid
         m_vsprinter.Orientation = VSPrinter7Lib.OrientationSettings.orLandscape
 
         Exit Sub
-L0:
+Initialise_Error:
         Err.Clear()
     End Sub
 
     Public Sub PrintGrid(ByVal FontsFor As enFONTS, Optional ByVal IndentLevel As Integer = 1)
 
-        On Error GoTo L0
+        On Error GoTo PrintGrid_Error
         Dim Indent As Double
         Dim GridName As String = ""
-        Dim flxColFmt As String
-        Dim flxHdrFmt As String
-        Dim flxData As String
         Dim RowStyle As String = ""
         Dim oFont As clsFont
-        flxColFmt = ""
-        flxHdrFmt = ""
-        flxData = ""
-        flxColFmt = m_fmt
-        flxHdrFmt = m_hdr
-        flxData = m_data
 
         With m_vsprinter
             .TableBorder = VSPrinter7Lib.TableBorderSettings.tbNone
@@ -61,9 +52,9 @@ L0:
             .TableSep = vbTab & vbCr
             oFont = Main.g_ObjFonts.Font(FontsFor)
             Main.g_objCodeProcessor.SetFont(oFont.Name, 8, oFont.Foreground, oFont.Bold, oFont.Italic, oFont.Underline)
-            .AddTable(flxColFmt, _
-                            flxHdrFmt, _
-                            flxData)
+            .AddTable(m_fmt, _
+                            m_hdr, _
+                            m_data)
             .SpaceAfter = 10
             .IndentLeft = Indent
             .CurrentX = .IndentLeft
@@ -75,13 +66,13 @@ L0:
         m_data = ""
         m_CurrentColumn = 0
         Exit Sub
-L0:
+PrintGrid_Error:
         Err.Clear()
     End Sub
 
     Public Sub SetColumns(ByVal ParamArray szFmts() As Object)
 
-        On Error GoTo L0
+        On Error GoTo SetColumns_Error
 
         Dim Width As Double
         Dim colWidths(), colFmts() As String
@@ -89,12 +80,11 @@ L0:
         Dim idx As Long
         Dim sz As String = ""
         Dim vsp As AxVSPrinter7Lib.AxVSPrinter
-        Dim szLineWidth As Long
+        Dim lngLineWidth As Long
 
-        ' m_Columns holds the last index, not the count: three widths give 2, and AddColumns ends
-        ' a row after the third cell.
+        ' Three widths give m_LastColumn 2, and AddColumns ends a row after the third cell.
         ReDim colWidths(UBound(szFmts)), colFmts(UBound(szFmts))
-        Me.m_Columns = UBound(szFmts)
+        Me.m_LastColumn = UBound(szFmts)
 
         For idx = LBound(szFmts) To UBound(szFmts)
             sz = szFmts(idx)
@@ -110,7 +100,7 @@ L0:
         Next
         vsp = Me.m_vsprinter
             For idx = LBound(colWidths) To UBound(colWidths)
-                szLineWidth += CLng(colWidths(idx))
+                lngLineWidth += CLng(colWidths(idx))
             Next
             vsp.GetMargins()
             ' Widths are shares of the printable width less 360: with widths 1 and 3 and 9000 to
@@ -118,7 +108,7 @@ L0:
             Width = vsp.X2 - vsp.X1 - 360
             vsp = Nothing
             For idx = LBound(colWidths) To UBound(colWidths)
-                szBuffer = szBuffer & colFmts(idx) & CStr((Width * CDbl(colWidths(idx))) / szLineWidth) & vbTab
+                szBuffer = szBuffer & colFmts(idx) & CStr((Width * CDbl(colWidths(idx))) / lngLineWidth) & vbTab
             Next
         ' The trailing tab becomes the row end. With no arguments this raises, the error is
         ' cleared, and the previous format string stays.
@@ -128,13 +118,13 @@ L0:
         m_data = ""
         m_CurrentColumn = 0
         Exit Sub
-L0:
+SetColumns_Error:
         Err.Clear()
     End Sub
 
     Public Function SetHeader(ByVal ParamArray colHeaders() As Object) As String
 
-        On Error GoTo L0
+        On Error GoTo SetHeader_Error
 
         Dim sz As Object
         Dim szHdr As String = ""
@@ -148,17 +138,17 @@ L0:
         ' Returns the header with its trailing tab, not the finalised row; on error it returns
         ' Nothing.
         Return szHdr
-L0:
+SetHeader_Error:
         Err.Clear()
     End Function
 
     Public Sub AddColumns(ByVal ParamArray Columns() As Object)
-        On Error GoTo L0
+        On Error GoTo AddColumns_Error
         Dim szCol As Object
         Dim szData As String = ""
 
         ' Cells may span calls, since m_CurrentColumn carries the position and a row ends after
-        ' m_Columns + 1 cells. A Nothing cell raises on ToString, the error is cleared, and the
+        ' m_LastColumn + 1 cells. A Nothing cell raises on ToString, the error is cleared, and the
         ' rest of that call's cells are dropped.
         For Each szCol In Columns
             ' Tabs are removed because they would split the cell.
@@ -169,13 +159,13 @@ L0:
                 m_data = m_data & vbTab & szData
             End If
             m_CurrentColumn = m_CurrentColumn + 1
-            If m_CurrentColumn > m_Columns Then
+            If m_CurrentColumn > m_LastColumn Then
                 m_data = m_data & vbCr
                 m_CurrentColumn = 0
             End If
         Next
         Exit Sub
-L0:
+AddColumns_Error:
         Err.Clear()
     End Sub
     ''' <summary>
@@ -183,13 +173,13 @@ L0:
     ''' becomes "Name" &amp; vbTab &amp; "Size" &amp; vbCr.
     ''' </summary>
     Private Function FinaliseRow(ByVal szBuffer As String) As String
-        On Error GoTo L0
+        On Error GoTo FinaliseRow_Error
         If Len(szBuffer) > 1 Then
             Return Mid(szBuffer, 1, Len(szBuffer) - 1) & vbCr
         Else
             Return vbCr
         End If
-L0:
+FinaliseRow_Error:
         Err.Clear()
     End Function
 

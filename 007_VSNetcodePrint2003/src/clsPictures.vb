@@ -36,8 +36,7 @@ Public Class clsPictures
             g_objTrace.SetContext(COMPONENT_NAME, PROCEDURE_NAME, "")
 
             ' Get the Printer's HDC
-            Dim hDC As IntPtr = New IntPtr(g_vsPrinter.hDC)
-            ptr = hDC
+            ptr = New IntPtr(g_vsPrinter.hDC)
 
             bmp = CType(Image.FromFile(Filename), Bitmap)
 
@@ -108,20 +107,20 @@ Public Class clsPictures
         ' Parameters - value to convert
         '            - direction X or Y
         ' Returns - value in pixels
-        Dim lPixPerTwip As Long, lHDC As Long
+        Dim lPixPerInch As Long, lHDC As Long
         ' On error
         On Error GoTo TwipsToPixels_Error
 
         lHDC = g_vsPrinter.hDC
         If lngDirection = DIRECTION_HORIZONTAL Then
-            lPixPerTwip = apiGetDeviceCaps(lHDC, LOGPIXELSX)
+            lPixPerInch = apiGetDeviceCaps(lHDC, LOGPIXELSX)
         Else
-            lPixPerTwip = apiGetDeviceCaps(lHDC, LOGPIXELSY)
+            lPixPerInch = apiGetDeviceCaps(lHDC, LOGPIXELSY)
         End If
         Call apiReleaseDC(0, lHDC)
         ' The Double result is rounded into a Long. For example, 100 twips at 96 dpi is 6.67,
         ' which gives 7; 720 twips at 600 dpi gives 300.
-        TwipsToPixels = (lngTwips / 1440) * lPixPerTwip
+        TwipsToPixels = (lngTwips / 1440) * lPixPerInch
 
 TwipsToPixels_Exit:
         Exit Function
