@@ -56,11 +56,11 @@ Partial Friend Class clsCodeProcessor
         ' finishing and killing the document, and whether Finally disposes the preview.
         g_SomeOutputGenerated = False
 
-        Const ComponentName As String = "OutputSourceCode"
+        Const ThisProcedureName As String = "OutputSourceCode"
 
         Try
 
-            g_objTrace.SetContext(COMPONENT_NAME, ComponentName, "")
+            g_objTrace.SetContext(COMPONENT_NAME, ThisProcedureName, "")
 
             'start off
             Dim CoverSheetFirstPage As Integer = -1
@@ -77,7 +77,7 @@ Partial Friend Class clsCodeProcessor
 
             Dim printingType As enPrintWhat
             Dim Project As EnvDTE.Project
-            Dim fPreview As System.Drawing.Rectangle
+            Dim ScreenBounds As System.Drawing.Rectangle
 
             ' Finally restores the default cursor on every exit path as well.
             Cursor.Current = Cursors.WaitCursor
@@ -114,8 +114,6 @@ Partial Friend Class clsCodeProcessor
                     'prevent re-entrancy
                     Dim operation As String = ""
 
-                    Dim text As String = ""
-
                     Select Case g_CurrentOperation
                         Case enOperations.EXPORT_OPERATION : operation = "Exporting "
                         Case enOperations.PREVIEW_OPERATION : operation = "Previewing "
@@ -123,9 +121,7 @@ Partial Friend Class clsCodeProcessor
 
                     End Select
 
-                    text = operation & " is in progress progress"
-
-                    MsgBox(text, MsgBoxStyle.Exclamation)
+                    MsgBox(operation & " is in progress progress", MsgBoxStyle.Exclamation)
 
                     Exit Sub
 
@@ -189,9 +185,9 @@ Partial Friend Class clsCodeProcessor
                                 'use supplied export directory
 
                                 If Directory.Exists(g_objOptions.Export.ExportDirectory) Then
-                                    Path = System.IO.Path.Combine(g_objOptions.Export.ExportDirectory, System.IO.Path.GetFileName(CType(g_objDTE.Solution, Solution).FullName))
+                                    Path = System.IO.Path.Combine(g_objOptions.Export.ExportDirectory, System.IO.Path.GetFileName(g_objDTE.Solution.FullName))
                                 Else
-                                    Path = System.IO.Path.Combine(Directory.GetCurrentDirectory, CType(g_objDTE.Solution, Solution).FullName)
+                                    Path = System.IO.Path.Combine(Directory.GetCurrentDirectory, g_objDTE.Solution.FullName)
                                 End If
 
                             Case Else
@@ -327,7 +323,7 @@ Partial Friend Class clsCodeProcessor
                             With m_fPreview
 
                                 'get the size of the screen
-                                fPreview = Screen.PrimaryScreen.Bounds
+                                ScreenBounds = Screen.PrimaryScreen.Bounds
 
                                 .FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
                                 .Width = .pnlProgress.Size.Width
@@ -336,8 +332,8 @@ Partial Friend Class clsCodeProcessor
                                 ' Centres the progress-sized form on the primary screen. On 1024 x
                                 ' 768 with a 400 x 100 panel, Top = 334 and Left = 312. CInt
                                 ' rounds halves to even, so 167.5 becomes 168.
-                                .Top = CInt((fPreview.Height - Me.m_fPreview.Height) / 2)
-                                .Left = CInt((fPreview.Width - Me.m_fPreview.Width) / 2)
+                                .Top = CInt((ScreenBounds.Height - Me.m_fPreview.Height) / 2)
+                                .Left = CInt((ScreenBounds.Width - Me.m_fPreview.Width) / 2)
 
                             End With
 
@@ -798,12 +794,12 @@ Partial Friend Class clsCodeProcessor
                             Else
                                 'show the main form
 
-                                Dim enCurrentSolutionNode As TreeNode
+                                Dim CurrentNode As TreeNode
                                 Dim FirstLine As Integer = -1
                                 Dim FirstLineOffset As Integer = -1
                                 Dim Code As String = ""
                                 Dim CurrentCodeelement As CodeElement = Nothing
-                                Dim firstElement As EnvDTE.CodeElement = Nothing
+                                Dim ParentElement As EnvDTE.CodeElement = Nothing
                                 Dim SourceText As String = ""
 
                                 m_fPreview.Show()
@@ -814,12 +810,12 @@ Partial Friend Class clsCodeProcessor
                                 ' supplied for this scope. g_CurrentProjectItem was cleared just
                                 ' above, so the first member node always starts a new page with
                                 ' its heading.
-                                For Each enCurrentSolutionNode In NodesToPrint
+                                For Each CurrentNode In NodesToPrint
 
                                     'check for full solution
                                     '----------------------------------
-                                    If TypeOf enCurrentSolutionNode.Tag Is EnvDTE.Solution Then
-                                        g_CurrentSolution = enCurrentSolutionNode.Tag
+                                    If TypeOf CurrentNode.Tag Is EnvDTE.Solution Then
+                                        g_CurrentSolution = CurrentNode.Tag
                                         OutputProjects(g_CurrentSolution.Projects)
 
                                         'output index (if required)
@@ -830,8 +826,8 @@ Partial Friend Class clsCodeProcessor
 
                                         'check for single project
                                         '----------------------------------
-                                    ElseIf TypeOf enCurrentSolutionNode.Tag Is EnvDTE.Project Then
-                                        g_CurrentProject = enCurrentSolutionNode.Tag
+                                    ElseIf TypeOf CurrentNode.Tag Is EnvDTE.Project Then
+                                        g_CurrentProject = CurrentNode.Tag
                                         g_CurrentSolution = g_CurrentProject.DTE.Solution
                                         OutputProject(g_CurrentProject)
 
@@ -841,9 +837,9 @@ Partial Friend Class clsCodeProcessor
 
                                         End If
                                         '----------------------------------
-                                    ElseIf TypeOf enCurrentSolutionNode.Tag Is EnvDTE.ProjectItem And Not enCurrentSolutionNode.ImageIndex = 9 Then
+                                    ElseIf TypeOf CurrentNode.Tag Is EnvDTE.ProjectItem And Not CurrentNode.ImageIndex = 9 Then
                                         Try
-                                            g_CurrentProjectItem = enCurrentSolutionNode.Tag
+                                            g_CurrentProjectItem = CurrentNode.Tag
                                             g_CurrentProject = g_CurrentProjectItem.ContainingProject
                                             g_CurrentSolution = g_CurrentProject.DTE.Solution
 
@@ -860,15 +856,15 @@ Partial Friend Class clsCodeProcessor
 
                                         End Try
                                         '----------------------------------
-                                    ElseIf TypeOf enCurrentSolutionNode.Tag Is EnvDTE.CodeFunction Or TypeOf enCurrentSolutionNode.Tag Is EnvDTE.CodeEnum Or _
-                                    TypeOf enCurrentSolutionNode.Tag Is EnvDTE.CodeInterface Or TypeOf enCurrentSolutionNode.Tag Is EnvDTE.CodeProperty Then
+                                    ElseIf TypeOf CurrentNode.Tag Is EnvDTE.CodeFunction Or TypeOf CurrentNode.Tag Is EnvDTE.CodeEnum Or _
+                                    TypeOf CurrentNode.Tag Is EnvDTE.CodeInterface Or TypeOf CurrentNode.Tag Is EnvDTE.CodeProperty Then
 
                                         'check for a function and highlight the function in the module
                                         '-----------------------------------
-                                        CurrentCodeelement = enCurrentSolutionNode.Tag
+                                        CurrentCodeelement = CurrentNode.Tag
                                         ' The parent node's Tag supplies the heading name and the
                                         ' container passed to GetFunctionComments.
-                                        firstElement = enCurrentSolutionNode.Parent.Tag
+                                        ParentElement = CurrentNode.Parent.Tag
 
                                         ' A new page and heading start only when this member
                                         ' belongs to a different project item than the previous
@@ -886,7 +882,7 @@ Partial Friend Class clsCodeProcessor
                                             SetFonts(enFONTS.FONT_PROJECT_INFORMATION, True, EnvDTE.vsCMElement.vsCMElementFunction)
 
                                             DrawPara("")
-                                            DrawPara("Custom Selection Output: '" & firstElement.FullName)
+                                            DrawPara("Custom Selection Output: '" & ParentElement.FullName)
 
                                             m_fPreview.setProjectName = g_CurrentProject.Name
                                             m_fPreview.setProjectItemName = g_CurrentProjectItem.Name
@@ -901,23 +897,23 @@ Partial Friend Class clsCodeProcessor
                                         End If
 
                                         ' Check for preceeding comments lines (check current codeelment code start for new comments)
-                                        SourceText = GetFunctionComments(firstElement, CurrentCodeelement)
+                                        SourceText = GetFunctionComments(ParentElement, CurrentCodeelement)
                                         ' The comment text comes back as one string and is split
                                         ' on Cr; each piece is output before the member itself.
-                                        Dim StartOfNoXML() As String = SourceText.Split(ControlChars.Cr)
+                                        Dim CommentLines() As String = SourceText.Split(ControlChars.Cr)
 
                                         'Adjust g_LineNumber if line numbers reset after each project item scope
                                         If g_objOptions.LineNumbers.ResetOn = enResetLineNumber.RESET_LINE_NUMBER_START_OF_PROJECT_ITEM _
                                        Or g_objOptions.LineNumbers.ResetOn = enResetLineNumber.RESET_LINE_NUMBER__NEVER Then
-                                            g_LineNumber = CurrentCodeelement.StartPoint.Line - StartOfNoXML.Length
+                                            g_LineNumber = CurrentCodeelement.StartPoint.Line - CommentLines.Length
 
                                         End If
 
-                                        For i As Integer = 0 To StartOfNoXML.Length - 1
+                                        For i As Integer = 0 To CommentLines.Length - 1
                                             '    'if project is vb
                                             '1.90c2b - Usse correct tab size
                                             If isVBProject(g_CurrentProject) = True Then
-                                                Code = ReplaceTabsWithSpaces(StartOfNoXML(i), g_objOptions.BasicTabSize, enSupportedLanguages.NONE)
+                                                Code = ReplaceTabsWithSpaces(CommentLines(i), g_objOptions.BasicTabSize, enSupportedLanguages.NONE)
                                                 ' Declared inside the loop without an initialiser,
                                                 ' these locals keep their value from the previous
                                                 ' pass. Continuation and block-comment state
@@ -930,7 +926,7 @@ Partial Friend Class clsCodeProcessor
 
                                             ElseIf isCSharpProject(g_CurrentProject) = True Then
 
-                                                Code = ReplaceTabsWithSpaces(StartOfNoXML(i), g_objOptions.CSharpTabSize, enSupportedLanguages.NONE)
+                                                Code = ReplaceTabsWithSpaces(CommentLines(i), g_objOptions.CSharpTabSize, enSupportedLanguages.NONE)
                                                 Dim bBlockCommentActive As Boolean
                                                 Dim bIsContinuation As Boolean
 
@@ -939,7 +935,7 @@ Partial Friend Class clsCodeProcessor
 
                                             ElseIf isJSharpProject(g_CurrentProject) = True Then
 
-                                                Code = ReplaceTabsWithSpaces(StartOfNoXML(i), g_objOptions.JSharpTabSize, enSupportedLanguages.NONE)
+                                                Code = ReplaceTabsWithSpaces(CommentLines(i), g_objOptions.JSharpTabSize, enSupportedLanguages.NONE)
                                                 Dim bBlockCommentActive As Boolean
                                                 Dim bIsContinuation As Boolean
 
@@ -958,12 +954,12 @@ Partial Friend Class clsCodeProcessor
 
 
                                         ' do the treeview element
-                                    ElseIf enCurrentSolutionNode.ImageIndex = 9 Then
+                                    ElseIf CurrentNode.ImageIndex = 9 Then
                                         'appears that if any element is selected of the treeview it will return projects and draw whole project items
                                         Dim LastLine As Integer
 
-                                        If TypeOf enCurrentSolutionNode.Tag Is EnvDTE.ProjectItem Then
-                                            g_CurrentProjectItem = enCurrentSolutionNode.Tag
+                                        If TypeOf CurrentNode.Tag Is EnvDTE.ProjectItem Then
+                                            g_CurrentProjectItem = CurrentNode.Tag
                                             '1.90c4
                                             PrepareNewPage()
 
@@ -983,7 +979,7 @@ Partial Friend Class clsCodeProcessor
                                             getProjectItemDeclarationLines(g_CurrentProjectItem, FirstLine, LastLine)
                                         Else
                                             'treat other treeview selected objects other than project items as classes or modules
-                                            CurrentCodeelement = enCurrentSolutionNode.Tag
+                                            CurrentCodeelement = CurrentNode.Tag
                                             g_CurrentProjectItem = CurrentCodeelement.ProjectItem
                                             '1.90c4
                                             PrepareNewPage()
@@ -1020,7 +1016,7 @@ Partial Friend Class clsCodeProcessor
 
                                             '1.71b - Strip \r\n -> \r
                                             SourceText = SourceText.Replace(vbCrLf, vbCr)
-                                            Dim fileCodeProvider() As String = SourceText.Split(ControlChars.Cr)
+                                            Dim SourceLines() As String = SourceText.Split(ControlChars.Cr)
                                             DrawPara(" ")
 
                                             '1.92b
@@ -1033,19 +1029,19 @@ Partial Friend Class clsCodeProcessor
 
                                             End If
 
-                                            For i As Integer = 0 To fileCodeProvider.Length - 1
+                                            For i As Integer = 0 To SourceLines.Length - 1
 
 
                                                 '1.90c2b
                                                 If isVBProject(g_CurrentProject) = True Then
-                                                    Code = ReplaceTabsWithSpaces(fileCodeProvider(i), g_objOptions.BasicTabSize, enSupportedLanguages.NONE)
+                                                    Code = ReplaceTabsWithSpaces(SourceLines(i), g_objOptions.BasicTabSize, enSupportedLanguages.NONE)
                                                     Dim bIsContinuation As Boolean
                                                     OutputBasicStatement(g_LineNumber, Code, _
                                                     EnvDTE.vsCMElement.vsCMElementOther, Code, bIsContinuation, False, False)
 
 
                                                 ElseIf isCSharpProject(g_CurrentProject) = True Then
-                                                    Code = ReplaceTabsWithSpaces(fileCodeProvider(i), g_objOptions.CSharpTabSize, enSupportedLanguages.NONE)
+                                                    Code = ReplaceTabsWithSpaces(SourceLines(i), g_objOptions.CSharpTabSize, enSupportedLanguages.NONE)
                                                     Dim bBlockCommentActive As Boolean
                                                     Dim bIsContinuation As Boolean
 
@@ -1053,7 +1049,7 @@ Partial Friend Class clsCodeProcessor
                                                     EnvDTE.vsCMElement.vsCMElementOther, Code, bIsContinuation, bBlockCommentActive, False, False)
 
                                                 ElseIf isJSharpProject(g_CurrentProject) = True Then
-                                                    Code = ReplaceTabsWithSpaces(fileCodeProvider(i), g_objOptions.JSharpTabSize, enSupportedLanguages.NONE)
+                                                    Code = ReplaceTabsWithSpaces(SourceLines(i), g_objOptions.JSharpTabSize, enSupportedLanguages.NONE)
                                                     Dim bBlockCommentActive As Boolean
                                                     Dim bIsContinuation As Boolean
 
@@ -1068,7 +1064,7 @@ Partial Friend Class clsCodeProcessor
 
                                     Else
 
-                                        CurrentCodeelement = enCurrentSolutionNode.Tag
+                                        CurrentCodeelement = CurrentNode.Tag
 
                                         'check for container type members ie. namespaces, modules, classes
                                         If CurrentCodeelement.Kind = EnvDTE.vsCMElement.vsCMElementNamespace _
@@ -1078,7 +1074,7 @@ Partial Friend Class clsCodeProcessor
                                             'unstack all the printed preceeding connections
                                             g_objDrawConnections.UnstackAll()
 
-                                            CurrentCodeelement = enCurrentSolutionNode.Tag
+                                            CurrentCodeelement = CurrentNode.Tag
 
                                             Select Case CurrentCodeelement.Kind
                                                 '----------------------------------------------------------------------------------------------
@@ -1618,7 +1614,7 @@ Partial Friend Class clsCodeProcessor
     ''' Returns the comment and attribute lines just above the element, joined by vbCr. It stops
     ''' at the container's first line, a blank line or a line of code.
     ''' </summary>
-    Private Function GetFunctionComments(ByVal FirstElement As CodeElement, ByVal CurrentElement As CodeElement) As String
+    Private Function GetFunctionComments(ByVal ParentElement As CodeElement, ByVal CurrentElement As CodeElement) As String
         Dim Comments As String = ""
         Dim Code As String
         Dim StartPoint As EditPoint
@@ -1627,7 +1623,7 @@ Partial Friend Class clsCodeProcessor
             g_objTrace.SetContext(COMPONENT_NAME, "GetFunctionComments", CurrentElement.FullName)
 
             StartPoint = CurrentElement.StartPoint.CreateEditPoint
-            For Line As Integer = CurrentElement.StartPoint.Line - 1 To FirstElement.StartPoint.Line + 1 Step -1
+            For Line As Integer = CurrentElement.StartPoint.Line - 1 To ParentElement.StartPoint.Line + 1 Step -1
                 Code = getLines(StartPoint, Line, Line + 1).Replace(vbCr, "").Replace(vbLf, "")
                 If Not (StartsWith(Trim(Code), "'") Or StartsWith(Trim(Code), "//") Or StartsWith(Trim(Code), "/*") _
                     Or StartsWith(Trim(Code), "*") Or StartsWith(Trim(Code), "<") Or StartsWith(Trim(Code), "[")) Then Exit For
